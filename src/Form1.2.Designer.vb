@@ -1,0 +1,52 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents 上ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 下ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 下反転ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 右反転ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 下コピーToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 右コピーToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 補助ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 一つ戻すToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 真縦ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 入りToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents はねToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 円ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 塗らないToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 塗りつぶすToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 四角ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 塗らないToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 塗りつぶすToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 升目ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem15 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem16 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem17 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem18 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem19 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem20 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem21 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 再描画ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 間隔ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 文字列ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+    Friend WithEvents 色入れ替えToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Ｍ１をＭ２へToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Ｍ２をＭ１へToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 左上ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 右下ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 左下ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents グラデーションToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 左ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 右ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 上ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 下ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 左上ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
