@@ -16,7 +16,7 @@ Partial Public Class Form1
     ''' </summary>
     Public 回数 As Integer
     Public 点位置X!, 点位置Y!
-    Public mx!, my!, kx!, ky!
+    Public mx!
 
     ''' <summary>
     ''' The eight move commands share one shape. Each reconciles the last pair of rows, copies it 回数
