@@ -1,10 +1,9 @@
 Public Class 起動Tests
     <Fact>
     Public Sub Form1を表示するとLoadが動く()
-        Dim f As New Form1
-        f.Show()
-        Application.DoEvents()
-        Assert.Equal(1, f.ren)
-        f.Close()
+        実行(Sub(f)
+               Assert.Equal(1, f.ren)
+               Assert.True(f.PictureBox1.Width > 0)
+           End Sub)
     End Sub
 End Class

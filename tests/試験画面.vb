@@ -1,0 +1,53 @@
+Imports System.Threading
+
+' テストの共通部分: Form1 はすべて一つの画面スレッドで作り、表示し、閉じる
+' (Form1_Load の名前付き Mutex はスレッドごとに持たれるため)。
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module 試験画面
+    Private 親 As Form
+
+    Private Sub 画面スレッド開始()
+        If 親 IsNot Nothing Then Return
+        Dim 準備 As New ManualResetEvent(False)
+        Dim t As New Thread(Sub()
+                                親 = New Form With {.ShowInTaskbar = False, .Opacity = 0}
+                                AddHandler 親.Load, Sub() 準備.Set()
+                                Application.Run(親)
+                            End Sub)
+        t.IsBackground = True
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        準備.WaitOne()
+    End Sub
+
+    ''' <summary>画面スレッドで Form1 を作って表示し、作業の後で閉じる。</summary>
+    Public Sub 実行(ByVal 作業 As Action(Of Form1))
+        画面スレッド開始()
+        親.Invoke(Sub()
+                     Dim f As New Form1
+                     Try
+                         f.Show()
+                         Application.DoEvents()
+                         作業(f)
+                     Finally
+                         f.Close()
+                         f.Dispose()
+                     End Try
+                 End Sub)
+    End Sub
+
+    ''' <summary>画面スレッドで作業をする (Form1 の外の画面、Form2 など)。</summary>
+    Public Sub 画面で(ByVal 作業 As Action)
+        画面スレッド開始()
+        親.Invoke(作業)
+    End Sub
+
+    ''' <summary>PictureBox1 に今見えているものを Bitmap にする。</summary>
+    Public Function 画面の絵(ByVal f As Form1) As Bitmap
+        Application.DoEvents()
+        Dim b As New Bitmap(f.PictureBox1.Width, f.PictureBox1.Height)
+        f.PictureBox1.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
+        Return b
+    End Function
+End Module
