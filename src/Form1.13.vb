@@ -232,7 +232,7 @@ Partial Public Class Form1
         End If
 
     End Sub
-    Private Sub Form1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Form1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         ライセンス確認()
     End Sub
 

@@ -70,15 +70,24 @@ Partial Public Class Form1
             Exit Sub
         End If
 
+        Call データ読込(OpenFileDialog1.FileName, 1)
+        Call 再呼出2()
+    End Sub
+
+    ''' <summary>
+    ''' 名前 のファイルを data の 行 から読み込む (再呼出、呼び出し、連続呼び出し、ユーザー指定呼び出し、背景呼出)。
+    ''' </summary>
+    Public Sub データ読込(ByVal 名前 As String, ByVal 行 As Integer)
         Dim 読込データ As String
         Dim 配列 As String()
 
         ' Files are read as Shift-JIS, so text fields keep their Japanese characters.
-        Dim fstr As New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("shift-jis"))
+        Dim fstr As New System.IO.StreamReader(名前, System.Text.Encoding.GetEncoding("shift-jis"))
         読込データ = fstr.ReadLine()
 
         ' An empty header marks the file with 書太郎 = 1, which doubles every width below. The header
         ' is then treated as "0", so 配列(0) is not empty and the data lines are still parsed.
+        書太郎 = 0
         If 読込データ = "" Then
             書太郎 = 1
             読込データ = "0"
@@ -98,8 +107,8 @@ Partial Public Class Form1
         線情報()
 
         読込データ = fstr.ReadLine()
-        ' Data rows start at 1. Row 0 is left as cleared and is read only by the look-back checks.
-        i = 1
+        ' Data rows start at 行 (1 in 再呼出). Row 0 is left as cleared and is read only by the look-back checks.
+        i = 行
 
         ' Reading stops at end of file or at the first line whose leading number is 99999. Any
         ' lines after that marker are ignored.
@@ -275,9 +284,10 @@ Partial Public Class Form1
 
 
         fstr.Close()
+    End Sub
 
-        ' XZ比率 is reset before the redraw so the next load reads Z unscaled. 書太郎 is cleared only
-        ' inside this branch, so when XZ比率 is 0 it stays set for the next load.
+    Public Sub 再呼出2()
+        ' XZ比率 is reset before the redraw so the next load reads Z unscaled.
         If XZ比率 <> 0 Then
             MsgBox("Ｚ座標を修正しました。", MsgBoxStyle.Exclamation, "ガイド")
             XZ比率 = 0

@@ -164,7 +164,7 @@ Partial Public Class Form1
         描画()
     End Sub
 
-    Private Sub マニュアル設定ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub マニュアル設定ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles マニュアル設定ToolStripMenuItem.Click
         If MessageBox.Show("ポイントNo " & Label5.Text & " を使用中の色に設定します。(変更は[PgUp ／ PgDown])", "ガイド", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
             Dim a, x As Integer
             x = Val(Label5.Text)

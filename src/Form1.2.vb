@@ -45,7 +45,8 @@ Partial Public Class Form1
     Friend WithEvents 顔面一括作成ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 凹面一括処理ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Ren1ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private objMutex As Mutex
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ライセンス = 1
 
         ' フォーム自体のサイズが変わった時の処理
@@ -120,7 +121,7 @@ Partial Public Class Form1
         ' This call comes after im赤, im緑 and im青 are set to 225, so it sees those values.
         Call 背景イメージ()
     End Sub
-    Private Sub Form1_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub Form1_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' This releases this copy's handle to the named mutex when the form closes.
         objMutex.Close()
     End Sub

@@ -7,6 +7,7 @@ Partial Public Class Form1
 
     Public Declare Auto Function midiOutOpen Lib "winmm.DLL" (ByRef phmo As Integer, ByVal uDeviceID As Integer, ByVal dwCallback As UInteger, ByVal dwInstance As UInteger, ByVal dwFlags As Integer) As Integer
     Public Declare Auto Function midiOutClose Lib "winmm.DLL" (ByVal hmidiout As Integer) As Integer
+    Public Declare Auto Function midiOutShortMsg Lib "winmm.DLL" (ByVal hmidiout As Integer, ByVal dwMsg As UInteger) As Integer
 
 #Region "変数定義"
 

@@ -118,9 +118,9 @@ Partial Public Class Form1
 
     Public Sub 背景クリア()
         Dim i2, j2 As Integer
-        ' Clears from row 10000 until the first row whose column 1 is zero.
+        ' Clears from row 10000 until the first row whose type is zero.
         For i2 = 10000 To data_suu
-            If data(1, i2) = 0 Then Exit For
+            If data(5, i2) = 0 Then Exit For
             For j2 = 0 To 10
                 data(j2, i2) = 0
             Next j2
@@ -191,6 +191,32 @@ Partial Public Class Form1
         背景 = 0
         楽器呼び出し()
         楽器コード2 = 楽器名
+    End Sub
+
+    ''' <summary>
+    ''' 作業フォルダ の楽器ファイルを選ばせ、その種類 99 の行の文字 (例 "&amp;H4FC0") を 楽器名 にする。
+    ''' 描画データには触れない。取り消すと 楽器名 はそのまま。
+    ''' </summary>
+    Public Sub 楽器呼び出し()
+        Dim s As String
+        OpenFileDialog1.InitialDirectory = stCurrentDir & 作業フォルダ
+        OpenFileDialog1.Filter = "楽器 Files (*.txt)|*.txt|All Files (*.*)|*.*"
+        OpenFileDialog1.FilterIndex = 1
+        OpenFileDialog1.FileName = ""
+
+        If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Dim r As New StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("shift-jis"))
+            s = r.ReadLine()
+            Do While Not IsNothing(s)
+                Dim parts As String() = s.Split(","c)
+                ' 1行目 (回転角 "0") は飛ばす
+                If Val(s) <> 0 AndAlso Val(parts(5)) = 99 Then
+                    楽器名 = parts(10)
+                End If
+                s = r.ReadLine()
+            Loop
+            r.Close()
+        End If
     End Sub
 
     ''' <summary>
@@ -695,7 +721,7 @@ jump1:
 
     End Sub
 
-    Private Sub Form1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Form1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         ' This local hides the field named shift; the field is not changed by this handler.
         Dim shift As Boolean = e.Shift
 

@@ -7,18 +7,18 @@ Partial Public Class Form1
     ''' For kind, 0 ends the list, 1 starts a stroke, 2 continues one, and 60/61 are polygon markers
     ''' that carry colour only.
     ''' </summary>
-    Public data(,) As Single
+    Public data(10, data_suu) As Single
     Public 多角形, free, mou_x, mou_y, 開始 As Integer
     Public 描画タイプ, ピンポイント, ren, suu As Integer
     Public 太さ, 赤, 緑, 青, 赤2, 緑2, 青2, i, h, 色取得 As Integer
     Public x, y, x1, y1, x2, y2, xx, yy, R1, G1, B1, R2, G2, B2 As Single
     Public 太1, 太2, 太さ調整, 赤調整, 緑調整, 青調整, a, kx, ky As Single
-    Private myPen As Pen
-    Private myBrush As SolidBrush
+    Private myPen As New Pen(Color.Black)
+    Private myBrush As New SolidBrush(Color.Black)
 
-    Public Sub マウスクリック()
+    Public Sub マウスクリック(Optional ByVal ボタン As MouseButtons = Windows.Forms.MouseButtons.None)
         Dim Rensen As Integer
-        Dim 間隔 As Integer
+        Dim 間隔 As Integer = 1
         Dim tyu As Integer
         Dim MyGraphics = PictureBox1.CreateGraphics()
 
@@ -33,7 +33,7 @@ Partial Public Class Form1
         If ピンポイント = 1 Then
 
             ' A right click keeps the previous kx,ky.
-            If MouseButtons <> MouseButtons.Right Then
+            If ボタン <> MouseButtons.Right Then
                 kx = mou_x
                 ky = mou_y
             End If
@@ -56,7 +56,7 @@ Partial Public Class Form1
 
         Else
 
-            If MouseButtons = MouseButtons.Right Then
+            If ボタン = MouseButtons.Right Then
 
                 Rensen = 1
 

@@ -3,7 +3,7 @@ Partial Public Class Form1
 
     Private Const data_suu As Integer = 60000
     Public 楽器コード1, 楽器コード2 As String
-    Public 作業フォルダ, 回転角, ファイル名, 上書ファイル名, 文字(), フォント() As String
+    Public 作業フォルダ, 回転角, ファイル名, 上書ファイル名, 文字(data_suu), フォント(data_suu) As String
     Public shift As Integer
     Public データ追加 As Integer
     Public 拡張設定 As Integer

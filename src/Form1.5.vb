@@ -21,7 +21,7 @@ Partial Public Class Form1
     Public M2緑 As Integer
     Public M2青 As Integer
     Public x_max, y_max As Single
-    Private dt As DataTable
+    Private dt As New DataTable
     Private dr As DataRow
 
     Public Sub 上書き保存()

@@ -52,6 +52,9 @@ Partial Public Class Form2
         '基本データ取得
 
         Dim Row As Integer = DataGridView1.RowCount
+        ' 表の行 1..Row と、その後の種類 0 の行 (描く範囲の終わり)
+        ReDim data(10, Row + 1), 文字(Row + 1), フォント(Row + 1)
+        originalImaga = PictureBox1.Image
         X1 = DataGridView1.ColumnCount      '列数
         For k1 = 1 To Row
             For j1 = 1 To X1 - 1
@@ -68,6 +71,28 @@ Partial Public Class Form2
 
         Next
 
+    End Sub
+
+    ''' <summary>
+    ''' 渡された絵と表の行を、Form1 の 描画 と同じ描き方 (描画処理) で g に描く。影 (Label2: "1"・"3" は図の下、
+    ''' "2" は上)、K (Label3)、回転角 (Label4)、M2 の色 (Label5-7)、ペイント描画 (Label8) は Form1 が渡した値。
+    ''' </summary>
+    Sub HCopy(ByVal g As Graphics)
+        g.DrawImage(originalImaga, 0, 0, originalImaga.Width, originalImaga.Height)
+        Dim 処理 As New 描画処理 With {.data = data, .文字 = 文字, .フォント = フォント, .描画タイプ = 2, .K = Val(Label3.Text),
+            .ペイント描画 = Val(Label8.Text), .回転角 = Label4.Text, .テクスチャー = PictureBox2.Image,
+            .M2 = Color.FromArgb(Val(Label5.Text), Val(Label6.Text), Val(Label7.Text))}
+        Dim 影 As Integer = Val(Label2.Text)
+        If 影 = 1 Or 影 = 3 Then
+            処理.影色 = 処理.M2
+            Call 処理.描く(g, 1, 0)
+            処理.影色 = Color.Empty
+        End If
+        Call 処理.描く(g, 1, 0)
+        If 影 = 2 Then
+            処理.影色 = 処理.M2
+            Call 処理.描く(g, 1, 0)
+        End If
     End Sub
 
     Private Sub 画像Loadﾌｧｲﾙ名指定()

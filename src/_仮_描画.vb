@@ -1,6 +1,0 @@
-Partial Public Class Form1
-    Public Sub 描画()
-    End Sub
-    Public Sub 影描画()
-    End Sub
-End Class

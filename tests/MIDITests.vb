@@ -1,0 +1,75 @@
+Imports System.Reflection
+
+' MIDI: 鍵盤モードのキーと和音の記録、midi3 の再生。音は winmm.DLL の代わり (stubs/winmm.c) が
+' 標準エラー (fd 2) に "MIDI 状態 ノート 強さ" と書くので、その間だけ fd 2 を一時ファイルに付け替えて読む。
+Public Class MIDITests
+    Private Declare Function dup Lib "libc" (ByVal fd As Integer) As Integer
+    Private Declare Function dup2 Lib "libc" (ByVal fd As Integer, ByVal fd2 As Integer) As Integer
+
+    ''' <summary>作業の間に送られたノートオン (状態 90) の行。</summary>
+    Private Function ノートオン(ByVal 作業 As Action) As String()
+        Dim 名 As String = IO.Path.GetTempFileName()
+        Dim 元 As Integer = dup(2)
+        Using fs As New IO.FileStream(名, IO.FileMode.Create)
+            dup2(CInt(fs.SafeFileHandle.DangerousGetHandle()), 2)
+            Try
+                作業()
+            Finally
+                dup2(元, 2)
+            End Try
+        End Using
+        Return Array.FindAll(IO.File.ReadAllLines(名), Function(s) s.StartsWith("MIDI 90 "))
+    End Function
+
+    ''' <summary>鍵盤 の項目のように鍵盤モードにする (楽器の選択は開かない)。</summary>
+    Private Sub 鍵盤モード(ByVal f As Form1)
+        f.MIDI拡張設定 = 8
+        f.太さ = 24
+        f.鍵盤()
+    End Sub
+
+    Private Sub キー(ByVal f As Form1, ByVal k As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {New KeyEventArgs(k)})
+    End Sub
+
+    <Fact>
+    Public Sub 鍵盤モードでZを押すとその音が記録され鳴る()
+        実行(Sub(f)
+               鍵盤モード(f)
+               Dim 音 = ノートオン(Sub() キー(f, Keys.Z))
+               Assert.NotEqual(0.0F, f.data(5, 10000))
+               Assert.Equal({100.0F, 48.0F, 24.0F}, {f.data(5, 10001), f.data(1, 10001), f.data(6, 10001)})
+               Assert.Equal(0.0F, f.data(5, 10002))
+               Assert.Equal({"MIDI 90 48 96"}, 音)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 和音のキーの後に根音のキーで和音が記録される()
+        実行(Sub(f)
+               鍵盤モード(f)
+               Dim 音 = ノートオン(Sub()
+                                  キー(f, Keys.E)
+                                  キー(f, Keys.Z)
+                              End Sub)
+               ' E は長9度: Z (48) から 48, 52, 55, 59 の4音。5行目が音の行
+               Assert.Equal({100.0F, 48.0F, 52.0F, 55.0F, 59.0F}, {f.data(5, 10004), f.data(1, 10004), f.data(2, 10004), f.data(3, 10004), f.data(4, 10004)})
+               Assert.Equal(0.0F, f.data(5, 10005))
+               Assert.Equal({"MIDI 90 48 96", "MIDI 90 52 96", "MIDI 90 55 96", "MIDI 90 59 96"}, 音)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub midi3は記録された音を順にノートオンで送る()
+        実行(Sub(f)
+               f.MIDI拡張設定 = 8
+               Dim n As Integer
+               For n = 0 To 2
+                   f.data(5, 10000 + n) = 100
+                   f.data(6, 10000 + n) = 1
+                   f.data(1, 10000 + n) = {60, 64, 67}(n)
+               Next
+               Assert.Equal({"MIDI 90 60 96", "MIDI 90 64 96", "MIDI 90 67 96"}, ノートオン(Sub() f.midi3()))
+           End Sub)
+    End Sub
+End Class
