@@ -1,0 +1,111 @@
+Imports System.Reflection
+
+' 描画 は PictureBox1.CreateGraphics に描くので DrawToBitmap (画面の絵) には出ない: 画面を読む。
+Public Class 描画Tests
+    Private Shared ReadOnly 赤色 As Color = Color.FromArgb(255, 0, 0)
+
+    ''' <summary>たまった描き直しを済ませてから、PictureBox1 の左上 400×300 の画面を読む。</summary>
+    Private Shared Function 画面(ByVal f As Form1) As Bitmap
+        Application.DoEvents()
+        Dim b As New Bitmap(400, 300)
+        Using g As Graphics = Graphics.FromImage(b)
+            g.CopyFromScreen(f.PictureBox1.PointToScreen(Point.Empty), Point.Empty, b.Size)
+        End Using
+        Return b
+    End Function
+
+    ''' <summary>赤、太さ 10 でマウスクリックの点を順に打つ (左クリック)。</summary>
+    Private Shared Sub 点を打つ(ByVal f As Form1, ByVal ParamArray 点() As Point)
+        f.赤 = 255 : f.緑 = 0 : f.青 = 0 : f.太さ = 10
+        For Each p As Point In 点
+            f.mou_x = p.X : f.mou_y = p.Y
+            f.マウスクリック()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub 線は描画とpaint描画でその点に色を置き他には置かない()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(200, 100))
+               f.Refresh()
+               f.描画タイプ = 2
+               f.描画()
+               Dim b As Bitmap = 画面(f)
+               Assert.Equal(赤色, b.GetPixel(100, 100))
+               Assert.Equal(赤色, b.GetPixel(150, 103))
+               Assert.NotEqual(赤色, b.GetPixel(150, 150))
+               f.Refresh()
+               Assert.NotEqual(赤色, 画面(f).GetPixel(150, 100))
+               f.paint描画()
+               b = 画面(f)
+               Assert.Equal(赤色, b.GetPixel(200, 100))
+               Assert.NotEqual(赤色, b.GetPixel(100, 120))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 塗りつぶした円は二点の枠の円になる()
+        実行(Sub(f)
+               f.NumericUpDown1.Value = 10
+               点を打つ(f, New Point(100, 100), New Point(200, 200))
+               f.塗りつぶすToolStripMenuItem2.PerformClick()
+               Dim b As Bitmap = 画面(f)
+               Assert.Equal(11.0F, f.data(5, 1))
+               Assert.Equal(赤色, b.GetPixel(150, 150))
+               Assert.Equal(赤色, b.GetPixel(195, 150))
+               Assert.NotEqual(赤色, b.GetPixel(105, 105))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 文字は線の始めから線の向きに描かれる()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(300, 100))
+               f.FontDialog1.Font = New Font("DejaVu Sans", 30)
+               f.Label5.Text = "0"
+               f.TextBox1.Text = "■■■"
+               GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.TextBox1, {New KeyPressEventArgs(ChrW(13))})
+               Assert.Equal(50.0F, f.data(5, 1))
+               Dim b As Bitmap = 画面(f)
+               Dim 文字の中, 線の下 As Integer
+               For x As Integer = 100 To 300 Step 2
+                   For y As Integer = 100 To 150 Step 2
+                       If b.GetPixel(x, y) = 赤色 Then 文字の中 += 1
+                   Next
+                   If b.GetPixel(x, 200) = 赤色 Then 線の下 += 1
+               Next
+               Assert.True(文字の中 > 200, 文字の中.ToString())
+               Assert.Equal(0, 線の下)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 多角形は塗られペイント描画無効で塗られない()
+        実行(Sub(f)
+               ' 多角形塗りつぶし の最初の押下 (案内の MsgBox の後) が書く 60 の行
+               f.赤 = 255 : f.緑 = 0 : f.青 = 0 : f.太さ = 10
+               f.suu = 1 : f.多角形 = 1
+               f.data(5, 1) = 60 : f.data(6, 1) = 10 : f.data(7, 1) = 255
+               点を打つ(f, New Point(100, 100), New Point(200, 100), New Point(150, 200))
+               f.マウスクリック(MouseButtons.Right)
+               Assert.Equal({61.0F, 60.0F}, {f.data(5, 5), f.data(5, 6)})
+               Assert.Equal(赤色, 画面(f).GetPixel(150, 133))
+               f.ペイント描画無効ToolStripMenuItem.PerformClick()
+               Dim b As Bitmap = 画面(f)
+               Assert.NotEqual(赤色, b.GetPixel(150, 133))
+               Assert.Equal(赤色, b.GetPixel(150, 100))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 時間描画は一行ごとに待って終わる()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(200, 100), New Point(200, 200))
+               f.Label5.Text = "1"
+               Dim 時計 As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+               f.時間描画ToolStripMenuItem.PerformClick()
+               Assert.InRange(時計.ElapsedMilliseconds, 300, 5000)
+               Assert.Equal(赤色, 画面(f).GetPixel(200, 150))
+           End Sub)
+    End Sub
+End Class
