@@ -452,8 +452,8 @@ Partial Public Class Form1
             End If
         Else
             If 従来描画 = 1 Then
-                描画()
                 Me.Refresh()       '画面再表示
+                描画()
             Else
                 paint描画()
             End If

@@ -596,7 +596,7 @@ Partial Public Class Form1
     全クリア() : M1M2リセット()
     画像ファイル名 = stCurrentDir & "\カレンダー\カレンダー.jpg"
     ' Image.FromFile keeps the file locked while the image is in use.
-    Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(画像ファイル名)
+    Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(画像ファイル名.Replace("\", "/"))
     PictureBox1.Image = img
     '座標
     x_max = PictureBox1.Width - Me.Width   '座標
@@ -621,7 +621,7 @@ Partial Public Class Form1
     全クリア() : M1M2リセット()
     作業フォルダ = "\卓球"
     画像ファイル名 = stCurrentDir & "\卓球\卓球台.jpg"
-    Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(画像ファイル名)
+    Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(画像ファイル名.Replace("\", "/"))
     PictureBox1.Image = img
     '座標
     x_max = PictureBox1.Width - Me.Width   '座標
@@ -652,7 +652,7 @@ Partial Public Class Form1
     全クリア() : M1M2リセット()
     作業フォルダ = "\テニス"
     画像ファイル名 = stCurrentDir & "\テニス\テニスコート.jpg"
-    Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(画像ファイル名)
+    Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(画像ファイル名.Replace("\", "/"))
     PictureBox1.Image = img
     '座標
     x_max = PictureBox1.Width - Me.Width   '座標
@@ -682,7 +682,7 @@ Partial Public Class Form1
     全クリア() : M1M2リセット()
     作業フォルダ = "\バドミントン"
     画像ファイル名 = stCurrentDir & "\バドミントン\バドミントンコート.jpg"
-    Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(画像ファイル名)
+    Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(画像ファイル名.Replace("\", "/"))
     PictureBox1.Image = img
     '座標
     x_max = PictureBox1.Width - Me.Width   '座標
@@ -712,7 +712,7 @@ Partial Public Class Form1
     全クリア() : M1M2リセット()
     作業フォルダ = "\ユーザー指定"
     画像ファイル名 = stCurrentDir & "\ユーザー指定\ユーザー指定.jpg"
-    Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(画像ファイル名)
+    Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(画像ファイル名.Replace("\", "/"))
     PictureBox1.Image = img
     '座標
     x_max = PictureBox1.Width - Me.Width   '座標

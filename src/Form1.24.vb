@@ -622,7 +622,7 @@ Partial Public Class Form1
 
         Dim image_file As Image
         If MIDI拡張設定 <> 4 AndAlso MIDI拡張設定 <> 8 Then
-            image_file = Image.FromFile(画像ファイル名)
+            image_file = Image.FromFile(画像ファイル名.Replace("\", "/"))
             PictureBox1.Image = image_file
             ' These are how far the picture box overhangs the form. They come out near zero after
             ' the resize above.
@@ -693,7 +693,7 @@ Partial Public Class Form1
                 ' notes.
                 If data(5, x) = 90 AndAlso 拡張設定 <> 1 AndAlso (MIDI拡張設定 <> 6 And 文字(x) <> "") Then
                     画像ファイル名 = stCurrentDir + "\スライドショー\" + 文字(x)
-                    Dim image_file As Image = Image.FromFile(画像ファイル名)
+                    Dim image_file As Image = Image.FromFile(画像ファイル名.Replace("\", "/"))
                     PictureBox1.Image = image_file
                     x_max = PictureBox1.Width - Me.Width
                     y_max = PictureBox1.Height - Me.Height

@@ -850,7 +850,7 @@ jump1:
                 背景描画()
             End If
         End If
-        If e.KeyCode = Keys.Z Then
+        If e.KeyCode = Keys.Z And MIDI拡張設定 = 0 Then
             Label5.Text = CStr(mou_x)
         End If
     End Sub

@@ -10,6 +10,8 @@ Partial Public Class Form1
     Public Sub 描画()
         Dim g As Graphics = PictureBox1.CreateGraphics()
         Dim 処理 As 描画処理 = 描画設定(Color.Empty)
+        ' 背景 (10000 行から) があるとき (背景 = 1、碁盤) はそれを先に描く
+        If (背景 = 1 Or 碁盤 = 1) And 開始 < 10000 Then Call 処理.描く(g, 10000, 0)
         ' 時間描画: 一行ごとに Label5 × 100 ms 待ち、種類 70 (描画後クリア) で画面を消す
         If 描画タイプ = 4 Then 処理.行後 = AddressOf 時間待ち
         開始 = 処理.描く(g, Math.Max(開始, 1), コマ送り)

@@ -86,10 +86,7 @@ Partial Public Class Form1
             前のコマ()
         ElseIf 作業フォルダ = "\スライドショー" And (e.KeyCode = Keys.Left Or e.KeyCode = Keys.Home) Then
             開始 = 1
-            コマ送り = 1
-            Refresh()
-            描画タイプ = 2
-            描画()
+            次のコマ()
         ElseIf 作業フォルダ = "\スライドショー" And e.KeyCode = Keys.End Then
             拡張２設定ToolStripMenuItem.PerformClick()
         ElseIf 拡張設定 = 1 And e.KeyCode = Keys.Left Then    '３Ｄ図形
@@ -110,10 +107,29 @@ Partial Public Class Form1
         End If
     End Sub
 
+    ''' <summary>
+    ''' コマ送り (スライドショー): 開始 のコマを描く。描画 は 開始 を次のコマの最初の行 (最後のコマの後は 1) にする。
+    ''' </summary>
     Public Sub 次のコマ()
+        コマ送り = 1
+        Refresh()
+        描画タイプ = 2
+        描画()
     End Sub
 
+    ''' <summary>
+    ''' 今描いてあるコマ (開始 の前のコマ) の一つ前のコマを描く。最初のコマならそのまま。
+    ''' </summary>
     Public Sub 前のコマ()
+        Dim r As Integer = 2
+        Dim 今 As Integer = 1
+        Dim 前 As Integer = 1
+        Do While data(5, r) <> 0 And (r < 開始 Or 開始 = 1)
+            If data(5, r - 1) = 70 Then 前 = 今 : 今 = r
+            r = r + 1
+        Loop
+        開始 = 前
+        Call 次のコマ()
     End Sub
 
 End Class

@@ -192,7 +192,7 @@ endyy:
     End Sub
     Public Sub 連続画像呼び出し(ByVal mei As Object)
         画像ファイル名 = stCurrentDir + "\" & mei & ".jpg"
-        Dim bmp As Image = Image.FromFile(画像ファイル名)
+        Dim bmp As Image = Image.FromFile(画像ファイル名.Replace("\", "/"))
         PictureBox1.Image = bmp
         x_max = PictureBox1.Width - Me.Width
         y_max = PictureBox1.Height - Me.Height

@@ -358,7 +358,7 @@ Partial Class Form1
         '
         'ﾌｧｲﾙToolStripMenuItem
         '
-        Me.ﾌｧｲﾙToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.描画ToolStripMenuItem, Me.画像ToolStripMenuItem, Me.旧呼出ToolStripMenuItem, Me.旧ｽﾃｨｯｸﾋﾟｸﾁｬｰToolStripMenuItem, Me.初回呼び出しToolStripMenuItem, Me.連続呼び出しToolStripMenuItem, Me.サイズ調整呼び出しToolStripMenuItem, Me.手書き風呼び出しToolStripMenuItem, Me.スティックピクチャー呼出ToolStripMenuItem, Me.連続呼出描画後クリアToolStripMenuItem, Me.背景呼出ToolStripMenuItem, Me.移動呼出ToolStripMenuItem, Me.結合呼出ToolStripMenuItem, Me.文字入替呼出ToolStripMenuItem, Me.チェックリスト呼出ToolStripMenuItem, Me.カレンダー呼び出しToolStripMenuItem, Me.卓球呼出ToolStripMenuItem, Me.テニス呼出ToolStripMenuItem, Me.バドミントン呼出ToolStripMenuItem, Me.ユーザー指定呼出ToolStripMenuItem, Me.碁盤ToolStripMenuItem, Me.枠線ToolStripMenuItem, Me.碁盤呼出ToolStripMenuItem, Me.射撃呼出ToolStripMenuItem, Me.スライドショーToolStripMenuItem, Me.短歌等ToolStripMenuItem, Me.鍵盤ToolStripMenuItem, Me.MIDIToolStripMenuItem, Me.楽器呼出ToolStripMenuItem, Me.描画データ初期化ToolStripMenuItem, Me.スクリーン初期化ToolStripMenuItem})
+        Me.ﾌｧｲﾙToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.描画ToolStripMenuItem, Me.画像ToolStripMenuItem, Me.旧呼出ToolStripMenuItem, Me.旧ｽﾃｨｯｸﾋﾟｸﾁｬｰToolStripMenuItem, Me.初回呼び出しToolStripMenuItem, Me.連続呼び出しToolStripMenuItem, Me.サイズ調整呼び出しToolStripMenuItem, Me.手書き風呼び出しToolStripMenuItem, Me.スティックピクチャー呼出ToolStripMenuItem, Me.連続呼出描画後クリアToolStripMenuItem, Me.背景呼出ToolStripMenuItem, Me.移動呼出ToolStripMenuItem, Me.結合呼出ToolStripMenuItem, Me.文字入替呼出ToolStripMenuItem, Me.チェックリスト呼出ToolStripMenuItem, Me.カレンダー呼び出しToolStripMenuItem, Me.卓球呼出ToolStripMenuItem, Me.テニス呼出ToolStripMenuItem, Me.バドミントン呼出ToolStripMenuItem, Me.ユーザー指定呼出ToolStripMenuItem, Me.碁盤ToolStripMenuItem, Me.枠線ToolStripMenuItem, Me.碁盤呼出ToolStripMenuItem, Me.射撃呼出ToolStripMenuItem, Me.スライドショーToolStripMenuItem, Me.短歌等ToolStripMenuItem, Me.描画データ初期化ToolStripMenuItem, Me.スクリーン初期化ToolStripMenuItem})
         Me.ﾌｧｲﾙToolStripMenuItem.Name = "ﾌｧｲﾙToolStripMenuItem"
         Me.ﾌｧｲﾙToolStripMenuItem.Size = New System.Drawing.Size(36, 20)
         Me.ﾌｧｲﾙToolStripMenuItem.Text = "ﾌｧｲﾙ"
@@ -1381,7 +1381,7 @@ Partial Class Form1
         '
         '補助ToolStripMenuItem
         '
-        Me.補助ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.一つ戻すToolStripMenuItem, Me.真縦ToolStripMenuItem1, Me.入りToolStripMenuItem1, Me.はねToolStripMenuItem1, Me.円ToolStripMenuItem1, Me.四角ToolStripMenuItem1, Me.多角形塗りつぶしToolStripMenuItem, Me.ペイント変換ToolStripMenuItem, Me.升目ToolStripMenuItem, Me.文字列ToolStripMenuItem, Me.グラデーションToolStripMenuItem, Me.直前のデータを追加ToolStripMenuItem, Me.拡張設定ToolStripMenuItem, Me.拡張２設定ToolStripMenuItem, Me.Full画面ToolStripMenuItem, Me.F3補助ToolStripMenuItem, Me.F10補助ToolStripMenuItem})
+        Me.補助ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.一つ戻すToolStripMenuItem, Me.真縦ToolStripMenuItem1, Me.入りToolStripMenuItem1, Me.はねToolStripMenuItem1, Me.円ToolStripMenuItem1, Me.四角ToolStripMenuItem1, Me.多角形塗りつぶしToolStripMenuItem, Me.ペイント変換ToolStripMenuItem, Me.升目ToolStripMenuItem, Me.文字列ToolStripMenuItem, Me.グラデーションToolStripMenuItem, Me.直前のデータを追加ToolStripMenuItem, Me.拡張設定ToolStripMenuItem, Me.拡張２設定ToolStripMenuItem, Me.Full画面ToolStripMenuItem, Me.F3補助ToolStripMenuItem, Me.F10補助ToolStripMenuItem, Me.鍵盤ToolStripMenuItem, Me.MIDIToolStripMenuItem, Me.楽器呼出ToolStripMenuItem})
         Me.補助ToolStripMenuItem.Name = "補助ToolStripMenuItem"
         Me.補助ToolStripMenuItem.Size = New System.Drawing.Size(36, 20)
         Me.補助ToolStripMenuItem.Text = "補助"
@@ -1970,7 +1970,6 @@ Partial Class Form1
         '
         Me.NumericUpDown1.Location = New System.Drawing.Point(986, 3)
         Me.NumericUpDown1.Maximum = New Decimal(New Integer() {200, 0, 0, 0})
-        Me.NumericUpDown1.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.NumericUpDown1.Name = "NumericUpDown1"
         Me.NumericUpDown1.Size = New System.Drawing.Size(48, 19)
         Me.NumericUpDown1.TabIndex = 4
@@ -2036,14 +2035,6 @@ Partial Class Form1
         Me.NumericUpDown2.Name = "NumericUpDown2"
         Me.NumericUpDown2.Size = New System.Drawing.Size(48, 19)
         Me.NumericUpDown2.TabIndex = 5
-        '
-        'OpenFileDialog1
-        '
-        Me.OpenFileDialog1.FileName = "OpenFileDialog1"
-        '
-        'FontDialog1
-        '
-        Me.FontDialog1.ShowEffects = False
         '
         'Form1
         '

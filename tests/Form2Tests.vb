@@ -6,7 +6,7 @@ Public Class Form2Tests
 
     ''' <summary>緑の 300×200 の絵に赤い線 (50,50)-(150,50) を描き、画像save で保存した BMP を返す。</summary>
     Private Shared Function 保存した絵(ByVal 影 As String) As Bitmap
-        Dim 名前 As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".bmp")
+        Dim 名前 As String = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName, "絵.bmp")
         Dim 絵 As Bitmap = Nothing
         実行(Sub(f)
                Dim 緑の絵 As New Bitmap(300, 200)
@@ -20,7 +20,10 @@ Public Class Form2Tests
                Dim 押す As New Timer With {.Interval = 200}
                AddHandler 押す.Tick, Sub()
                                        For Each d As Form In Application.OpenForms
-                                           If TypeOf d.AcceptButton Is Button And d.Modal And Not TypeOf d Is Form2 Then d.AcceptButton.PerformClick()
+                                           If TypeOf d.AcceptButton Is Button And d.Modal And Not TypeOf d Is Form2 Then
+                                               d.AcceptButton.PerformClick()
+                                               Exit For
+                                           End If
                                        Next
                                    End Sub
                押す.Start()
@@ -30,7 +33,7 @@ Public Class Form2Tests
         Using b As New Bitmap(名前)
             絵 = New Bitmap(b)
         End Using
-        File.Delete(名前)
+        Directory.Delete(Path.GetDirectoryName(名前), True)
         Return 絵
     End Function
 

@@ -21,10 +21,12 @@ Public Class MIDITests
         Return Array.FindAll(IO.File.ReadAllLines(名), Function(s) s.StartsWith("MIDI 90 "))
     End Function
 
-    ''' <summary>鍵盤 の項目のように鍵盤モードにする (楽器の選択は開かない)。</summary>
+    ''' <summary>鍵盤 の項目のように鍵盤モードにする (楽器はダイアログの代わりにピアノ、太さは F3補助 の 12)。</summary>
     Private Sub 鍵盤モード(ByVal f As Form1)
         f.MIDI拡張設定 = 8
-        f.太さ = 24
+        f.楽器コード1 = "&H00C0"
+        f.楽器コード2 = "&H00C0"
+        f.太さ = 12
         f.鍵盤()
     End Sub
 
@@ -38,7 +40,7 @@ Public Class MIDITests
                鍵盤モード(f)
                Dim 音 = ノートオン(Sub() キー(f, Keys.Z))
                Assert.NotEqual(0.0F, f.data(5, 10000))
-               Assert.Equal({100.0F, 48.0F, 24.0F}, {f.data(5, 10001), f.data(1, 10001), f.data(6, 10001)})
+               Assert.Equal({100.0F, 48.0F, 12.0F}, {f.data(5, 10001), f.data(1, 10001), f.data(6, 10001)})
                Assert.Equal(0.0F, f.data(5, 10002))
                Assert.Equal({"MIDI 90 48 96"}, 音)
            End Sub)
@@ -60,16 +62,13 @@ Public Class MIDITests
     End Sub
 
     <Fact>
-    Public Sub midi3は記録された音を順にノートオンで送る()
+    Public Sub MIDIは記録した音をmidi3で順に鳴らす()
         実行(Sub(f)
-               f.MIDI拡張設定 = 8
-               Dim n As Integer
-               For n = 0 To 2
-                   f.data(5, 10000 + n) = 100
-                   f.data(6, 10000 + n) = 1
-                   f.data(1, 10000 + n) = {60, 64, 67}(n)
-               Next
-               Assert.Equal({"MIDI 90 60 96", "MIDI 90 64 96", "MIDI 90 67 96"}, ノートオン(Sub() f.midi3()))
+               鍵盤モード(f)
+               キー(f, Keys.Z)
+               キー(f, Keys.X)
+               キー(f, Keys.C)
+               Assert.Equal({"MIDI 90 48 96", "MIDI 90 50 96", "MIDI 90 52 96"}, ノートオン(Sub() f.MIDIToolStripMenuItem.PerformClick()))
            End Sub)
     End Sub
 End Class

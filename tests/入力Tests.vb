@@ -20,14 +20,27 @@ Public Class 入力Tests
         起こす(f, "OnKeyDown", New KeyEventArgs(k))
     End Sub
 
+    ''' <summary>PictureBox1 の (x, y) の画面の色 (CreateGraphics で描いたものは DrawToBitmap に出ない)。</summary>
+    Private Shared Function 色(ByVal f As Form1, ByVal x As Integer, ByVal y As Integer) As Color
+        Application.DoEvents()
+        Dim b As New Bitmap(1, 1)
+        Using g As Graphics = Graphics.FromImage(b)
+            g.CopyFromScreen(f.PictureBox1.PointToScreen(New Point(x, y)), Point.Empty, b.Size)
+        End Using
+        Return b.GetPixel(0, 0)
+    End Function
+
     <Fact>
     Public Sub 左クリック二回で二点の線になる()
         実行(Sub(f)
+               f.赤 = 255
                クリック(f, 100, 100)
                クリック(f, 200, 150)
                Assert.Equal(2, f.suu)
                Assert.Equal({1.0F, 100, 100}, {f.data(5, 1), f.data(3, 1), f.data(4, 1)})
                Assert.Equal({2.0F, 200, 150}, {f.data(5, 2), f.data(3, 2), f.data(4, 2)})
+               Assert.Equal(Color.FromArgb(255, 0, 0), 色(f, 150, 125))
+               Assert.NotEqual(Color.FromArgb(255, 0, 0), 色(f, 150, 50))
            End Sub)
     End Sub
 
@@ -135,6 +148,23 @@ Public Class 入力Tests
                クリック(f, 50, 60, MouseButtons.Right)
                Assert.Equal({1.0F, 50, 60}, {f.data(5, 2), f.data(1, 2), f.data(2, 2)})
                Assert.Equal(0, f.キャリブレーション)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub スライドショーはSpaceと下で次のコマ上で前のコマ()
+        実行(Sub(f)
+               f.作業フォルダ = "\スライドショー"
+               f.data(3, 1) = 50 : f.data(4, 1) = 50 : f.data(5, 1) = 1 : f.data(6, 1) = 20 : f.data(7, 1) = 255
+               f.data(5, 2) = 70
+               f.data(3, 3) = 150 : f.data(4, 3) = 50 : f.data(5, 3) = 1 : f.data(6, 3) = 20 : f.data(7, 3) = 255
+               Dim 赤色 As Color = Color.FromArgb(255, 0, 0)
+               キー(f, Keys.Space)
+               Assert.Equal({True, False}, {色(f, 50, 50) = 赤色, 色(f, 150, 50) = 赤色})
+               キー(f, Keys.Down)
+               Assert.Equal({False, True}, {色(f, 50, 50) = 赤色, 色(f, 150, 50) = 赤色})
+               キー(f, Keys.Up)
+               Assert.Equal({True, False}, {色(f, 50, 50) = 赤色, 色(f, 150, 50) = 赤色})
            End Sub)
     End Sub
 

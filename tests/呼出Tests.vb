@@ -16,8 +16,9 @@ Public Class 呼出Tests
         実行(Sub(f)
                行(f, 1, 10, 20, 10, 20, 1, 5, 255, 0, 0, 0)
                行(f, 2, 0, 0, 30, 40.5, 2, 6, 0, 0, 255, 7)
-               行(f, 3, 50, 60, 80, 90, 50, 20, 0, 128, 0, 0) : f.文字(3) = "ねこ"
-               行(f, 4, 3, 45, 80, 90, 2, 12, 0, 128, 0, 0) : f.フォント(4) = "ＭＳ ゴシック"
+               ' Mono の FileOpen/PrintLine はシステムのコードページでなく UTF-8 で書くので (README)、文字は ASCII で確かめる
+               行(f, 3, 50, 60, 80, 90, 50, 20, 0, 128, 0, 0) : f.文字(3) = "neko"
+               行(f, 4, 3, 45, 80, 90, 2, 12, 0, 128, 0, 0) : f.フォント(4) = "IPAGothic"
                Dim 元 = CType(f.data.Clone(), Single(,))
                f.連続保存("往復")
                f.描画データ初期化2()
@@ -27,8 +28,8 @@ Public Class 呼出Tests
                        Assert.Equal(元(c, r), f.data(c, r))
                    Next
                Next
-               Assert.Equal("ねこ", f.文字(3))
-               Assert.Equal("ＭＳ ゴシック", f.フォント(4))
+               Assert.Equal("neko", f.文字(3))
+               Assert.Equal("IPAGothic", f.フォント(4))
            End Sub)
     End Sub
 

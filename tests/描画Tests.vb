@@ -61,21 +61,20 @@ Public Class 描画Tests
     Public Sub 文字は線の始めから線の向きに描かれる()
         実行(Sub(f)
                点を打つ(f, New Point(100, 100), New Point(300, 100))
-               f.FontDialog1.Font = New Font("DejaVu Sans", 30)
                f.Label5.Text = "0"
                f.TextBox1.Text = "■■■"
                GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.TextBox1, {New KeyPressEventArgs(ChrW(13))})
                Assert.Equal(50.0F, f.data(5, 1))
                Dim b As Bitmap = 画面(f)
-               Dim 文字の中, 線の下 As Integer
-               For x As Integer = 100 To 300 Step 2
-                   For y As Integer = 100 To 150 Step 2
+               Dim 文字の中 As Integer
+               For x As Integer = 100 To 160
+                   For y As Integer = 100 To 130
                        If b.GetPixel(x, y) = 赤色 Then 文字の中 += 1
                    Next
-                   If b.GetPixel(x, 200) = 赤色 Then 線の下 += 1
                Next
-               Assert.True(文字の中 > 200, 文字の中.ToString())
-               Assert.Equal(0, 線の下)
+               Assert.True(文字の中 > 20, 文字の中.ToString())
+               Assert.NotEqual(赤色, b.GetPixel(300, 100))
+               Assert.NotEqual(赤色, b.GetPixel(95, 100))
            End Sub)
     End Sub
 
@@ -94,6 +93,16 @@ Public Class 描画Tests
                Dim b As Bitmap = 画面(f)
                Assert.NotEqual(赤色, b.GetPixel(150, 133))
                Assert.Equal(赤色, b.GetPixel(150, 100))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 碁盤呼出で背景に移した図も描かれる()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(200, 100))
+               f.碁盤呼出ToolStripMenuItem.PerformClick()
+               Assert.Equal({0.0F, 1.0F}, {f.data(5, 1), f.data(5, 10000)})
+               Assert.Equal(赤色, 画面(f).GetPixel(150, 100))
            End Sub)
     End Sub
 

@@ -12,7 +12,7 @@ Public Module 試験画面
         Dim 準備 As New ManualResetEvent(False)
         Dim t As New Thread(Sub()
                                 親 = New Form With {.ShowInTaskbar = False, .Opacity = 0}
-                                AddHandler 親.Load, Sub() 準備.Set()
+                                AddHandler 親.Shown, Sub() 準備.Set()
                                 Application.Run(親)
                             End Sub)
         t.IsBackground = True
@@ -31,6 +31,8 @@ Public Module 試験画面
                          Application.DoEvents()
                          作業(f)
                      Finally
+                         ' Mono では閉じただけの Mutex は次の Form1 の WaitOne を通さないので、テストでは放す
+                         If Not f.IsDisposed Then CType(GetType(Form1).GetField("objMutex", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Mutex).ReleaseMutex()
                          f.Close()
                          f.Dispose()
                      End Try
