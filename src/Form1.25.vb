@@ -687,6 +687,7 @@ jump1:
     ''' Refresh repaints at once, so 背景 = 2 is seen only by this one paint before it is reset to 0.
     ''' </summary>
     Public Sub paint描画()
+        Application.DoEvents()
         背景 = 2
         描画タイプ = 2
         Me.Refresh()

@@ -8,6 +8,8 @@ Partial Public Class Form1
     ''' 描いた後の 開始 は 1 (コマ送りでは次のコマの最初の行)。
     ''' </summary>
     Public Sub 描画()
+        ' Mono ではメニューが閉じた跡の描き直しが後に回り、先に描いた図を消すので、それを先に済ませる
+        Application.DoEvents()
         Dim g As Graphics = PictureBox1.CreateGraphics()
         Dim 処理 As 描画処理 = 描画設定(Color.Empty)
         ' 背景 (10000 行から) があるとき (背景 = 1、碁盤) はそれを先に描く
