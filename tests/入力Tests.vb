@@ -141,6 +141,31 @@ Public Class 入力Tests
     End Sub
 
     <Fact>
+    Public Sub カレンダーではクリックの位置に直前の矢印を繰り返す()
+        実行(Sub(f)
+               f.作業フォルダ = "\カレンダー"
+               クリック(f, 100, 100)
+               クリック(f, 160, 100)
+               クリック(f, 300, 200)
+               Assert.Equal(4, f.suu)
+               Assert.Equal({300.0F, 200, 360, 200}, {f.data(1, 3), f.data(2, 3), f.data(3, 4), f.data(4, 4)})
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 拡張設定1の図形は矢印キーで回る()
+        実行(Sub(f)
+               クリック(f, 300, 300)
+               クリック(f, 400, 300)
+               f.data(10, 1) = 100 : f.data(10, 2) = 200
+               f.拡張設定 = 1
+               Dim 前 As Single = f.data(3, 2) - f.data(3, 1)
+               キー(f, Keys.Left)
+               Assert.NotEqual(前, f.data(3, 2) - f.data(3, 1))
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub キャリブレーションの次のクリックは新しい線の始点()
         実行(Sub(f)
                クリック(f, 100, 100)
