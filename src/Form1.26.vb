@@ -5,19 +5,21 @@ Partial Public Class Form1
     ''' 開始 の行から種類 0 の行の手前まで (コマ送り = 1 なら次の種類 70 の行の手前まで) を画面に描き足す。
     ''' 消さないので、描き直すときは呼ぶ側が先に Refresh する。PictureBox1.CreateGraphics に描くので
     ''' PictureBox1.Image (背景の絵) は変わらず、Refresh で図だけが消える。
-    ''' 描いた後の 開始 は 1 (コマ送りでは次のコマの最初の行)。
+    ''' 描いた後の 開始 は 1 (コマ送りでは次のコマの最初の行)、suu は最後の行。
     ''' </summary>
     Public Sub 描画()
         ' Mono ではメニューが閉じた跡の描き直しが後に回り、先に描いた図を消すので、それを先に済ませる
         Application.DoEvents()
         Dim g As Graphics = PictureBox1.CreateGraphics()
         Dim 処理 As 描画処理 = 描画設定(Color.Empty)
-        ' 背景 (10000 行から) があるとき (背景 = 1、碁盤) はそれを先に描く
-        If (背景 = 1 Or 碁盤 = 1) And 開始 < 10000 Then Call 処理.描く(g, 10000, 0)
+        ' 背景 (10000 行から) があるとき (背景 = 1、碁盤、射撃の的) はそれを先に描く
+        If (背景 = 1 Or 碁盤 = 1 Or 射撃 = 1) And 開始 < 10000 Then Call 処理.描く(g, 10000, 0)
         ' 時間描画: 一行ごとに Label5 × 100 ms 待ち、種類 70 (描画後クリア) で画面を消す
         If 描画タイプ = 4 Then 処理.行後 = AddressOf 時間待ち
         開始 = 処理.描く(g, Math.Max(開始, 1), コマ送り)
         g.Dispose()
+        ' paint描画 と同じく suu を最後の行にする (次のクリックが続きの行に入るように)
+        使用数()
     End Sub
 
     ''' <summary>
