@@ -73,7 +73,7 @@ Public Class 描画処理
                 g.DrawEllipse(New Pen(M2, K), data(3, r) - data(6, r) / 2, data(4, r) - data(6, r) / 2, data(6, r), data(6, r))
             Case 90              'スライド: スライドショーのフォルダの画像、または文字
                 If IO.File.Exists(スライド & 文字(r)) Then
-                    Using 絵 As Image = Image.FromFile(スライド & 文字(r))
+                    Using 絵 As Image = Image.FromFile((スライド & 文字(r)).Replace("\", "/"))
                         g.DrawImage(絵, data(1, r), data(2, r), 絵.Width, 絵.Height)
                     End Using
                 ElseIf 文字(r) <> "" And Not 文字(r) Like "*.???" Then
