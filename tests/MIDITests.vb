@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' MIDI: 鍵盤モードのキーと和音の記録、midi3 の再生。音は winmm.DLL の代わり (stubs/winmm.c) が
 ' 標準エラー (fd 2) に "MIDI 状態 ノート 強さ" と書くので、その間だけ fd 2 を一時ファイルに付け替えて読む。
 Public Class MIDITests
@@ -28,10 +26,6 @@ Public Class MIDITests
         f.楽器コード2 = "&H00C0"
         f.太さ = 12
         f.鍵盤()
-    End Sub
-
-    Private Sub キー(ByVal f As Form1, ByVal k As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {New KeyEventArgs(k)})
     End Sub
 
     <Fact>

@@ -16,18 +16,8 @@ Public Class 入力Tests
         起こす(f.PictureBox1, "OnMouseClick", New MouseEventArgs(b, 1, x, y, 0))
     End Sub
 
-    Private Shared Sub キー(ByVal f As Form1, ByVal k As Keys)
-        起こす(f, "OnKeyDown", New KeyEventArgs(k))
-    End Sub
-
-    ''' <summary>PictureBox1 の (x, y) の画面の色 (CreateGraphics で描いたものは DrawToBitmap に出ない)。</summary>
     Private Shared Function 色(ByVal f As Form1, ByVal x As Integer, ByVal y As Integer) As Color
-        Application.DoEvents()
-        Dim b As New Bitmap(1, 1)
-        Using g As Graphics = Graphics.FromImage(b)
-            g.CopyFromScreen(f.PictureBox1.PointToScreen(New Point(x, y)), Point.Empty, b.Size)
-        End Using
-        Return b.GetPixel(0, 0)
+        Return 画面の絵(f).GetPixel(x, y)
     End Function
 
     <Fact>

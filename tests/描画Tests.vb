@@ -1,18 +1,7 @@
 Imports System.Reflection
 
-' 描画 は PictureBox1.CreateGraphics に描くので DrawToBitmap (画面の絵) には出ない: 画面を読む。
 Public Class 描画Tests
     Private Shared ReadOnly 赤色 As Color = Color.FromArgb(255, 0, 0)
-
-    ''' <summary>たまった描き直しを済ませてから、PictureBox1 の左上 400×300 の画面を読む。</summary>
-    Private Shared Function 画面(ByVal f As Form1) As Bitmap
-        Application.DoEvents()
-        Dim b As New Bitmap(400, 300)
-        Using g As Graphics = Graphics.FromImage(b)
-            g.CopyFromScreen(f.PictureBox1.PointToScreen(Point.Empty), Point.Empty, b.Size)
-        End Using
-        Return b
-    End Function
 
     ''' <summary>赤、太さ 10 でマウスクリックの点を順に打つ (左クリック)。</summary>
     Private Shared Sub 点を打つ(ByVal f As Form1, ByVal ParamArray 点() As Point)
@@ -30,14 +19,14 @@ Public Class 描画Tests
                f.Refresh()
                f.描画タイプ = 2
                f.描画()
-               Dim b As Bitmap = 画面(f)
+               Dim b As Bitmap = 画面の絵(f)
                Assert.Equal(赤色, b.GetPixel(100, 100))
                Assert.Equal(赤色, b.GetPixel(150, 103))
                Assert.NotEqual(赤色, b.GetPixel(150, 150))
                f.Refresh()
-               Assert.NotEqual(赤色, 画面(f).GetPixel(150, 100))
+               Assert.NotEqual(赤色, 画面の絵(f).GetPixel(150, 100))
                f.paint描画()
-               b = 画面(f)
+               b = 画面の絵(f)
                Assert.Equal(赤色, b.GetPixel(200, 100))
                Assert.NotEqual(赤色, b.GetPixel(100, 120))
            End Sub)
@@ -49,7 +38,7 @@ Public Class 描画Tests
                f.NumericUpDown1.Value = 10
                点を打つ(f, New Point(100, 100), New Point(200, 200))
                f.塗りつぶすToolStripMenuItem2.PerformClick()
-               Dim b As Bitmap = 画面(f)
+               Dim b As Bitmap = 画面の絵(f)
                Assert.Equal(11.0F, f.data(5, 1))
                Assert.Equal(赤色, b.GetPixel(150, 150))
                Assert.Equal(赤色, b.GetPixel(195, 150))
@@ -65,7 +54,7 @@ Public Class 描画Tests
                f.TextBox1.Text = "■■■"
                GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.TextBox1, {New KeyPressEventArgs(ChrW(13))})
                Assert.Equal(50.0F, f.data(5, 1))
-               Dim b As Bitmap = 画面(f)
+               Dim b As Bitmap = 画面の絵(f)
                Dim 文字の中 As Integer
                For x As Integer = 100 To 160
                    For y As Integer = 100 To 130
@@ -88,9 +77,9 @@ Public Class 描画Tests
                点を打つ(f, New Point(100, 100), New Point(200, 100), New Point(150, 200))
                f.マウスクリック(MouseButtons.Right)
                Assert.Equal({61.0F, 60.0F}, {f.data(5, 5), f.data(5, 6)})
-               Assert.Equal(赤色, 画面(f).GetPixel(150, 133))
+               Assert.Equal(赤色, 画面の絵(f).GetPixel(150, 133))
                f.ペイント描画無効ToolStripMenuItem.PerformClick()
-               Dim b As Bitmap = 画面(f)
+               Dim b As Bitmap = 画面の絵(f)
                Assert.NotEqual(赤色, b.GetPixel(150, 133))
                Assert.Equal(赤色, b.GetPixel(150, 100))
            End Sub)
@@ -102,7 +91,7 @@ Public Class 描画Tests
                点を打つ(f, New Point(100, 100), New Point(200, 100))
                f.碁盤呼出ToolStripMenuItem.PerformClick()
                Assert.Equal({0.0F, 1.0F}, {f.data(5, 1), f.data(5, 10000)})
-               Assert.Equal(赤色, 画面(f).GetPixel(150, 100))
+               Assert.Equal(赤色, 画面の絵(f).GetPixel(150, 100))
            End Sub)
     End Sub
 
@@ -114,7 +103,7 @@ Public Class 描画Tests
                Dim 時計 As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
                f.時間描画ToolStripMenuItem.PerformClick()
                Assert.InRange(時計.ElapsedMilliseconds, 300, 5000)
-               Assert.Equal(赤色, 画面(f).GetPixel(200, 150))
+               Assert.Equal(赤色, 画面の絵(f).GetPixel(200, 150))
            End Sub)
     End Sub
 End Class

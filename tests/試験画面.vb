@@ -45,11 +45,21 @@ Public Module 試験画面
         親.Invoke(作業)
     End Sub
 
-    ''' <summary>PictureBox1 に今見えているものを Bitmap にする。</summary>
+    ''' <summary>
+    ''' たまった描き直しを済ませてから、PictureBox1 の左上 400×300 の画面を読む
+    ''' (描画 は CreateGraphics に描くので DrawToBitmap には出ない)。
+    ''' </summary>
     Public Function 画面の絵(ByVal f As Form1) As Bitmap
         Application.DoEvents()
-        Dim b As New Bitmap(f.PictureBox1.Width, f.PictureBox1.Height)
-        f.PictureBox1.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
+        Dim b As New Bitmap(400, 300)
+        Using g As Graphics = Graphics.FromImage(b)
+            g.CopyFromScreen(f.PictureBox1.PointToScreen(Point.Empty), Point.Empty, b.Size)
+        End Using
         Return b
     End Function
+
+    ''' <summary>フォームの KeyDown を起こす (KeyPreview でキーが来たときと同じ)。</summary>
+    Public Sub キー(ByVal f As Form1, ByVal k As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(k)})
+    End Sub
 End Module
