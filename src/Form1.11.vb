@@ -49,7 +49,7 @@ Partial Public Class Form1
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
             画像ファイル名 = OpenFileDialog1.FileName
             ' Image.FromFile keeps the file locked while the image is in use.
-            Dim img As Image = Image.FromFile(OpenFileDialog1.FileName)
+            Dim img As Image = Image.FromFile(OpenFileDialog1.FileName.Replace("\", "/"))
             Me.PictureBox2.Image = img
         End If
 
@@ -144,7 +144,7 @@ Partial Public Class Form1
         OpenFileDialog1.FileName = ""
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
             画像ファイル名 = OpenFileDialog1.FileName
-            Dim img As Image = Image.FromFile(OpenFileDialog1.FileName)
+            Dim img As Image = Image.FromFile(OpenFileDialog1.FileName.Replace("\", "/"))
             Me.PictureBox2.Image = img
         End If
 

@@ -467,7 +467,7 @@ Partial Public Class Form1
                 System.Windows.Forms.DialogResult.OK Then
             画像ファイル名 = OpenFileDialog1.FileName
             ' ファイル名から Image を作成
-            Dim img As Image = Image.FromFile(OpenFileDialog1.FileName)
+            Dim img As Image = Image.FromFile(OpenFileDialog1.FileName.Replace("\", "/"))
             g.DrawImage(img, New Rectangle(New Point(), img.Size), _
                      0, 0, img.Width, img.Height, GraphicsUnit.Pixel, ia)
         End If
@@ -497,7 +497,7 @@ Partial Public Class Form1
                 System.Windows.Forms.DialogResult.OK Then
             画像ファイル名 = OpenFileDialog1.FileName
             ' ファイル名から Image を作成
-            Dim img As Image = Image.FromFile(OpenFileDialog1.FileName)
+            Dim img As Image = Image.FromFile(OpenFileDialog1.FileName.Replace("\", "/"))
             g.DrawImage(img, New Rectangle(New Point(0, 0), img.Size), _
                      0, 0, img.Width, img.Height, GraphicsUnit.Pixel, ia)
         End If

@@ -178,7 +178,7 @@ endyy:
         OpenFileDialog1.FileName = ""
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             画像ファイル名 = OpenFileDialog1.FileName
-            Dim bmp As Image = Image.FromFile(OpenFileDialog1.FileName)
+            Dim bmp As Image = Image.FromFile(OpenFileDialog1.FileName.Replace("\", "/"))
             PictureBox1.Image = bmp
         End If
         ' This is how far the picture is larger than the form, negative if smaller. It runs even

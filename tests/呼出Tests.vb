@@ -65,4 +65,15 @@ Public Class 呼出Tests
                Assert.Equal(0.0F, f.data(5, 2))
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub チェックリスト呼出でダイアログの絵が出る()
+        実行(Sub(f)
+               ' ダイアログは InitialDirectory の \ を残して FileName を組む (…Desktop\チェックリスト/チェックリスト.jpg)
+               答える(f.OpenFileDialog1, "チェックリスト.jpg")
+               f.チェックリスト呼出ToolStripMenuItem.PerformClick()
+               Assert.NotNull(f.PictureBox1.Image)
+           End Sub)
+    End Sub
+
 End Class

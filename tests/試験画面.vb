@@ -62,4 +62,30 @@ Public Module 試験画面
     Public Sub キー(ByVal f As Form1, ByVal k As Keys)
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(k)})
     End Sub
+
+    ''' <summary>
+    ''' この後に開く窓に順に答える: 名前はファイルのダイアログ d に入れて Open を押し (FileName はダイアログが組む)、
+    ''' Nothing はその窓 (メッセージボックス) を閉じる。
+    ''' </summary>
+    Public Sub 答える(ByVal d As FileDialog, ParamArray 答え() As String)
+        Dim n = 0
+        Dim t As New Windows.Forms.Timer With {.Interval = 100}
+        Dim 欄 = Function(名 As String) GetType(FileDialog).GetField(名, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)
+        AddHandler t.Tick, Sub()
+                               For Each 窓 As Form In Application.OpenForms
+                                   If 窓.Modal And 窓.Visible Then
+                                       If 答え(n) Is Nothing Then
+                                           窓.Close()
+                                       Else
+                                           欄("fileNameComboBox").Text = 答え(n)
+                                           欄("openSaveButton").PerformClick()
+                                       End If
+                                       n += 1
+                                       If n = 答え.Length Then t.Stop()
+                                       Return
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
 End Module
