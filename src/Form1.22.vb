@@ -272,9 +272,9 @@ Partial Public Class Form1
         End With
         PictureBox1.SizeMode = PictureBoxSizeMode.Normal
         tyuu = 0
-        If ファイル名 = stCurrentDir & "\短歌等\フォーマット\５７５７７フォーマット.txt" Then
+        If ファイル名.Replace("\", "/") = (stCurrentDir & "\短歌等\フォーマット\５７５７７フォーマット.txt").Replace("\", "/") Then
             画像ファイル名 = stCurrentDir & "\短歌等\台紙\台紙2段.jpg"
-        ElseIf ファイル名 = stCurrentDir & "\短歌等\フォーマット\５７５フォーマット.txt" Then
+        ElseIf ファイル名.Replace("\", "/") = (stCurrentDir & "\短歌等\フォーマット\５７５フォーマット.txt").Replace("\", "/") Then
             画像ファイル名 = stCurrentDir & "\短歌等\台紙\台紙3段.jpg"
             Label5.Text = 18
         Else

@@ -76,4 +76,13 @@ Public Class 呼出Tests
            End Sub)
     End Sub
 
+    <Fact>
+    Public Sub 短歌等で575フォーマットを選ぶと18に詰める()
+        実行(Sub(f)
+               答える(f.OpenFileDialog1, "５７５フォーマット.txt", "俳句.txt", Nothing)
+               f.短歌等ToolStripMenuItem.PerformClick()
+               Assert.Equal("18", f.Label5.Text)
+               Assert.Equal(StrDup(15, "　") & "古池や", f.文字(1))
+           End Sub)
+    End Sub
 End Class
