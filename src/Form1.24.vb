@@ -425,6 +425,8 @@ Partial Public Class Form1
 
         End If
 
+        使用数()
+        midi()
     End Sub
 
     Private Sub 鍵盤ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 鍵盤ToolStripMenuItem.Click

@@ -76,10 +76,6 @@ Partial Public Class Form1
             NumericUpDown1.UpButton()
         ElseIf MIDI拡張設定 >= 8 Then    '鍵盤
             midi2(e.KeyCode)
-            If 和音指定 = 0 Then    '和音のキーの後は根音のキーまで鳴らさない
-                使用数()
-                midi()
-            End If
         ElseIf e.KeyCode = Keys.Space And e.Control And コマ送り = 1 Then
             次のコマ()
         ElseIf 作業フォルダ = "\スライドショー" And (e.KeyCode = Keys.Space Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Right) Then

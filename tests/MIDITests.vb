@@ -56,6 +56,20 @@ Public Class MIDITests
     End Sub
 
     <Fact>
+    Public Sub 音の無いキーは鳴らさず記録もしない()
+        実行(Sub(f)
+               鍵盤モード(f)
+               キー(f, Keys.Z)
+               ' A は midi2 が先に捨てるキー、F5 は音の無いキー
+               Assert.Empty(ノートオン(Sub()
+                                        キー(f, Keys.A)
+                                        キー(f, Keys.F5)
+                                    End Sub))
+               Assert.Equal(0.0F, f.data(5, 10002))
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MIDIは記録した音をmidi3で順に鳴らす()
         実行(Sub(f)
                鍵盤モード(f)
