@@ -70,6 +70,19 @@ Public Class MIDITests
     End Sub
 
     <Fact>
+    Public Sub 三音の和音は三つの音を鳴らす()
+        実行(Sub(f)
+               鍵盤モード(f)
+               f.和音反転 = 1
+               ' 反転した Q (長3度) は Z (48) から 48, 52, 43: 表の音高 0 の行と 48 より下の行を読む
+               Assert.Equal({"MIDI 90 48 96", "MIDI 90 52 96", "MIDI 90 43 96"}, ノートオン(Sub()
+                                                                                         キー(f, Keys.Q)
+                                                                                         キー(f, Keys.Z)
+                                                                                     End Sub))
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MIDIは記録した音をmidi3で順に鳴らす()
         実行(Sub(f)
                鍵盤モード(f)
