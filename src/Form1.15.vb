@@ -52,9 +52,8 @@ Partial Public Class Form1
             OpenFileDialog1.InitialDirectory = stCurrentDir + "\" + 作業フォルダ
         End If
 
-        ' The file opened is OpenFileDialog1.FileName, not ファイル名. When ファイル名 is already set, the
-        ' dialog is skipped and its previous FileName is reused. A cancelled dialog leaves it ""
-        ' and the load stops.
+        ' When ファイル名 is already set (曲呼出), the dialog is skipped and that file is read. A
+        ' cancelled dialog leaves it "" and the load stops.
         If ファイル名 = "" Then
 
             OpenFileDialog1.Filter = "描画 Files (*.txt *.mem *.csv)|*.txt;*.mem;*.csv|All Files (*.*)|*.*"
@@ -66,11 +65,11 @@ Partial Public Class Form1
             End If
         End If
 
-        If OpenFileDialog1.FileName = "" Then
+        If ファイル名 = "" Then
             Exit Sub
         End If
 
-        Call データ読込(OpenFileDialog1.FileName, 1)
+        Call データ読込(ファイル名, 1)
         Call 再呼出2()
     End Sub
 
