@@ -56,6 +56,59 @@ Public Class MIDITests
     End Sub
 
     <Fact>
+    Public Sub 音の無いキーは鳴らさず記録もしない()
+        実行(Sub(f)
+               鍵盤モード(f)
+               キー(f, Keys.Z)
+               ' A は midi2 が先に捨てるキー、F5 は音の無いキー
+               Assert.Empty(ノートオン(Sub()
+                                        キー(f, Keys.A)
+                                        キー(f, Keys.F5)
+                                    End Sub))
+               Assert.Equal(0.0F, f.data(5, 10002))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 三音の和音は三つの音を鳴らす()
+        実行(Sub(f)
+               鍵盤モード(f)
+               f.和音反転 = 1
+               ' 反転した Q (長3度) は Z (48) から 48, 52, 43: 表の音高 0 の行と 48 より下の行を読む
+               Assert.Equal({"MIDI 90 48 96", "MIDI 90 52 96", "MIDI 90 43 96"}, ノートオン(Sub()
+                                                                                         キー(f, Keys.Q)
+                                                                                         キー(f, Keys.Z)
+                                                                                     End Sub))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 拡張設定2の曲呼出は選んだ曲を読んで鳴らす()
+        実行(Sub(f)
+               ' ダイアログ (曲、案内、楽器) はタイマーで名前を入れて OK を押す
+               Dim 名 As New Queue(Of String)({"きらきら星.txt", "ピアノ.txt"})
+               Dim 押す As New Timer With {.Interval = 200}
+               AddHandler 押す.Tick, Sub()
+                                       For Each d As Form In Application.OpenForms
+                                           If d.Modal And TypeOf d.AcceptButton Is Button Then
+                                               For Each c In d.Controls.OfType(Of ComboBox)()
+                                                   If c.DropDownStyle = ComboBoxStyle.DropDown Then c.Text = 名.Dequeue()
+                                               Next
+                                               d.AcceptButton.PerformClick()
+                                               Exit For
+                                           End If
+                                       Next
+                                   End Sub
+               押す.Start()
+               f.拡張設定 = 2
+               Dim 音 = ノートオン(Sub() f.描画データ初期化ToolStripMenuItem.PerformClick())
+               押す.Stop()
+               ' 楽器の 101、102 の行は midi3 が音 0 で鳴らすので除く
+               Assert.Equal({"60", "60", "67", "67", "69", "69", "67"}, Array.FindAll(Array.ConvertAll(音, Function(s) s.Split(" "c)(2)), Function(n) n <> "0"))
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MIDIは記録した音をmidi3で順に鳴らす()
         実行(Sub(f)
                鍵盤モード(f)
