@@ -397,11 +397,11 @@ Partial Public Class Form1
         z1 = 0
         z2 = 0
 
-        ' Starting at 2 keeps i - 2 at index 0 or above.
+        ' Starting at 2 keeps i - 1 at row 1 or above.
         i = 2
         Dim time As Single
         Do While data(5, i) <> 0
-            If data(5, i - 1) = 1 Or data(5, i - 2) = 2 Then
+            If data(5, i - 1) = 1 Or data(5, i - 1) = 2 Then
                 If data(5, i) = 2 Then
                     x1 = data(3, i - 1)
                     x2 = data(3, i)

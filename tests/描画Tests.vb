@@ -106,4 +106,13 @@ Public Class 描画Tests
                Assert.Equal(赤色, 画面の絵(f).GetPixel(200, 150))
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub 距離計測は三点の線の全長を出す()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(200, 100), New Point(200, 200))
+               f.距離計測ToolStripMenuItem.PerformClick()
+               Assert.Equal(200.0, Val(f.TextBox1.Text))
+           End Sub)
+    End Sub
 End Class
