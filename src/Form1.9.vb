@@ -40,10 +40,6 @@ Partial Public Class Form1
                 data(1, suu - 2) = data(3, suu - 2)
                 data(2, suu - 2) = data(4, suu - 2)
             End If
-            ' Together with the increment above, this steps suu back one row. The first pass
-            ' writes rows suu and suu + 1 over the last two rows, copying from the pair before
-            ' them. Entering at 10 with 回数 = 2 writes rows 9 to 12 and leaves suu at 12.
-            suu = suu - 2
         End If
         ' With suu forced to 1, the suu > 2 test below fails on every pass. Nothing is copied or
         ' drawn, and suu leaves as 0.
@@ -58,7 +54,7 @@ Partial Public Class Form1
         ' there is always at least one pass.
         If 回数 = 0 Then 回数 = 1
         For n = 1 To 回数
-            ' Fewer than three rows means there is no full pair to copy from. The pass is skipped,
+            ' Fewer than two rows means there is no full pair to copy from. The pass is skipped,
             ' but the decrement after the loop still runs.
             If suu > 2 Then
                 ' Each pass copies the pair written by the pass before it, so the shifts add up.
@@ -112,7 +108,6 @@ Partial Public Class Form1
                 data(1, suu - 2) = data(3, suu - 2)
                 data(2, suu - 2) = data(4, suu - 2)
             End If
-            suu = suu - 2
         End If
         If チェックリスト = 1 And 拡張設定 = 5 Then
             suu = 1
@@ -167,7 +162,6 @@ Partial Public Class Form1
                 data(1, suu - 2) = data(3, suu - 2)
                 data(2, suu - 2) = data(4, suu - 2)
             End If
-            suu = suu - 2
         End If
         If チェックリスト = 1 And 拡張設定 = 5 Then
             suu = 1
@@ -221,7 +215,6 @@ Partial Public Class Form1
                 data(1, suu - 2) = data(3, suu - 2)
                 data(2, suu - 2) = data(4, suu - 2)
             End If
-            suu = suu - 2
         End If
         If チェックリスト = 1 And 拡張設定 = 5 Then
             suu = 1
@@ -260,8 +253,8 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Unlike the straight moves, this has no suu &gt; 1 guard, no step back by two and no チェックリスト
-    ''' reset. Rows suu - 1 and suu - 2 are read at once, so suu must be at least 1 on entry. The
+    ''' Unlike the straight moves, this has no suu &gt; 1 guard and no チェックリスト reset. Rows
+    ''' suu - 1 and suu - 2 are read at once, so suu must be at least 1 on entry. The
     ''' copies are appended after the current row: entering at 10 with 回数 = 2 writes rows 11 to 14
     ''' and leaves suu at 14.
     ''' </summary>

@@ -115,4 +115,16 @@ Public Class 描画Tests
                Assert.Equal(200.0, Val(f.TextBox1.Text))
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub グラデーション右は線の後にＫ数の写しを足す()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(200, 100))
+               f.Label5.Text = "3"
+               f.右ToolStripMenuItem1.PerformClick()
+               Assert.Equal(8, f.suu)
+               Assert.Equal({1.0F, 100, 2, 200}, {f.data(5, 1), f.data(3, 1), f.data(5, 2), f.data(3, 2)})
+               Assert.Equal({1.0F, 118, 2, 218}, {f.data(5, 7), f.data(3, 7), f.data(5, 8), f.data(3, 8)})
+           End Sub)
+    End Sub
 End Class
