@@ -329,9 +329,9 @@ Partial Public Class Form1
 
         r2 = 赤 + 太さ * 5
         If r2 > 255 Then r2 = 255
-        g2 = 255 + 緑 + 太さ * 5
+        g2 = 緑 + 太さ * 5
         If g2 > 255 Then g2 = 255
-        b2 = 255 + 青 + 太さ * 5
+        b2 = 青 + 太さ * 5
         If b2 > 255 Then b2 = 255
 
         With PictureBox1
