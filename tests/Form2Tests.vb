@@ -1,6 +1,6 @@
 Imports System.IO
 
-' 画像save: 名前を入れた保存ダイアログの「保存」をタイマーで押し、Form2 が書く BMP を読む。
+' 画像save: 名前を入れた保存ダイアログの「保存」を ダイアログを押しながら で押し、Form2 が書く BMP を読む。
 Public Class Form2Tests
     Private Shared ReadOnly 赤色 As Color = Color.FromArgb(255, 0, 0)
 
@@ -17,18 +17,7 @@ Public Class Form2Tests
                f.mou_x = 150 : f.マウスクリック()
                f.影 = 影
                f.SaveFileDialog1.FileName = 名前
-               Dim 押す As New Timer With {.Interval = 200}
-               AddHandler 押す.Tick, Sub()
-                                       For Each d As Form In Application.OpenForms
-                                           If TypeOf d.AcceptButton Is Button And d.Modal And Not TypeOf d Is Form2 Then
-                                               d.AcceptButton.PerformClick()
-                                               Exit For
-                                           End If
-                                       Next
-                                   End Sub
-               押す.Start()
-               f.画像save()
-               押す.Stop()
+               ダイアログを押しながら(Sub() f.画像save())
            End Sub)
         Using b As New Bitmap(名前)
             絵 = New Bitmap(b)

@@ -52,4 +52,13 @@ Public Class データTests
                Assert.Equal(New Size(800, 500), f.PictureBox1.Image.Size)
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub 卓球呼出は卓球台の絵とsampleの行を出す()
+        実行(Sub(f)
+               Assert.Equal({"ガイド"}, ダイアログを押しながら(Sub() f.卓球呼出ToolStripMenuItem.PerformClick()))
+               Assert.Equal(New Size(800, 500), f.PictureBox1.Image.Size)
+               Assert.Equal({1.0F, 100, 250, 2, 700, 0}, {f.data(5, 1), f.data(1, 1), f.data(2, 1), f.data(5, 5), f.data(3, 5), f.data(5, 6)})
+           End Sub)
+    End Sub
 End Class

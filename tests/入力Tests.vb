@@ -193,4 +193,20 @@ Public Class 入力Tests
                Assert.Equal(0, f.射撃)
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub 違うライセンスキーは断られCoroiniが無ければライセンスは0()
+        Dim 説明 As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "Readme")
+        実行(Sub(f)
+               f.ライセンス登録ToolStripMenuItem.PerformClick()
+               Dim h As Form3 = f.OwnedForms.OfType(Of Form3).Single()
+               h.TextBox1.Text = "12345678"
+               Assert.Equal({"重要"}, ダイアログを押しながら(Sub() h.Button1.PerformClick()))
+               Assert.True(h.IsDisposed)
+               Assert.False(Directory.Exists(説明))
+               f.ライセンス = 1
+               起こす(f, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0))
+               Assert.Equal(0, f.ライセンス)
+           End Sub)
+    End Sub
 End Class

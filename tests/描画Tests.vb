@@ -106,4 +106,75 @@ Public Class 描画Tests
                Assert.Equal(赤色, 画面の絵(f).GetPixel(200, 150))
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ソリッドは同じ太さの線の始点を40にし戻すで1に戻す()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(200, 100))
+               f.ソリッドToolStripMenuItem.PerformClick()
+               Assert.Equal({40.0F, 2}, {f.data(5, 1), f.data(5, 2)})
+               f.戻すToolStripMenuItem.PerformClick()
+               Assert.Equal(1.0F, f.data(5, 1))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 一つ戻すは最後の行を消す()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(200, 100), New Point(200, 200), New Point(100, 200))
+               f.一つ戻すToolStripMenuItem.PerformClick()
+               Assert.Equal({2.0F, 0}, {f.data(5, 3), f.data(5, 4)})
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 移動の右はどの点もＫ数だけ右に動かす()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(200, 100))
+               f.Label5.Text = "5"
+               f.右ToolStripMenuItem.PerformClick()
+               Assert.Equal({105.0F, 205, 100}, {f.data(3, 1), f.data(3, 2), f.data(4, 2)})
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 全体を現在の色に変更はどの行も今の色にする()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(200, 100))
+               f.赤 = 0 : f.緑 = 128 : f.青 = 255
+               f.全体を現在の色に変更ToolStripMenuItem.PerformClick()
+               Assert.Equal({0.0F, 128, 255, 0, 128, 255}, {f.data(7, 1), f.data(8, 1), f.data(9, 1), f.data(7, 2), f.data(8, 2), f.data(9, 2)})
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 最終行のみ変換は最後の70の行にＫ数を書く()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(200, 100))
+               f.data(5, 3) = 70
+               f.Label5.Text = "7"
+               Assert.Equal({"ガイド"}, ダイアログを押しながら(Sub() f.最終行のみ変換ToolStripMenuItem.PerformClick()))
+               Assert.Equal({70.0F, 7, 0}, {f.data(5, 3), f.data(2, 3), f.data(5, 4)})
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 背景と入替は1行目からと10000行目からを入れ替える()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(200, 100))
+               f.data(5, 10000) = 1 : f.data(3, 10000) = 300
+               f.背景と入替ToolStripMenuItem.PerformClick()
+               Assert.Equal({1.0F, 300, 0}, {f.data(5, 1), f.data(3, 1), f.data(5, 2)})
+               Assert.Equal({1.0F, 2, 200}, {f.data(5, 10000), f.data(5, 10001), f.data(3, 10001)})
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 画像操作の90度は絵を縦横入れ替える()
+        実行(Sub(f)
+               f.PictureBox1.Image = New Bitmap(200, 150)
+               f.度ToolStripMenuItem8.PerformClick()
+               Assert.Equal(New Size(150, 200), f.PictureBox1.Image.Size)
+           End Sub)
+    End Sub
 End Class

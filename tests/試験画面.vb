@@ -58,6 +58,28 @@ Public Module 試験画面
         Return b
     End Function
 
+    ''' <summary>作業の間に開いたモーダルの画面 (MsgBox、保存ダイアログ。Form2 は除く) の既定のボタンを押し、その題を返す。</summary>
+    Public Function ダイアログを押しながら(ByVal 作業 As Action) As List(Of String)
+        Dim 題 As New List(Of String)
+        Dim 押す As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler 押す.Tick, Sub()
+                                For Each d As Form In Application.OpenForms
+                                    If TypeOf d.AcceptButton Is Button And d.Modal And Not TypeOf d Is Form2 Then
+                                        題.Add(d.Text)
+                                        d.AcceptButton.PerformClick()
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        押す.Start()
+        Try
+            作業()
+        Finally
+            押す.Stop()
+        End Try
+        Return 題
+    End Function
+
     ''' <summary>フォームの KeyDown を起こす (KeyPreview でキーが来たときと同じ)。</summary>
     Public Sub キー(ByVal f As Form1, ByVal k As Keys)
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(k)})
