@@ -85,24 +85,9 @@ Public Class MIDITests
     <Fact>
     Public Sub 拡張設定2の曲呼出は選んだ曲を読んで鳴らす()
         実行(Sub(f)
-               ' ダイアログ (曲、案内、楽器) はタイマーで名前を入れて OK を押す
-               Dim 名 As New Queue(Of String)({"きらきら星.txt", "ピアノ.txt"})
-               Dim 押す As New Timer With {.Interval = 200}
-               AddHandler 押す.Tick, Sub()
-                                       For Each d As Form In Application.OpenForms
-                                           If d.Modal And TypeOf d.AcceptButton Is Button Then
-                                               For Each c In d.Controls.OfType(Of ComboBox)()
-                                                   If c.DropDownStyle = ComboBoxStyle.DropDown Then c.Text = 名.Dequeue()
-                                               Next
-                                               d.AcceptButton.PerformClick()
-                                               Exit For
-                                           End If
-                                       Next
-                                   End Sub
-               押す.Start()
                f.拡張設定 = 2
-               Dim 音 = ノートオン(Sub() f.描画データ初期化ToolStripMenuItem.PerformClick())
-               押す.Stop()
+               ' ダイアログ (曲、案内、楽器) には名前を入れて OK を押す
+               Dim 音 = ノートオン(Sub() ダイアログを押しながら(Sub() f.描画データ初期化ToolStripMenuItem.PerformClick(), "きらきら星.txt", "ピアノ.txt"))
                ' 楽器の 101、102 の行は midi3 が音 0 で鳴らすので除く
                Assert.Equal({"60", "60", "67", "67", "69", "69", "67"}, Array.FindAll(Array.ConvertAll(音, Function(s) s.Split(" "c)(2)), Function(n) n <> "0"))
            End Sub)

@@ -70,8 +70,7 @@ Public Class 呼出Tests
     Public Sub チェックリスト呼出でダイアログの絵が出る()
         実行(Sub(f)
                ' ダイアログは InitialDirectory の \ を残して FileName を組む (…Desktop\チェックリスト/チェックリスト.jpg)
-               答える(f.OpenFileDialog1, "チェックリスト.jpg")
-               f.チェックリスト呼出ToolStripMenuItem.PerformClick()
+               ダイアログを押しながら(Sub() f.チェックリスト呼出ToolStripMenuItem.PerformClick(), "チェックリスト.jpg")
                Assert.NotNull(f.PictureBox1.Image)
            End Sub)
     End Sub
@@ -79,8 +78,7 @@ Public Class 呼出Tests
     <Fact>
     Public Sub 短歌等で575フォーマットを選ぶと18に詰める()
         実行(Sub(f)
-               答える(f.OpenFileDialog1, "５７５フォーマット.txt", "俳句.txt", Nothing)
-               f.短歌等ToolStripMenuItem.PerformClick()
+               ダイアログを押しながら(Sub() f.短歌等ToolStripMenuItem.PerformClick(), "５７５フォーマット.txt", "俳句.txt")
                Assert.Equal("18", f.Label5.Text)
                Assert.Equal(StrDup(15, "　") & "古池や", f.文字(1))
            End Sub)

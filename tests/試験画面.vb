@@ -58,14 +58,21 @@ Public Module 試験画面
         Return b
     End Function
 
-    ''' <summary>作業の間に開いたモーダルの画面 (MsgBox、保存ダイアログ。Form2 は除く) の既定のボタンを押し、その題を返す。</summary>
-    Public Function ダイアログを押しながら(ByVal 作業 As Action) As List(Of String)
+    ''' <summary>
+    ''' 作業の間に開いたモーダルの画面 (MsgBox、ファイルのダイアログ。Form2 は除く) の既定のボタンを押し、その題を返す。
+    ''' ファイルのダイアログには 名前 を順に名前の欄に入れてから押す (FileName はダイアログが組む)。
+    ''' </summary>
+    Public Function ダイアログを押しながら(ByVal 作業 As Action, ParamArray 名前() As String) As List(Of String)
         Dim 題 As New List(Of String)
+        Dim 名 As New Queue(Of String)(名前)
         Dim 押す As New Windows.Forms.Timer With {.Interval = 200}
         AddHandler 押す.Tick, Sub()
                                 For Each d As Form In Application.OpenForms
                                     If TypeOf d.AcceptButton Is Button And d.Modal And Not TypeOf d Is Form2 Then
                                         題.Add(d.Text)
+                                        For Each c In d.Controls.OfType(Of ComboBox)()
+                                            If c.DropDownStyle = ComboBoxStyle.DropDown And 名.Count > 0 Then c.Text = 名.Dequeue()
+                                        Next
                                         d.AcceptButton.PerformClick()
                                         Exit For
                                     End If
@@ -83,31 +90,5 @@ Public Module 試験画面
     ''' <summary>フォームの KeyDown を起こす (KeyPreview でキーが来たときと同じ)。</summary>
     Public Sub キー(ByVal f As Form1, ByVal k As Keys)
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(k)})
-    End Sub
-
-    ''' <summary>
-    ''' この後に開く窓に順に答える: 名前はファイルのダイアログ d に入れて Open を押し (FileName はダイアログが組む)、
-    ''' Nothing はその窓 (メッセージボックス) を閉じる。
-    ''' </summary>
-    Public Sub 答える(ByVal d As FileDialog, ParamArray 答え() As String)
-        Dim n = 0
-        Dim t As New Windows.Forms.Timer With {.Interval = 100}
-        Dim 欄 = Function(名 As String) GetType(FileDialog).GetField(名, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)
-        AddHandler t.Tick, Sub()
-                               For Each 窓 As Form In Application.OpenForms
-                                   If 窓.Modal And 窓.Visible Then
-                                       If 答え(n) Is Nothing Then
-                                           窓.Close()
-                                       Else
-                                           欄("fileNameComboBox").Text = 答え(n)
-                                           欄("openSaveButton").PerformClick()
-                                       End If
-                                       n += 1
-                                       If n = 答え.Length Then t.Stop()
-                                       Return
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
     End Sub
 End Module
