@@ -8,13 +8,13 @@ Partial Public Class Form1
     ''' 描いた後の 開始 は 1 (コマ送りでは次のコマの最初の行)、suu は最後の行。
     ''' </summary>
     Public Sub 描画()
-        ' Mono ではメニューが閉じた跡の描き直しが後に回り、先に描いた図を消すので、それを先に済ませる
+        ' Mono ではメニューが閉じた跡の描き直しが後に回り、先に描いた図を消すので、それを先に済ませる (影描画、G描画 も)
         Application.DoEvents()
         Dim g As Graphics = PictureBox1.CreateGraphics()
         Dim 処理 As 描画処理 = 描画設定(Color.Empty)
         ' 背景 (10000 行から) があるとき (背景 = 1、碁盤、射撃の的) はそれを先に描く
         If (背景 = 1 Or 碁盤 = 1 Or 射撃 = 1) And 開始 < 10000 Then Call 処理.描く(g, 10000, 0)
-        ' 時間描画: 一行ごとに Label5 × 100 ms 待ち、種類 70 (描画後クリア) で画面を消す
+        ' 時間描画: 一行ごとに描いた行を画面に出して (DoEvents) Label5 × 100 ms 待ち、種類 70 (描画後クリア) で画面を消す
         If 描画タイプ = 4 Then 処理.行後 = AddressOf 時間待ち
         開始 = 処理.描く(g, Math.Max(開始, 1), コマ送り)
         g.Dispose()
@@ -27,6 +27,7 @@ Partial Public Class Form1
     ''' 描画 を呼ぶので影は図の下に、"2" は先に 描画 を呼ぶので図の上になる。開始 は変えない。
     ''' </summary>
     Public Sub 影描画()
+        Application.DoEvents()
         Dim g As Graphics = PictureBox1.CreateGraphics()
         Call 描画設定(Color.FromArgb(M2赤, M2緑, M2青)).描く(g, Math.Max(開始, 1), コマ送り)
         g.Dispose()
@@ -55,6 +56,7 @@ Partial Public Class Form1
     End Function
 
     Private Sub 時間待ち(ByVal r As Integer)
+        Application.DoEvents()
         Dim 待ち As Integer = Val(Label5.Text) * 100
         If 待ち > 0 Then System.Threading.Thread.Sleep(待ち)
         If data(5, r) = 70 Then PictureBox1.Refresh()

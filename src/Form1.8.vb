@@ -849,6 +849,7 @@ Partial Public Class Form1
 
 
     Public Sub G描画()
+        Application.DoEvents()
 
         Dim n As Integer
 
