@@ -96,6 +96,18 @@ Public Class 描画Tests
     End Sub
 
     <Fact>
+    Public Sub 影付き描画は後に回った描き直しに影を消されない()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(300, 100))
+               f.M2赤 = 0 : f.M2緑 = 255 : f.M2青 = 0 : f.Label5.Text = "7"
+               ' メニューが閉じた跡のように、後に回る描き直しを置く
+               f.BeginInvoke(New Action(AddressOf f.PictureBox1.Invalidate))
+               f.影付き描画ToolStripMenuItem.PerformClick()
+               Assert.Equal(Color.FromArgb(0, 255, 0), 画面の絵(f).GetPixel(200, 112))
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub 時間描画は一行ごとに待って終わる()
         実行(Sub(f)
                点を打つ(f, New Point(100, 100), New Point(200, 100), New Point(200, 200))
