@@ -28,86 +28,86 @@ Partial Public Class Form1
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Dim tp As String
             ' The file is read as Shift-JIS.
-            Dim sr As New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("shift-jis"))
-            i = 1
-            tp = sr.ReadLine()
-            ' The first field of the first line sets the line width.
-            Dim spl As String() = tp.Split(",")
-            If spl(0) <> "" Then
-                太さ = spl(0)
-            End If
-            線情報()
-            tp = sr.ReadLine()
-            Do
-                ' Loaded rows are appended after the existing ones, starting at the first row
-                ' whose type column is 0.
-                If data(5, i) = 0 Then
-                    Exit Do
+            Using sr As New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("shift-jis"))
+                i = 1
+                tp = sr.ReadLine()
+                ' The first field of the first line sets the line width.
+                Dim spl As String() = tp.Split(",")
+                If spl(0) <> "" Then
+                    太さ = spl(0)
                 End If
-                i = i + 1
-            Loop
-            開始 = i
-            Do Until IsNothing(tp)
-                If Val(tp) <> 99999 Then
-                    ' spl still holds the previous line's fields at this check, so a line is
-                    ' loaded only when the line before it had a non-empty first field.
-                    If spl(0) <> "" Then
+                線情報()
+                tp = sr.ReadLine()
+                Do
+                    ' Loaded rows are appended after the existing ones, starting at the first row
+                    ' whose type column is 0.
+                    If data(5, i) = 0 Then
+                        Exit Do
+                    End If
+                    i = i + 1
+                Loop
+                開始 = i
+                Do Until IsNothing(tp)
+                    If Val(tp) <> 99999 Then
+                        ' A line whose first field is empty is skipped.
                         spl = tp.Split(",")
-                        data(1, i) = Val(spl(1))
-                        data(2, i) = Val(spl(2))
-                        data(3, i) = Val(spl(3))
-                        data(4, i) = Val(spl(4))
-                        data(5, i) = Val(spl(5))
-                        data(6, i) = Val(spl(6))
-                        data(7, i) = Val(spl(7))
-                        data(8, i) = Val(spl(8))
-                        data(9, i) = Val(spl(9))
-                        ' Coordinates are divided by 10 only when positive, so 250 becomes 25
-                        ' while 0 and negatives are kept.
-                        If data(1, i) > 0 Then
-                            data(1, i) = data(1, i) / 10
-                        End If
-                        If data(2, i) > 0 Then
-                            data(2, i) = data(2, i) / 10
-                        End If
-                        If data(3, i) > 0 Then
-                            data(3, i) = data(3, i) / 10
-                        End If
-                        If data(4, i) > 0 Then
-                            data(4, i) = data(4, i) / 10
-                        End If
-                        ' Width is divided by 3.5 and then raised to at least 2: 14 becomes 4,
-                        ' while 5 (about 1.43) and 0 both become 2.
-                        If data(6, i) > 0 Then
-                            data(6, i) = data(6, i) / 3.5
-                        End If
-                        If data(6, i) < 2 Then
-                            data(6, i) = 2
-                        End If
-                        ' Colour channels are capped at 255.
-                        If data(7, i) > 255 Then
-                            data(7, i) = 255
-                        End If
-                        If data(8, i) > 255 Then
-                            data(8, i) = 255
-                        End If
-                        If data(9, i) > 255 Then
-                            data(9, i) = 255
-                        End If
-                        ' Column 10 is text for type-50 rows and a font name for all others.
-                        If data(5, i) = 50 Then
-                            文字(i) = spl(10)
-                        Else
-                            フォント(i) = spl(10)
+                        If spl(0) <> "" Then
+                            data(1, i) = Val(spl(1))
+                            data(2, i) = Val(spl(2))
+                            data(3, i) = Val(spl(3))
+                            data(4, i) = Val(spl(4))
+                            data(5, i) = Val(spl(5))
+                            data(6, i) = Val(spl(6))
+                            data(7, i) = Val(spl(7))
+                            data(8, i) = Val(spl(8))
+                            data(9, i) = Val(spl(9))
+                            ' Coordinates are divided by 10 only when positive, so 250 becomes 25
+                            ' while 0 and negatives are kept.
+                            If data(1, i) > 0 Then
+                                data(1, i) = data(1, i) / 10
+                            End If
+                            If data(2, i) > 0 Then
+                                data(2, i) = data(2, i) / 10
+                            End If
+                            If data(3, i) > 0 Then
+                                data(3, i) = data(3, i) / 10
+                            End If
+                            If data(4, i) > 0 Then
+                                data(4, i) = data(4, i) / 10
+                            End If
+                            ' Width is divided by 3.5 and then raised to at least 2: 14 becomes 4,
+                            ' while 5 (about 1.43) and 0 both become 2.
+                            If data(6, i) > 0 Then
+                                data(6, i) = data(6, i) / 3.5
+                            End If
+                            If data(6, i) < 2 Then
+                                data(6, i) = 2
+                            End If
+                            ' Colour channels are capped at 255.
+                            If data(7, i) > 255 Then
+                                data(7, i) = 255
+                            End If
+                            If data(8, i) > 255 Then
+                                data(8, i) = 255
+                            End If
+                            If data(9, i) > 255 Then
+                                data(9, i) = 255
+                            End If
+                            ' Column 10 is text for type-50 rows and a font name for all others.
+                            If data(5, i) = 50 Then
+                                文字(i) = spl(10)
+                            Else
+                                フォント(i) = spl(10)
+                            End If
                         End If
                     End If
-                End If
-                tp = sr.ReadLine()
-                ' i advances even for skipped 99999 lines, so row numbers follow line positions in
-                ' the file.
-                i = i + 1
-            Loop
-            sr.Close()
+                    tp = sr.ReadLine()
+                    ' i advances even for skipped 99999 lines, so row numbers follow line positions in
+                    ' the file.
+                    i = i + 1
+                Loop
+                sr.Close()
+            End Using
             描画タイプ = 0
             描画()
         End If
@@ -187,7 +187,7 @@ Partial Public Class Form1
                             If 拡張設定 = 3 And 作業フォルダ <> "\３Ｄ図形" Then
                                 i = i + 1
                                 Continue Do
-                            ElseIf i > point And データ追加 = 1 Then
+                            ElseIf point > 0 And i > point And データ追加 = 1 Then
                                 ' With データ追加 = 1, a row whose four coordinates match the row
                                 ' `point` places earlier is skipped as a duplicate. For example,
                                 ' with point = 5, row 12 is compared with row 7.
@@ -247,6 +247,9 @@ Partial Public Class Form1
                 Else
                     PrintLine(1, 回転角)
                 End If
+                ' The row after the marker goes through the checks above again, so an end row or
+                ' another marker is not written as data.
+                Continue Do
             End If
             If data(5, i) = 50 Or data(5, i) >= 90 Or data(5, i) = 100 Then
                 PrintLine(1, i & "," & data(1, i) & "," & data(2, i) & "," & data(3, i) & "," & data(4, i) & "," & data(5, i) & "," & data(6, i) & "," & data(7, i) & "," & data(8, i) & "," & data(9, i) & "," & 文字(i))
