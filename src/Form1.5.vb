@@ -54,18 +54,20 @@ Partial Public Class Form1
                                 data(9, i) = Label5.Text
                                 my = 1
                             End If
+                            ' Stored instrument rows are left out when the two lines above come from
+                            ' 楽器コード1/2, so they are not written twice.
+                            If 楽器コード1 <> "" And (data(5, i) = 101 Or data(5, i) = 102) Then GoTo endyy
                             ' These rows end with 文字(i). When 碁盤 = 1, every row is written this
                             ' way with no duplicate check.
                             If 碁盤 = 1 Or data(5, i) = 50 Or data(5, i) >= 90 Or data(5, i) = 100 Then
                                 PrintLine(1, i & "," & data(1, i) & "," & data(2, i) & "," & data(3, i) & "," & data(4, i) & "," & data(5, i) & "," & data(6, i) & "," & data(7, i) & "," & data(8, i) & "," & data(9, i) & "," & 文字(i))
                             Else
-                                If data(5, i) = 101 Or data(5, i) = 102 Then GoTo endyy   'コメント
                                 ' With データ追加 = 1, a row whose four coordinates equal those of the
                                 ' row 間隔 places earlier is not written. For example, with 間隔 = 3,
                                 ' row 7 is compared with row 4. Written rows keep their own index,
                                 ' so the numbering can have gaps.
                                 Dim 間隔 As Integer = Val(Label5.Text)
-                                If i > 間隔 And データ追加 = 1 Then
+                                If 間隔 > 0 And i > 間隔 And データ追加 = 1 Then
                                     If data(1, i) = data(1, i - 間隔) And data(2, i) = data(2, i - 間隔) And data(3, i) = data(3, i - 間隔) And data(4, i) = data(4, i - 間隔) Then
                                     Else
                                         ' The last field is column 10 when it is positive,
@@ -179,6 +181,9 @@ endyy:
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             画像ファイル名 = OpenFileDialog1.FileName
             Dim bmp As Image = Image.FromFile(OpenFileDialog1.FileName.Replace("\", "/"))
+            If PictureBox1.Image IsNot Nothing Then
+                PictureBox1.Image.Dispose()
+            End If
             PictureBox1.Image = bmp
         End If
         ' This is how far the picture is larger than the form, negative if smaller. It runs even
@@ -193,6 +198,9 @@ endyy:
     Public Sub 連続画像呼び出し(ByVal mei As Object)
         画像ファイル名 = stCurrentDir + "\" & mei & ".jpg"
         Dim bmp As Image = Image.FromFile(画像ファイル名.Replace("\", "/"))
+        If PictureBox1.Image IsNot Nothing Then
+            PictureBox1.Image.Dispose()
+        End If
         PictureBox1.Image = bmp
         x_max = PictureBox1.Width - Me.Width
         y_max = PictureBox1.Height - Me.Height
