@@ -108,6 +108,9 @@ Partial Public Class Form1
                         suu = suu + 1
                         多角形 = 0
                         data(5, suu) = 61
+                        data(7, suu) = 赤
+                        data(8, suu) = 緑
+                        data(9, suu) = 青
                         Label5.Text = 0
                         ren = 1
                         PictureBox1.Cursor = Cursors.Cross
@@ -167,6 +170,7 @@ Partial Public Class Form1
                         data(8, suu) = 0
                         data(9, suu) = 0
                         suu = suu - 1
+                        MyGraphics.Dispose()
                         Exit Sub
                     End If
 
@@ -271,6 +275,7 @@ Partial Public Class Form1
             Rensen = 0
         End If
         線情報()
+        MyGraphics.Dispose()
 
     End Sub
 
@@ -398,6 +403,9 @@ Partial Public Class Form1
         If 太さ < 1 Then 太さ = 1
         Dim h As Integer = 太さ / 2
         MyGraphics.FillPie(myBrush1, x - h, y - h, 太さ, 太さ, 0, 360)
+        myBrush1.Dispose()
+        myPen.Dispose()
+        MyGraphics.Dispose()
     End Sub
 
     Private Sub PictureBox7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox7.Click
