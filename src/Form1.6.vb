@@ -176,6 +176,9 @@ Partial Public Class Form1
         太さ = 18
         NumericUpDown1.Value = 18
         線情報()
+        If 拡張設定 = 1 Then
+            マウスクリック()
+        End If
     End Sub
 
     Private Sub ToolStripMenuItem9_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem9.Click
