@@ -31,10 +31,11 @@ Partial Public Class Form2
         System.IO.File.Exists(Label1.Text)
         Try
             bmp1.Save(Label1.Text, System.Drawing.Imaging.ImageFormat.Bmp)
-            bmp1.Dispose()
         Catch ex As Exception
             ' A failed save shows this message, and the form still closes below.
             MsgBox("このファイル名は現在使用中です！！")
+        Finally
+            bmp1.Dispose()
         End Try
         Me.Close()
     End Sub
