@@ -83,4 +83,32 @@ Public Class 呼出Tests
                Assert.Equal(StrDup(15, "　") & "古池や", f.文字(1))
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub 旧連続データは空の一つ目の欄の次の行も読む()
+        File.WriteAllLines(机("旧.mem"), {"", "1,1000,1000,1000,1000,1,14,255,0,0,", "2,0,0,2000,1000,2,14,255,0,0,"}, Text.Encoding.GetEncoding("shift-jis"))
+        実行(Sub(f)
+               f.OpenFileDialog1.InitialDirectory = 机("")
+               ダイアログを押しながら(Sub() GetType(Form1).GetMethod("旧連続データToolStripMenuItem_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, Nothing}), "旧.mem")
+               Assert.Equal({1.0F, 100, 2, 200}, {f.data(5, 1), f.data(3, 1), f.data(5, 2), f.data(3, 2)})
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub データ追加でＫ数0の保存と上書き保存は線の行を落とさない()
+        実行(Sub(f)
+               行(f, 1, 10, 20, 10, 20, 1, 5, 255, 0, 0, 0)
+               行(f, 2, 0, 0, 30, 40, 2, 5, 255, 0, 0, 0)
+               f.作業フォルダ = ""
+               f.データ追加 = 1
+               f.Label5.Text = "0"
+               Dim 書いた行 = {"0", "1,10,20,10,20,1,5,255,0,0,", "2,0,0,30,40,2,5,255,0,0,"}
+               ダイアログを押しながら(Sub() f.保存(), "追加.txt")
+               Assert.Equal(書いた行, File.ReadAllLines(机("追加.txt")))
+               File.Delete(机("追加.txt"))
+               f.ライセンス = 1
+               Assert.Equal({"確認"}, ダイアログを押しながら(Sub() f.上書き保存()))
+               Assert.Equal(書いた行, File.ReadAllLines(机("追加.txt")))
+           End Sub)
+    End Sub
 End Class

@@ -210,4 +210,17 @@ Public Class 描画Tests
                Assert.Equal(New Size(150, 200), f.PictureBox1.Image.Size)
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub 多角形は残数が0になると今の色の61の行で閉じる()
+        実行(Sub(f)
+               f.角max = 3
+               ダイアログを押しながら(Sub()
+                                   f.多角形塗りつぶしToolStripMenuItem.PerformClick()
+                                   点を打つ(f, New Point(100, 100), New Point(200, 100), New Point(150, 200))
+                               End Sub)
+               ' 三つ目のクリックで 61 の行が書かれ、その点は 61 の後の新しい線になる
+               Assert.Equal({61.0F, 255, 1}, {f.data(5, 4), f.data(7, 4), f.data(5, 5)})
+           End Sub)
+    End Sub
 End Class
