@@ -41,7 +41,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub テクスチャーToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles テクスチャーToolStripMenuItem.Click
-        OpenFileDialog1.Filter = "txtファイル(*.txt)|*.txt|画像ファイル(*.jpg *.gif *.bmp *.png)|*.jpg;*.gif;*.bmp *.png|全てのファイル|*.*"
+        OpenFileDialog1.Filter = "txtファイル(*.txt)|*.txt|画像ファイル(*.jpg *.gif *.bmp *.png)|*.jpg;*.gif;*.bmp;*.png|全てのファイル|*.*"
         ' FilterIndex is 1-based, so 2 selects the image entry.
         OpenFileDialog1.FilterIndex = 2
         OpenFileDialog1.FileName = ""
@@ -51,6 +51,7 @@ Partial Public Class Form1
             ' Image.FromFile keeps the file locked while the image is in use.
             Dim img As Image = Image.FromFile(OpenFileDialog1.FileName.Replace("\", "/"))
             Me.PictureBox2.Image = img
+            If Me.PictureBox2.Image IsNot Nothing Then Me.PictureBox2.Image.Dispose()
         End If
 
 
@@ -139,7 +140,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub テクスチャーToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles テクスチャーToolStripMenuItem1.Click
-        OpenFileDialog1.Filter = "txtファイル(*.txt)|*.txt|画像ファイル(*.jpg *.gif *.bmp *.png)|*.jpg;*.gif;*.bmp *.png|全てのファイル|*.*"
+        OpenFileDialog1.Filter = "txtファイル(*.txt)|*.txt|画像ファイル(*.jpg *.gif *.bmp *.png)|*.jpg;*.gif;*.bmp;*.png|全てのファイル|*.*"
         OpenFileDialog1.FilterIndex = 2
         OpenFileDialog1.FileName = ""
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
@@ -150,6 +151,7 @@ Partial Public Class Form1
 
 
         If suu > 1 Then
+            If Me.PictureBox2.Image IsNot Nothing Then Me.PictureBox2.Image.Dispose()
             data(5, suu - 1) = 24
             data(5, suu) = 2
             If data(1, suu - 1) = data(3, suu) Then

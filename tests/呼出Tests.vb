@@ -83,4 +83,15 @@ Public Class 呼出Tests
                Assert.Equal(StrDup(15, "　") & "古池や", f.文字(1))
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub テクスチャーの画像ファイルにbmpとpngも入る()
+        実行(Sub(f)
+               For Each 項目 In {f.テクスチャーToolStripMenuItem, f.テクスチャーToolStripMenuItem1}
+                   ダイアログを押しながら(Sub() 項目.PerformClick(), 机("カレンダー/カレンダー.jpg"))
+                   Assert.Equal({"*.jpg", "*.gif", "*.bmp", "*.png"}, f.OpenFileDialog1.Filter.Split("|"c)(3).Split(";"c))
+               Next
+               Assert.NotNull(f.PictureBox2.Image)
+           End Sub)
+    End Sub
 End Class
