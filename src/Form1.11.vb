@@ -8,24 +8,25 @@ Partial Public Class Form1
             data(5, suu) = 2
 
             ' When rows 1 and 3 match, row 3 is widened by the row 2 to row 4 gap, then all four
-            ' values are pushed out by a sixth. Each step reads values already changed, so the
-            ' order sets the result: 10, 0, 10, 60 becomes 0, -10, 81.67, 71.67.
+            ' values are pushed out by a sixth of that gap: 10, 0, 10, 60 becomes 0, -10, 80, 70.
             If data(1, suu - 1) = data(3, suu) Then
                 data(3, suu) = data(3, suu) + Math.Abs(data(2, suu - 1) - data(4, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(4, suu) - data(2, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(4, suu) - data(2, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(4, suu) - data(2, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
 
             ' This runs after the first block, so it sees the padded values. If all four
             ' coordinates are equal, both blocks add zero and the shape stays a point.
             If data(2, suu - 1) = data(4, suu) Then
                 data(4, suu) = data(4, suu) + Math.Abs(data(1, suu - 1) - data(3, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(3, suu) - data(1, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(3, suu) - data(1, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(3, suu) - data(1, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
             ren = 1
             PictureBox1.Cursor = System.Windows.Forms.Cursors.Cross
@@ -50,8 +51,8 @@ Partial Public Class Form1
             画像ファイル名 = OpenFileDialog1.FileName
             ' Image.FromFile keeps the file locked while the image is in use.
             Dim img As Image = Image.FromFile(OpenFileDialog1.FileName.Replace("\", "/"))
-            Me.PictureBox2.Image = img
             If Me.PictureBox2.Image IsNot Nothing Then Me.PictureBox2.Image.Dispose()
+            Me.PictureBox2.Image = img
         End If
 
 
@@ -60,18 +61,20 @@ Partial Public Class Form1
             data(5, suu) = 2
             If data(1, suu - 1) = data(3, suu) Then
                 data(3, suu) = data(3, suu) + Math.Abs(data(2, suu - 1) - data(4, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(4, suu) - data(2, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(4, suu) - data(2, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(4, suu) - data(2, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
 
             If data(2, suu - 1) = data(4, suu) Then
                 data(4, suu) = data(4, suu) + Math.Abs(data(1, suu - 1) - data(3, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(3, suu) - data(1, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(3, suu) - data(1, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(3, suu) - data(1, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
             ren = 1
             PictureBox1.Cursor = System.Windows.Forms.Cursors.Cross
@@ -91,18 +94,20 @@ Partial Public Class Form1
             data(5, suu) = 2
             If data(1, suu - 1) = data(3, suu) Then
                 data(3, suu) = data(3, suu) + Math.Abs(data(2, suu - 1) - data(4, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(4, suu) - data(2, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(4, suu) - data(2, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(4, suu) - data(2, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
 
             If data(2, suu - 1) = data(4, suu) Then
                 data(4, suu) = data(4, suu) + Math.Abs(data(1, suu - 1) - data(3, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(3, suu) - data(1, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(3, suu) - data(1, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(3, suu) - data(1, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
             ren = 1
             PictureBox1.Cursor = System.Windows.Forms.Cursors.Cross
@@ -146,12 +151,12 @@ Partial Public Class Form1
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
             画像ファイル名 = OpenFileDialog1.FileName
             Dim img As Image = Image.FromFile(OpenFileDialog1.FileName.Replace("\", "/"))
+            If Me.PictureBox2.Image IsNot Nothing Then Me.PictureBox2.Image.Dispose()
             Me.PictureBox2.Image = img
         End If
 
 
         If suu > 1 Then
-            If Me.PictureBox2.Image IsNot Nothing Then Me.PictureBox2.Image.Dispose()
             data(5, suu - 1) = 24
             data(5, suu) = 2
             If data(1, suu - 1) = data(3, suu) Then

@@ -101,20 +101,22 @@ Partial Public Class Form1
                 data(3, suu) = data(3, suu) + Math.Abs(data(2, suu - 1) - data(4, suu))
                 ' Both corners then move outward by a sixth of the height. With the numbers above,
                 ' 40/6 ≈ 6.67, so start becomes (93.33, 43.33) and end becomes (146.67, 96.67).
-                data(1, suu - 1) = data(1, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(4, suu) - data(2, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(4, suu) - data(2, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(4, suu) - data(2, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
 
             End If
             ' This test reads the values already changed above, so after a square widening it
             ' matches only when the height was zero.
             If data(2, suu - 1) = data(4, suu) Then
                 data(4, suu) = data(4, suu) + Math.Abs(data(1, suu - 1) - data(3, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(3, suu) - data(1, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(3, suu) - data(1, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(3, suu) - data(1, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
 
             ren = 1
@@ -152,18 +154,20 @@ Partial Public Class Form1
 
             If data(1, suu - 1) = data(3, suu) Then
                 data(3, suu) = data(3, suu) + Math.Abs(data(2, suu - 1) - data(4, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(4, suu) - data(2, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(4, suu) - data(2, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(4, suu) - data(2, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
 
             End If
             If data(2, suu - 1) = data(4, suu) Then
                 data(4, suu) = data(4, suu) + Math.Abs(data(1, suu - 1) - data(3, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(3, suu) - data(1, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(3, suu) - data(1, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(3, suu) - data(1, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
 
             ren = 1
