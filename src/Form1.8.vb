@@ -673,7 +673,7 @@ Partial Public Class Form1
                     If data(2, i) = 0 Then data(2, i) = data(2, i) + 0.01
                 End If
 
-                If data(3, i) <> 2 Then
+                If data(3, i) <> 0 Then
                     data(3, i) = data(3, i) - n
                     If data(3, i) = 0 Then data(3, i) = data(3, i) + 0.01
                 End If
@@ -950,7 +950,7 @@ Partial Public Class Form1
 
                 ElseIf x1 > x2 And y1 > y2 Then
                     myBrush.Color = Color.FromArgb(赤2, 緑2, 青2)
-                    g.FillPie(myBrush, x1 - xx * i, y1 - yy * i, data(6, suu - 1) + 太さ調整 * i, data(6, suu - 1) + 太さ調整 * i, 0, 360)
+                    g.FillPie(myBrush, x1 - xx * i, y1 - yy * i, data(6, suu - 2) + 太さ調整 * i, data(6, suu - 2) + 太さ調整 * i, 0, 360)
 
                     myBrush.Color = Color.FromArgb(赤2, 緑2, 青2)
                     g.FillPie(myBrush, x1 - xx * i, y1 - yy * i, 太1, 太1, 0, 360)
@@ -966,7 +966,7 @@ Partial Public Class Form1
 
                 ElseIf x1 = x2 And y1 > y2 Then
                     myBrush.Color = Color.FromArgb(赤2, 緑2, 青2)
-                    g.FillPie(myBrush, x1, y1 - yy * i, data(6, suu - 1) + 太さ調整 * i, data(6, suu - 1) + 太さ調整 * i, 0, 360)
+                    g.FillPie(myBrush, x1, y1 - yy * i, data(6, suu - 2) + 太さ調整 * i, data(6, suu - 2) + 太さ調整 * i, 0, 360)
 
 
                     myBrush.Color = Color.FromArgb(赤2, 緑2, 青2)
@@ -974,7 +974,7 @@ Partial Public Class Form1
 
                 Else
                     myBrush.Color = Color.FromArgb(赤2, 緑2, 青2)
-                    g.FillPie(myBrush, x1 + xx * i, y1 + yy * i, data(6, suu - 1) + 太さ調整 * i, data(6, suu - 1) + 太さ調整 * i, 0, 360)
+                    g.FillPie(myBrush, x1 + xx * i, y1 + yy * i, data(6, suu - 2) + 太さ調整 * i, data(6, suu - 2) + 太さ調整 * i, 0, 360)
 
                 End If
 
