@@ -82,13 +82,14 @@ Partial Public Class Form1
                     ポイント数 -= 1
                 End If
                 ' In 碁盤 mode this also clears the record before the first empty slot, and suu ends
-                ' at 9998.
+                ' on that record.
                 If 碁盤 = 1 Then
                     For k = 1 To 9999
                         If data(5, k) = 0 Then
                             suu = k
                             suu = suu - 1
                             data(5, suu) = 0
+                            Exit For
                         End If
                     Next
                 End If
@@ -739,14 +740,14 @@ Partial Public Class Form1
                 data(3, i) = data(3, i) + x1
 
                 If data(3, i) = 0 Then
-                    data(3, i) = data(1, i) + 0.01
+                    data(3, i) = data(3, i) + 0.01
                 End If
             End If
 
             If (data(4, i) <> 0) Then
                 data(4, i) = data(4, i) + y1
                 If data(4, i) = 0 Then
-                    data(4, i) = data(1, i) + 0.01
+                    data(4, i) = data(4, i) + 0.01
                 End If
 
             End If
