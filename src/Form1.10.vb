@@ -314,9 +314,11 @@ Partial Public Class Form1
 
     Private Sub 度ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 度ToolStripMenuItem8.Click
         With PictureBox1
-            .Image.RotateFlip(RotateFlipType.Rotate90FlipNone)
-            ' POINT 2
-            .Image = .Image
+            If Not .Image Is Nothing Then
+                .Image.RotateFlip(RotateFlipType.Rotate90FlipNone)
+                ' POINT 2
+                .Image = .Image
+            End If
         End With
         Me.Refresh()       '画面再表示
         線情報()
@@ -340,37 +342,47 @@ Partial Public Class Form1
         End If
         ' The rotation is r degrees about the centre of the image's bottom edge. An r of 0 is
         ' taken as 1.
-        matrix.RotateAt(r, New Point(grImg.Width / 2, grImg.Height))
-        canvasImg.Transform = matrix
-        ' This draws on a temporary surface of the control. PictureBox1.Image is unchanged, and
-        ' the next repaint replaces what is drawn here.
-        canvasImg.DrawImage(grImg, New Point(0, 0))
+        If Not grImg Is Nothing Then
+            matrix.RotateAt(r, New Point(grImg.Width / 2, grImg.Height))
+            canvasImg.Transform = matrix
+            ' This draws on a temporary surface of the control. PictureBox1.Image is unchanged, and
+            ' the next repaint replaces what is drawn here.
+            canvasImg.DrawImage(grImg, New Point(0, 0))
+        End If
+        matrix.Dispose()
+        canvasImg.Dispose()
 
     End Sub
 
     Private Sub 左右反転ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 左右反転ToolStripMenuItem.Click
 
         With PictureBox1
-            .Image.RotateFlip(RotateFlipType.RotateNoneFlipX)
-            ' POINT 2
-            .Image = .Image
+            If Not .Image Is Nothing Then
+                .Image.RotateFlip(RotateFlipType.RotateNoneFlipX)
+                ' POINT 2
+                .Image = .Image
+            End If
         End With
     End Sub
 
     Private Sub 上下反転ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 上下反転ToolStripMenuItem.Click
 
         With PictureBox1
-            .Image.RotateFlip(RotateFlipType.RotateNoneFlipY)
-            ' POINT 2
-            .Image = .Image
+            If Not .Image Is Nothing Then
+                .Image.RotateFlip(RotateFlipType.RotateNoneFlipY)
+                ' POINT 2
+                .Image = .Image
+            End If
         End With
     End Sub
     Private Sub 上下左右反転ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 上下左右反転ToolStripMenuItem.Click
 
         With PictureBox1
-            .Image.RotateFlip(RotateFlipType.Rotate180FlipNone)
-            ' POINT 2
-            .Image = .Image
+            If Not .Image Is Nothing Then
+                .Image.RotateFlip(RotateFlipType.Rotate180FlipNone)
+                ' POINT 2
+                .Image = .Image
+            End If
         End With
 
     End Sub
@@ -596,7 +608,6 @@ Partial Public Class Form1
             FontDialog1.Font = New Font(フォント名, 太さ, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
         End If
 
-        FontDialog1.Font = TextBox1.Font
         FontDialog1.ShowEffects = False
         ' The dialog result is not checked. On Cancel, FontDialog1.Font still holds the font set
         ' above, and that font is copied back.

@@ -485,6 +485,7 @@ Partial Public Class Form1
         End If
         PictureBox7.Refresh()
         線情報()
+        gx.Dispose()
     End Sub
 
 End Class

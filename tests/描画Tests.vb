@@ -210,4 +210,40 @@ Public Class 描画Tests
                Assert.Equal(New Size(150, 200), f.PictureBox1.Image.Size)
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub 画像操作の回転と反転は絵が無くても止まらない()
+        実行(Sub(f)
+               f.PictureBox1.Image = Nothing
+               For Each 項目 In {f.度ToolStripMenuItem8, f.度ToolStripMenuItem9, f.左右反転ToolStripMenuItem, f.上下反転ToolStripMenuItem, f.上下左右反転ToolStripMenuItem}
+                   項目.PerformClick()
+               Next
+               Assert.Null(f.PictureBox1.Image)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 移動の左上は空の終点を空のままにする()
+        実行(Sub(f)
+               点を打つ(f, New Point(100, 100), New Point(200, 100))
+               f.data(5, 3) = 70
+               f.Label5.Text = "5"
+               f.左上ToolStripMenuItem1.PerformClick()
+               Assert.Equal({95.0F, 195, 95, 0, 0}, {f.data(3, 1), f.data(3, 2), f.data(4, 2), f.data(3, 3), f.data(4, 3)})
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub G描画の太さは始めの行の太さから終わりの行の太さへ変わる()
+        実行(Sub(f)
+               点を打つ(f, New Point(50, 50), New Point(250, 250))
+               f.data(6, 1) = 2 : f.data(6, 2) = 30
+               f.suu = 3
+               f.Refresh()
+               f.G描画()
+               Dim b As Bitmap = 画面の絵(f)
+               Assert.NotEqual(赤色, b.GetPixel(75, 60))
+               Assert.Equal(赤色, b.GetPixel(240, 225))
+           End Sub)
+    End Sub
 End Class
