@@ -8,24 +8,25 @@ Partial Public Class Form1
             data(5, suu) = 2
 
             ' When rows 1 and 3 match, row 3 is widened by the row 2 to row 4 gap, then all four
-            ' values are pushed out by a sixth. Each step reads values already changed, so the
-            ' order sets the result: 10, 0, 10, 60 becomes 0, -10, 81.67, 71.67.
+            ' values are pushed out by a sixth of that gap: 10, 0, 10, 60 becomes 0, -10, 80, 70.
             If data(1, suu - 1) = data(3, suu) Then
                 data(3, suu) = data(3, suu) + Math.Abs(data(2, suu - 1) - data(4, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(4, suu) - data(2, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(4, suu) - data(2, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(4, suu) - data(2, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
 
             ' This runs after the first block, so it sees the padded values. If all four
             ' coordinates are equal, both blocks add zero and the shape stays a point.
             If data(2, suu - 1) = data(4, suu) Then
                 data(4, suu) = data(4, suu) + Math.Abs(data(1, suu - 1) - data(3, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(3, suu) - data(1, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(3, suu) - data(1, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(3, suu) - data(1, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
             ren = 1
             PictureBox1.Cursor = System.Windows.Forms.Cursors.Cross
@@ -41,7 +42,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub テクスチャーToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles テクスチャーToolStripMenuItem.Click
-        OpenFileDialog1.Filter = "txtファイル(*.txt)|*.txt|画像ファイル(*.jpg *.gif *.bmp *.png)|*.jpg;*.gif;*.bmp *.png|全てのファイル|*.*"
+        OpenFileDialog1.Filter = "txtファイル(*.txt)|*.txt|画像ファイル(*.jpg *.gif *.bmp *.png)|*.jpg;*.gif;*.bmp;*.png|全てのファイル|*.*"
         ' FilterIndex is 1-based, so 2 selects the image entry.
         OpenFileDialog1.FilterIndex = 2
         OpenFileDialog1.FileName = ""
@@ -50,6 +51,7 @@ Partial Public Class Form1
             画像ファイル名 = OpenFileDialog1.FileName
             ' Image.FromFile keeps the file locked while the image is in use.
             Dim img As Image = Image.FromFile(OpenFileDialog1.FileName.Replace("\", "/"))
+            If Me.PictureBox2.Image IsNot Nothing Then Me.PictureBox2.Image.Dispose()
             Me.PictureBox2.Image = img
         End If
 
@@ -59,18 +61,20 @@ Partial Public Class Form1
             data(5, suu) = 2
             If data(1, suu - 1) = data(3, suu) Then
                 data(3, suu) = data(3, suu) + Math.Abs(data(2, suu - 1) - data(4, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(4, suu) - data(2, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(4, suu) - data(2, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(4, suu) - data(2, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
 
             If data(2, suu - 1) = data(4, suu) Then
                 data(4, suu) = data(4, suu) + Math.Abs(data(1, suu - 1) - data(3, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(3, suu) - data(1, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(3, suu) - data(1, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(3, suu) - data(1, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
             ren = 1
             PictureBox1.Cursor = System.Windows.Forms.Cursors.Cross
@@ -90,18 +94,20 @@ Partial Public Class Form1
             data(5, suu) = 2
             If data(1, suu - 1) = data(3, suu) Then
                 data(3, suu) = data(3, suu) + Math.Abs(data(2, suu - 1) - data(4, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(4, suu) - data(2, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(4, suu) - data(2, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(4, suu) - data(2, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
 
             If data(2, suu - 1) = data(4, suu) Then
                 data(4, suu) = data(4, suu) + Math.Abs(data(1, suu - 1) - data(3, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(3, suu) - data(1, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(3, suu) - data(1, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(3, suu) - data(1, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
             ren = 1
             PictureBox1.Cursor = System.Windows.Forms.Cursors.Cross
@@ -139,12 +145,13 @@ Partial Public Class Form1
     End Sub
 
     Private Sub テクスチャーToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles テクスチャーToolStripMenuItem1.Click
-        OpenFileDialog1.Filter = "txtファイル(*.txt)|*.txt|画像ファイル(*.jpg *.gif *.bmp *.png)|*.jpg;*.gif;*.bmp *.png|全てのファイル|*.*"
+        OpenFileDialog1.Filter = "txtファイル(*.txt)|*.txt|画像ファイル(*.jpg *.gif *.bmp *.png)|*.jpg;*.gif;*.bmp;*.png|全てのファイル|*.*"
         OpenFileDialog1.FilterIndex = 2
         OpenFileDialog1.FileName = ""
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
             画像ファイル名 = OpenFileDialog1.FileName
             Dim img As Image = Image.FromFile(OpenFileDialog1.FileName.Replace("\", "/"))
+            If Me.PictureBox2.Image IsNot Nothing Then Me.PictureBox2.Image.Dispose()
             Me.PictureBox2.Image = img
         End If
 

@@ -101,20 +101,22 @@ Partial Public Class Form1
                 data(3, suu) = data(3, suu) + Math.Abs(data(2, suu - 1) - data(4, suu))
                 ' Both corners then move outward by a sixth of the height. With the numbers above,
                 ' 40/6 ≈ 6.67, so start becomes (93.33, 43.33) and end becomes (146.67, 96.67).
-                data(1, suu - 1) = data(1, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(4, suu) - data(2, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(4, suu) - data(2, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(4, suu) - data(2, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
 
             End If
             ' This test reads the values already changed above, so after a square widening it
             ' matches only when the height was zero.
             If data(2, suu - 1) = data(4, suu) Then
                 data(4, suu) = data(4, suu) + Math.Abs(data(1, suu - 1) - data(3, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(3, suu) - data(1, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(3, suu) - data(1, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(3, suu) - data(1, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
 
             ren = 1
@@ -152,18 +154,20 @@ Partial Public Class Form1
 
             If data(1, suu - 1) = data(3, suu) Then
                 data(3, suu) = data(3, suu) + Math.Abs(data(2, suu - 1) - data(4, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(4, suu) - data(2, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(4, suu) - data(2, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(4, suu) - data(2, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(4, suu) - data(2, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
 
             End If
             If data(2, suu - 1) = data(4, suu) Then
                 data(4, suu) = data(4, suu) + Math.Abs(data(1, suu - 1) - data(3, suu))
-                data(1, suu - 1) = data(1, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(2, suu - 1) = data(2, suu - 1) - (data(3, suu) - data(1, suu - 1)) / 6
-                data(3, suu) = data(3, suu) + (data(3, suu) - data(1, suu - 1)) / 6
-                data(4, suu) = data(4, suu) + (data(3, suu) - data(1, suu - 1)) / 6
+                Dim 広げ幅 As Single = (data(3, suu) - data(1, suu - 1)) / 6
+                data(1, suu - 1) = data(1, suu - 1) - 広げ幅
+                data(2, suu - 1) = data(2, suu - 1) - 広げ幅
+                data(3, suu) = data(3, suu) + 広げ幅
+                data(4, suu) = data(4, suu) + 広げ幅
             End If
 
             ren = 1
@@ -669,7 +673,7 @@ Partial Public Class Form1
                     If data(2, i) = 0 Then data(2, i) = data(2, i) + 0.01
                 End If
 
-                If data(3, i) <> 2 Then
+                If data(3, i) <> 0 Then
                     data(3, i) = data(3, i) - n
                     If data(3, i) = 0 Then data(3, i) = data(3, i) + 0.01
                 End If
@@ -946,7 +950,7 @@ Partial Public Class Form1
 
                 ElseIf x1 > x2 And y1 > y2 Then
                     myBrush.Color = Color.FromArgb(赤2, 緑2, 青2)
-                    g.FillPie(myBrush, x1 - xx * i, y1 - yy * i, data(6, suu - 1) + 太さ調整 * i, data(6, suu - 1) + 太さ調整 * i, 0, 360)
+                    g.FillPie(myBrush, x1 - xx * i, y1 - yy * i, data(6, suu - 2) + 太さ調整 * i, data(6, suu - 2) + 太さ調整 * i, 0, 360)
 
                     myBrush.Color = Color.FromArgb(赤2, 緑2, 青2)
                     g.FillPie(myBrush, x1 - xx * i, y1 - yy * i, 太1, 太1, 0, 360)
@@ -962,7 +966,7 @@ Partial Public Class Form1
 
                 ElseIf x1 = x2 And y1 > y2 Then
                     myBrush.Color = Color.FromArgb(赤2, 緑2, 青2)
-                    g.FillPie(myBrush, x1, y1 - yy * i, data(6, suu - 1) + 太さ調整 * i, data(6, suu - 1) + 太さ調整 * i, 0, 360)
+                    g.FillPie(myBrush, x1, y1 - yy * i, data(6, suu - 2) + 太さ調整 * i, data(6, suu - 2) + 太さ調整 * i, 0, 360)
 
 
                     myBrush.Color = Color.FromArgb(赤2, 緑2, 青2)
@@ -970,7 +974,7 @@ Partial Public Class Form1
 
                 Else
                     myBrush.Color = Color.FromArgb(赤2, 緑2, 青2)
-                    g.FillPie(myBrush, x1 + xx * i, y1 + yy * i, data(6, suu - 1) + 太さ調整 * i, data(6, suu - 1) + 太さ調整 * i, 0, 360)
+                    g.FillPie(myBrush, x1 + xx * i, y1 + yy * i, data(6, suu - 2) + 太さ調整 * i, data(6, suu - 2) + 太さ調整 * i, 0, 360)
 
                 End If
 
