@@ -276,7 +276,7 @@ Partial Public Class Form1
                     If 高さ > data(4, i) Then 高さ = data(4, i)
                 End If
 
-                If data(1, i) > maxx And data(5, suu) <> 2 _
+                If data(1, i) > maxx And data(5, i) <> 2 _
                 And data(5, i) < 60 Then
                     maxx = data(1, i)
                 End If
@@ -368,7 +368,6 @@ Partial Public Class Form1
         minx = 0
 
         i = 1
-        ' This keeps suu at 1 or more for the data(5, suu) read in the bounds loop.
         If suu < 1 Then
             suu = 1
         End If
@@ -397,7 +396,7 @@ Partial Public Class Form1
                     If 高さ > data(4, i) Then 高さ = data(4, i)
                 End If
 
-                If data(1, i) > maxx And data(5, suu) <> 2 _
+                If data(1, i) > maxx And data(5, i) <> 2 _
                 And data(5, i) < 50 Then
                     maxx = data(1, i)
                 End If

@@ -210,4 +210,23 @@ Public Class 描画Tests
                Assert.Equal(New Size(150, 200), f.PictureBox1.Image.Size)
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub 拡大縮小は最後の行が2でも始点で幅を合わせる()
+        実行(Sub(f)
+               ' 右の始点 (300, 100) から左の (100, 150) へ描いた円。suu は最後の 2 の行
+               Dim 円 = Sub()
+                           f.data(1, 1) = 300 : f.data(2, 1) = 100 : f.data(5, 1) = 11 : f.data(6, 1) = 10
+                           f.data(3, 2) = 100 : f.data(4, 2) = 150 : f.data(5, 2) = 2 : f.data(6, 2) = 10
+                           f.suu = 2
+                       End Sub
+               f.Label5.Text = "0" : f.太さ = 12
+               円()
+               f.拡大縮小()
+               Assert.InRange(f.data(1, 1) - f.data(3, 2), f.PictureBox1.Width - 1, f.PictureBox1.Width + 1)
+               円()
+               f.拡大縮小2()
+               Assert.InRange(f.data(1, 1) - f.data(3, 2), f.PictureBox1.Width - 1, f.PictureBox1.Width + 1)
+           End Sub)
+    End Sub
 End Class
