@@ -630,6 +630,7 @@ Partial Public Class Form1
 
         Dim dpx As Single
         Dim dpy As Single
+        Dim 元x As Single
 
         dpx = dp_x
 
@@ -657,7 +658,8 @@ Partial Public Class Form1
 
         i = 開始
         Do While data(5, i) <> 0
-            If data(1, i) <> 0 And data(5, i) < 50 Then
+            元x = data(1, i)
+            If data(1, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
                 dpx = data(1, i) - dp_x
                 dpy = data(2, i) - dp_y
                 ' The picture centre is subtracted here but never added back, so rotated points
@@ -666,8 +668,8 @@ Partial Public Class Form1
                 data(1, i) = Math.Cos(x_deg) * dpx - _
                     Math.Sin(x_deg) * dpy
             End If
-            If data(2, i) <> 0 And data(5, i) < 50 Then
-                dpx = data(1, i) - dp_x
+            If data(2, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
+                dpx = 元x - dp_x
                 dpy = data(2, i) - dp_y
                 data(2, i) = Math.Sin(x_deg) * dpx + _
                     Math.Cos(x_deg) * dpy
@@ -679,6 +681,7 @@ Partial Public Class Form1
                 End If
             End If
 
+            元x = data(3, i)
             If data(3, i) <> 0 And data(5, i) < 50 Then
                 dpx = data(3, i) - dp_x
                 dpy = data(4, i) - dp_y
@@ -686,15 +689,10 @@ Partial Public Class Form1
                     Math.Sin(x_deg) * dpy
             End If
             If data(4, i) <> 0 And data(5, i) < 50 Then
-                dpx = data(3, i) - dp_x
+                dpx = 元x - dp_x
                 dpy = data(4, i) - dp_y
-                If 拡張設定 = 1 Then
-                    data(4, i) = Math.Sin(x_deg) * dpx * 1.0003 + _
-                        Math.Cos(x_deg) * dpy * 1.0003
-                Else
-                    data(4, i) = Math.Sin(x_deg) * dpx * 1.0337 + _
-                        Math.Cos(x_deg) * dpy * 1.0337
-                End If
+                data(4, i) = Math.Sin(x_deg) * dpx + _
+                    Math.Cos(x_deg) * dpy
 
             End If
 
@@ -745,6 +743,7 @@ Partial Public Class Form1
 
         Dim dpx As Single
         Dim dpy As Single
+        Dim 元x As Single
 
         dpx = dp_x
 
@@ -765,14 +764,15 @@ Partial Public Class Form1
 
         i = 開始
         Do Until i = 終了 + 1
-            If data(1, i) <> 0 And data(5, i) < 50 Then
+            元x = data(1, i)
+            If data(1, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
                 dpx = data(1, i) - dp_x
                 dpy = data(2, i) - dp_y
                 data(1, i) = Math.Cos(x_deg) * dpx - _
                     Math.Sin(x_deg) * dpy
             End If
-            If data(2, i) <> 0 And data(5, i) < 50 Then
-                dpx = data(1, i) - dp_x
+            If data(2, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
+                dpx = 元x - dp_x
                 dpy = data(2, i) - dp_y
                 data(2, i) = Math.Sin(x_deg) * dpx + _
                     Math.Cos(x_deg) * dpy
@@ -782,6 +782,7 @@ Partial Public Class Form1
                 End If
             End If
 
+            元x = data(3, i)
             If data(3, i) <> 0 And data(5, i) < 50 Then
                 dpx = data(3, i) - dp_x
                 dpy = data(4, i) - dp_y
@@ -789,15 +790,10 @@ Partial Public Class Form1
                     Math.Sin(x_deg) * dpy
             End If
             If data(4, i) <> 0 And data(5, i) < 50 Then
-                dpx = data(3, i) - dp_x
+                dpx = 元x - dp_x
                 dpy = data(4, i) - dp_y
-                If 拡張設定 = 1 Then
-                    data(4, i) = Math.Sin(x_deg) * dpx * 1.0003 + _
-                        Math.Cos(x_deg) * dpy * 1.0003
-                Else
-                    data(4, i) = Math.Sin(x_deg) * dpx * 1.034 + _
-                        Math.Cos(x_deg) * dpy * 1.034
-                End If
+                data(4, i) = Math.Sin(x_deg) * dpx + _
+                    Math.Cos(x_deg) * dpy
 
             End If
             i = i + 1
@@ -829,6 +825,7 @@ Partial Public Class Form1
 
         Dim dpx As Single
         Dim dpy As Single
+        Dim 元x As Single
 
         If data(5, 開始) = 60 Then
             kx = data(1, 開始 + 1)
@@ -850,7 +847,8 @@ Partial Public Class Form1
 
         i = 開始
         Do While data(5, i) <> 0
-            If data(1, i) <> 0 And data(5, i) < 50 Then
+            元x = data(1, i)
+            If data(1, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
                 dpx = data(1, i) - dp_x
                 dpy = data(2, i) - dp_y
                 ' 6.28 is just under 2π, so 6.28 - x_deg turns the points by about x_deg, in the
@@ -858,8 +856,8 @@ Partial Public Class Form1
                 data(1, i) = Math.Cos(6.28 - x_deg) * dpx - _
                         Math.Sin(6.28 - x_deg) * dpy
             End If
-            If data(2, i) <> 0 And data(5, i) < 50 Then
-                dpx = data(1, i) - dp_x
+            If data(2, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
+                dpx = 元x - dp_x
                 dpy = data(2, i) - dp_y
                 data(2, i) = Math.Sin(6.28 - x_deg) * dpx + _
                     Math.Cos(6.28 - x_deg) * dpy
@@ -871,6 +869,7 @@ Partial Public Class Form1
                 End If
             End If
 
+            元x = data(3, i)
             If data(3, i) <> 0 And data(5, i) < 50 Then
                 dpx = data(3, i) - dp_x
                 dpy = data(4, i) - dp_y
@@ -878,15 +877,10 @@ Partial Public Class Form1
                     Math.Sin(6.28 - x_deg) * dpy
             End If
             If data(4, i) <> 0 And data(5, i) < 50 Then
-                dpx = data(3, i) - dp_x
+                dpx = 元x - dp_x
                 dpy = data(4, i) - dp_y
-                If 拡張設定 = 1 Then
-                    data(4, i) = Math.Sin(6.28 - x_deg) * dpx * 1.0003 + _
-                        Math.Cos(6.28 - x_deg) * dpy * 1.0003
-                Else
-                    data(4, i) = Math.Sin(6.28 - x_deg) * dpx * 1.035 + _
-                        Math.Cos(6.28 - x_deg) * dpy * 1.035
-                End If
+                data(4, i) = Math.Sin(6.28 - x_deg) * dpx + _
+                    Math.Cos(6.28 - x_deg) * dpy
 
             End If
             i = i + 1

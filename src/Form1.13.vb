@@ -13,6 +13,7 @@ Partial Public Class Form1
     Private Sub グラフィクス回転2_2()
         Dim cx, cy, cehy As Single
         Dim cehx As Single
+        Dim 元x As Single
         cehx = PictureBox1.Width / 2
         cehy = PictureBox1.Height / 2
 
@@ -27,13 +28,15 @@ Partial Public Class Form1
         Dim ka
         ka = 0.1816
         For i = 開始 To 終了
-            ' Zero coordinates and records of type 50 or above are left as they are.
-            If data(1, i) <> 0 And data(5, i) < 50 Then
+            ' Zero coordinates, the first pair of type-2 records and records of type 50 or above are
+            ' left as they are.
+            元x = data(1, i)
+            If data(1, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
                 cx = data(1, i) - cehx : cy = data(2, i) - cehy
                 data(1, i) = Math.Cos(6.28 - ka) * cx - Math.Sin(6.28 - ka) * cy
             End If
-            If data(2, i) <> 0 And data(5, i) < 50 Then
-                cx = data(1, i) - cehx : cy = data(2, i) - cehy
+            If data(2, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
+                cx = 元x - cehx : cy = data(2, i) - cehy
                 data(2, i) = Math.Sin(6.28 - ka) * cx + Math.Cos(6.28 - ka) * cy
             Else
                 If data(5, i - 1) = 50 Then
@@ -41,19 +44,14 @@ Partial Public Class Form1
                 End If
             End If
 
+            元x = data(3, i)
             If data(3, i) <> 0 And data(5, i) < 50 Then
                 cx = data(3, i) - cehx : cy = data(4, i) - cehy
                 data(3, i) = Math.Cos(6.28 - ka) * cx - Math.Sin(6.28 - ka) * cy
             End If
             If data(4, i) <> 0 And data(5, i) < 50 Then
-                cx = data(3, i) - cehx : cy = data(4, i) - cehy
-                ' The second y is stretched as well, by 1.0003 in extended mode or 1.034
-                ' otherwise.
-                If 拡張設定 = 1 Then
-                    data(4, i) = Math.Sin(6.28 - ka) * cx * 1.0003 + Math.Cos(6.28 - ka) * cy * 1.0003
-                Else
-                    data(4, i) = Math.Sin(6.28 - ka) * cx * 1.034 + Math.Cos(6.28 - ka) * cy * 1.034
-                End If
+                cx = 元x - cehx : cy = data(4, i) - cehy
+                data(4, i) = Math.Sin(6.28 - ka) * cx + Math.Cos(6.28 - ka) * cy
             End If
         Next i
         For i = 開始 To 終了

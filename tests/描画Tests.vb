@@ -212,6 +212,34 @@ Public Class 描画Tests
     End Sub
 
     <Fact>
+    Public Sub 座標回転は点を歪めず逆に回すと戻る()
+        実行(Sub(f)
+               ' 円 (11) の行は始点を 1,2 列と 3,4 列に同じく持ち、終点は次の 2 の行の 3,4 列 (その 2 列は角度 360)
+               f.NumericUpDown1.Value = 10
+               点を打つ(f, New Point(100, 100), New Point(200, 200))
+               f.塗りつぶすToolStripMenuItem2.PerformClick()
+               Dim 確かめる = Sub(dx As Single, dy As Single)
+                                  Assert.InRange(f.data(3, 1) - f.data(1, 1), -0.5, 0.5)
+                                  Assert.InRange(f.data(4, 1) - f.data(2, 1), -0.5, 0.5)
+                                  Assert.InRange(f.data(3, 2) - f.data(1, 1) - dx, -1, 1)
+                                  Assert.InRange(f.data(4, 2) - f.data(2, 1) - dy, -1, 1)
+                                  Assert.Equal(360.0F, f.data(2, 2))
+                              End Sub
+               ' (100, 100) を 0.1816 回すと (80.3, 116.4)
+               f.時計方向ToolStripMenuItem.PerformClick()
+               確かめる(80.3, 116.4)
+               f.反時計方向ToolStripMenuItem.PerformClick()
+               確かめる(100, 100)
+               ' 行追加 の回転 (開始 から K数 行)
+               f.開始 = 1 : f.Label5.Text = "1"
+               f.グラフィクス回転1_2()
+               確かめる(80.3, 116.4)
+               GetType(Form1).GetMethod("グラフィクス回転2_2", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
+               確かめる(100, 100)
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub 拡大縮小は最後の行が2でも始点で幅を合わせる()
         実行(Sub(f)
                ' 右の始点 (300, 100) から左の (100, 150) へ描いた円。suu は最後の 2 の行
