@@ -607,6 +607,11 @@ Partial Public Class Form1
             y1 = Math.Abs(data(4, i - 1) - data(4, i))
             x2 = Math.Abs(data(3, i) - data(3, i + 1))
             y2 = Math.Abs(data(4, i) - data(4, i + 1))
+            ' The last record has no next point, so its distance to the previous one counts twice.
+            If data(5, i + 1) = 0 Then
+                x2 = x1
+                y2 = y1
+            End If
             a = (Math.Sqrt(x1 ^ 2 + y1 ^ 2) + Math.Sqrt(x2 ^ 2 + y2 ^ 2)) / 2
             a = a * 0.8
             data(6, i) = data(6, i) - a
