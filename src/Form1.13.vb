@@ -468,6 +468,7 @@ Partial Public Class Form1
             Dim img As Image = Image.FromFile(OpenFileDialog1.FileName.Replace("\", "/"))
             g.DrawImage(img, New Rectangle(New Point(), img.Size), _
                      0, 0, img.Width, img.Height, GraphicsUnit.Pixel, ia)
+            img.Dispose()
         End If
     End Sub
     ''' <summary>
@@ -498,6 +499,7 @@ Partial Public Class Form1
             Dim img As Image = Image.FromFile(OpenFileDialog1.FileName.Replace("\", "/"))
             g.DrawImage(img, New Rectangle(New Point(0, 0), img.Size), _
                      0, 0, img.Width, img.Height, GraphicsUnit.Pixel, ia)
+            img.Dispose()
         End If
     End Sub
     Private Sub 重ね合わせ呼び出しToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 重ね合わせ呼び出しToolStripMenuItem.Click
