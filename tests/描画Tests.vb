@@ -257,4 +257,20 @@ Public Class 描画Tests
                Assert.InRange(f.data(1, 1) - f.data(3, 2), f.PictureBox1.Width - 1, f.PictureBox1.Width + 1)
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub 透明イメージは色の範囲の外の色を残す()
+        実行(Sub(f)
+               ' 今の色 (100, 100, 100) と太さ 1 で範囲は (95, 95, 95)～(105, 105, 105)。緑 200 は範囲の外
+               Dim 色 As Color = Color.FromArgb(105, 200, 100)
+               f.赤 = 100 : f.緑 = 100 : f.青 = 100 : f.太さ = 1
+               Dim 絵 As New Bitmap(100, 100)
+               Using g As Graphics = Graphics.FromImage(絵)
+                   g.Clear(色)
+               End Using
+               f.PictureBox1.Image = 絵
+               ダイアログを押しながら(Sub() f.透明イメージToolStripMenuItem.PerformClick())
+               Assert.Equal(色, 画面の絵(f).GetPixel(50, 50))
+           End Sub)
+    End Sub
 End Class
