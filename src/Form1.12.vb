@@ -276,7 +276,7 @@ Partial Public Class Form1
                     If 高さ > data(4, i) Then 高さ = data(4, i)
                 End If
 
-                If data(1, i) > maxx And data(5, suu) <> 2 _
+                If data(1, i) > maxx And data(5, i) <> 2 _
                 And data(5, i) < 60 Then
                     maxx = data(1, i)
                 End If
@@ -368,7 +368,6 @@ Partial Public Class Form1
         minx = 0
 
         i = 1
-        ' This keeps suu at 1 or more for the data(5, suu) read in the bounds loop.
         If suu < 1 Then
             suu = 1
         End If
@@ -397,7 +396,7 @@ Partial Public Class Form1
                     If 高さ > data(4, i) Then 高さ = data(4, i)
                 End If
 
-                If data(1, i) > maxx And data(5, suu) <> 2 _
+                If data(1, i) > maxx And data(5, i) <> 2 _
                 And data(5, i) < 50 Then
                     maxx = data(1, i)
                 End If
@@ -608,6 +607,11 @@ Partial Public Class Form1
             y1 = Math.Abs(data(4, i - 1) - data(4, i))
             x2 = Math.Abs(data(3, i) - data(3, i + 1))
             y2 = Math.Abs(data(4, i) - data(4, i + 1))
+            ' The last record has no next point, so its distance to the previous one counts twice.
+            If data(5, i + 1) = 0 Then
+                x2 = x1
+                y2 = y1
+            End If
             a = (Math.Sqrt(x1 ^ 2 + y1 ^ 2) + Math.Sqrt(x2 ^ 2 + y2 ^ 2)) / 2
             a = a * 0.8
             data(6, i) = data(6, i) - a
@@ -631,6 +635,7 @@ Partial Public Class Form1
 
         Dim dpx As Single
         Dim dpy As Single
+        Dim 元x As Single
 
         dpx = dp_x
 
@@ -658,7 +663,8 @@ Partial Public Class Form1
 
         i = 開始
         Do While data(5, i) <> 0
-            If data(1, i) <> 0 And data(5, i) < 50 Then
+            元x = data(1, i)
+            If data(1, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
                 dpx = data(1, i) - dp_x
                 dpy = data(2, i) - dp_y
                 ' The picture centre is subtracted here but never added back, so rotated points
@@ -667,8 +673,8 @@ Partial Public Class Form1
                 data(1, i) = Math.Cos(x_deg) * dpx - _
                     Math.Sin(x_deg) * dpy
             End If
-            If data(2, i) <> 0 And data(5, i) < 50 Then
-                dpx = data(1, i) - dp_x
+            If data(2, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
+                dpx = 元x - dp_x
                 dpy = data(2, i) - dp_y
                 data(2, i) = Math.Sin(x_deg) * dpx + _
                     Math.Cos(x_deg) * dpy
@@ -680,6 +686,7 @@ Partial Public Class Form1
                 End If
             End If
 
+            元x = data(3, i)
             If data(3, i) <> 0 And data(5, i) < 50 Then
                 dpx = data(3, i) - dp_x
                 dpy = data(4, i) - dp_y
@@ -687,15 +694,10 @@ Partial Public Class Form1
                     Math.Sin(x_deg) * dpy
             End If
             If data(4, i) <> 0 And data(5, i) < 50 Then
-                dpx = data(3, i) - dp_x
+                dpx = 元x - dp_x
                 dpy = data(4, i) - dp_y
-                If 拡張設定 = 1 Then
-                    data(4, i) = Math.Sin(x_deg) * dpx * 1.0003 + _
-                        Math.Cos(x_deg) * dpy * 1.0003
-                Else
-                    data(4, i) = Math.Sin(x_deg) * dpx * 1.0337 + _
-                        Math.Cos(x_deg) * dpy * 1.0337
-                End If
+                data(4, i) = Math.Sin(x_deg) * dpx + _
+                    Math.Cos(x_deg) * dpy
 
             End If
 
@@ -746,6 +748,7 @@ Partial Public Class Form1
 
         Dim dpx As Single
         Dim dpy As Single
+        Dim 元x As Single
 
         dpx = dp_x
 
@@ -766,14 +769,15 @@ Partial Public Class Form1
 
         i = 開始
         Do Until i = 終了 + 1
-            If data(1, i) <> 0 And data(5, i) < 50 Then
+            元x = data(1, i)
+            If data(1, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
                 dpx = data(1, i) - dp_x
                 dpy = data(2, i) - dp_y
                 data(1, i) = Math.Cos(x_deg) * dpx - _
                     Math.Sin(x_deg) * dpy
             End If
-            If data(2, i) <> 0 And data(5, i) < 50 Then
-                dpx = data(1, i) - dp_x
+            If data(2, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
+                dpx = 元x - dp_x
                 dpy = data(2, i) - dp_y
                 data(2, i) = Math.Sin(x_deg) * dpx + _
                     Math.Cos(x_deg) * dpy
@@ -783,6 +787,7 @@ Partial Public Class Form1
                 End If
             End If
 
+            元x = data(3, i)
             If data(3, i) <> 0 And data(5, i) < 50 Then
                 dpx = data(3, i) - dp_x
                 dpy = data(4, i) - dp_y
@@ -790,15 +795,10 @@ Partial Public Class Form1
                     Math.Sin(x_deg) * dpy
             End If
             If data(4, i) <> 0 And data(5, i) < 50 Then
-                dpx = data(3, i) - dp_x
+                dpx = 元x - dp_x
                 dpy = data(4, i) - dp_y
-                If 拡張設定 = 1 Then
-                    data(4, i) = Math.Sin(x_deg) * dpx * 1.0003 + _
-                        Math.Cos(x_deg) * dpy * 1.0003
-                Else
-                    data(4, i) = Math.Sin(x_deg) * dpx * 1.034 + _
-                        Math.Cos(x_deg) * dpy * 1.034
-                End If
+                data(4, i) = Math.Sin(x_deg) * dpx + _
+                    Math.Cos(x_deg) * dpy
 
             End If
             i = i + 1
@@ -830,6 +830,7 @@ Partial Public Class Form1
 
         Dim dpx As Single
         Dim dpy As Single
+        Dim 元x As Single
 
         If data(5, 開始) = 60 Then
             kx = data(1, 開始 + 1)
@@ -851,7 +852,8 @@ Partial Public Class Form1
 
         i = 開始
         Do While data(5, i) <> 0
-            If data(1, i) <> 0 And data(5, i) < 50 Then
+            元x = data(1, i)
+            If data(1, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
                 dpx = data(1, i) - dp_x
                 dpy = data(2, i) - dp_y
                 ' 6.28 is just under 2π, so 6.28 - x_deg turns the points by about x_deg, in the
@@ -859,8 +861,8 @@ Partial Public Class Form1
                 data(1, i) = Math.Cos(6.28 - x_deg) * dpx - _
                         Math.Sin(6.28 - x_deg) * dpy
             End If
-            If data(2, i) <> 0 And data(5, i) < 50 Then
-                dpx = data(1, i) - dp_x
+            If data(2, i) <> 0 And data(5, i) <> 2 And data(5, i) < 50 Then
+                dpx = 元x - dp_x
                 dpy = data(2, i) - dp_y
                 data(2, i) = Math.Sin(6.28 - x_deg) * dpx + _
                     Math.Cos(6.28 - x_deg) * dpy
@@ -872,6 +874,7 @@ Partial Public Class Form1
                 End If
             End If
 
+            元x = data(3, i)
             If data(3, i) <> 0 And data(5, i) < 50 Then
                 dpx = data(3, i) - dp_x
                 dpy = data(4, i) - dp_y
@@ -879,15 +882,10 @@ Partial Public Class Form1
                     Math.Sin(6.28 - x_deg) * dpy
             End If
             If data(4, i) <> 0 And data(5, i) < 50 Then
-                dpx = data(3, i) - dp_x
+                dpx = 元x - dp_x
                 dpy = data(4, i) - dp_y
-                If 拡張設定 = 1 Then
-                    data(4, i) = Math.Sin(6.28 - x_deg) * dpx * 1.0003 + _
-                        Math.Cos(6.28 - x_deg) * dpy * 1.0003
-                Else
-                    data(4, i) = Math.Sin(6.28 - x_deg) * dpx * 1.035 + _
-                        Math.Cos(6.28 - x_deg) * dpy * 1.035
-                End If
+                data(4, i) = Math.Sin(6.28 - x_deg) * dpx + _
+                    Math.Cos(6.28 - x_deg) * dpy
 
             End If
             i = i + 1
