@@ -323,117 +323,120 @@ Partial Public Class Form1
             Dim 作業, 処理データ As String
             ファイル名 = OpenFileDialog1.FileName
             ' Legacy .mem files are read as Shift-JIS. Every data line needs at least ten comma
-            ' fields, or the Split indexing throws.
-            Dim myReader As New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("shift-jis"))
-            Me.Refresh() 'すべてクリア
-            Call 描画データ初期化()
-            作業 = myReader.ReadLine()
-            処理データ = 作業.Split(",")(0)
-            If 処理データ <> "" Then
-                回転角 = 処理データ
-            Else
-                回転角 = 0
-            End If
-            Call 線情報()
-            作業 = myReader.ReadLine()
-            i = 1
-            While Not IsNothing(作業)
-                ' Lines whose leading field is 0 or not a number are skipped without using a row.
-                If Val(作業) <> 0 Then
-                    処理データ = 作業.Split(",")(1)
-                    If 処理データ <> "" Then
-                        data(1, i) = Val(作業.Split(",")(1))
-                        data(2, i) = Val(作業.Split(",")(2))
-                        data(3, i) = Val(作業.Split(",")(3))
-                        data(4, i) = Val(作業.Split(",")(4))
-                        data(5, i) = Val(作業.Split(",")(5))
-                        ' Type 3 becomes 2 after a type 10 row and 10 otherwise; type 4 always
-                        ' ends as 2.
-                        If data(5, i) = 3 Then
-                            If data(5, i - 1) = 10 Then
-                                data(5, i) = 2
-                            Else
-                                data(5, i) = 10
+            ' fields, or the Split indexing throws. An empty file loads as rotation 0 with no rows.
+            Using myReader As New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("shift-jis"))
+                Me.Refresh() 'すべてクリア
+                Call 描画データ初期化()
+                作業 = myReader.ReadLine()
+                処理データ = Split(作業, ",")(0)
+                If 処理データ <> "" Then
+                    回転角 = 処理データ
+                Else
+                    回転角 = 0
+                End If
+                Call 線情報()
+                作業 = myReader.ReadLine()
+                i = 1
+                While Not IsNothing(作業)
+                    ' Lines whose leading field is 0 or not a number are skipped without using a row.
+                    If Val(作業) <> 0 Then
+                        処理データ = 作業.Split(",")(1)
+                        If 処理データ <> "" Then
+                            data(1, i) = Val(作業.Split(",")(1))
+                            data(2, i) = Val(作業.Split(",")(2))
+                            data(3, i) = Val(作業.Split(",")(3))
+                            data(4, i) = Val(作業.Split(",")(4))
+                            data(5, i) = Val(作業.Split(",")(5))
+                            ' Type 3 becomes 2 after a type 10 row and 10 otherwise; type 4 always
+                            ' ends as 2.
+                            If data(5, i) = 3 Then
+                                If data(5, i - 1) = 10 Then
+                                    data(5, i) = 2
+                                Else
+                                    data(5, i) = 10
+                                End If
+                            End If
+                            If data(5, i) = 4 Then
+                                If data(5, i - 1) = 2 Then
+                                Else
+                                    data(5, i) = 2
+                                End If
                             End If
                         End If
-                        If data(5, i) = 4 Then
-                            If data(5, i - 1) = 2 Then
-                            Else
-                                data(5, i) = 2
-                            End If
+                        data(6, i) = Val(作業.Split(",")(6))
+                        data(7, i) = Val(作業.Split(",")(7))
+                        data(8, i) = Val(作業.Split(",")(8))
+                        data(9, i) = Val(作業.Split(",")(9))
+                        ' Positive coordinates are divided by 14, so a stored 1400 becomes 100. Zero
+                        ' and negative values are kept.
+                        If data(1, i) > 0 Then
+                            data(1, i) = data(1, i) / 14
+                        End If
+                        If data(2, i) > 0 Then
+                            data(2, i) = data(2, i) / 14
+                        End If
+                        If data(3, i) > 0 Then
+                            data(3, i) = data(3, i) / 14
+                        End If
+                        If data(4, i) > 0 Then
+                            data(4, i) = data(4, i) / 14
+                        End If
+                        ' Thickness is rescaled so a stored 70 equals the current 太さ. For example, 140
+                        ' with 太さ 10 gives 20, and the result never drops below 3.
+                        If data(6, i) > 0 Then
+                            data(6, i) = data(6, i) / 70 * 太さ
+                        End If
+                        If data(6, i) < 3 Then
+                            data(6, i) = 3
+                        End If
+                        If data(7, i) > 255 Then
+                            data(7, i) = 255
+                        End If
+                        If data(8, i) > 255 Then
+                            data(8, i) = 255
+                        End If
+                        If data(9, i) > 255 Then
+                            data(9, i) = 255
+                        End If
+                        If data(5, i) = 2 Then
+                            data(2, i) = 0
                         End If
                     End If
-                    data(6, i) = Val(作業.Split(",")(6))
-                    data(7, i) = Val(作業.Split(",")(7))
-                    data(8, i) = Val(作業.Split(",")(8))
-                    data(9, i) = Val(作業.Split(",")(9))
-                    ' Positive coordinates are divided by 14, so a stored 1400 becomes 100. Zero
-                    ' and negative values are kept.
-                    If data(1, i) > 0 Then
-                        data(1, i) = data(1, i) / 14
-                    End If
-                    If data(2, i) > 0 Then
-                        data(2, i) = data(2, i) / 14
-                    End If
-                    If data(3, i) > 0 Then
-                        data(3, i) = data(3, i) / 14
-                    End If
-                    If data(4, i) > 0 Then
-                        data(4, i) = data(4, i) / 14
-                    End If
-                    ' Thickness is rescaled so a stored 70 equals the current 太さ. For example, 140
-                    ' with 太さ 10 gives 20, and the result never drops below 3.
-                    If data(6, i) > 0 Then
-                        data(6, i) = data(6, i) / 70 * 太さ
-                    End If
-                    If data(6, i) < 3 Then
-                        data(6, i) = 3
-                    End If
-                    If data(7, i) > 255 Then
-                        data(7, i) = 255
-                    End If
-                    If data(8, i) > 255 Then
-                        data(8, i) = 255
-                    End If
-                    If data(9, i) > 255 Then
-                        data(9, i) = 255
-                    End If
+                    作業 = myReader.ReadLine()
                     If data(5, i) = 2 Then
+                        data(1, i) = 0
                         data(2, i) = 0
                     End If
-                End If
-                作業 = myReader.ReadLine()
-                If data(5, i) = 2 Then
-                    data(1, i) = 0
-                    data(2, i) = 0
-                End If
-                ' A row of any type other than 1, 2 or 10 is overwritten by the next line because
-                ' the index does not advance.
-                If data(5, i) <> 1 And data(5, i) <> 2 And data(5, i) <> 10 Then
-                    i = i - 1
-                End If
-                ' Two type 1 rows in a row both get thickness 1. Two type 10 rows also get
-                ' thickness 1, and the second is overwritten.
-                If data(5, i) = 1 And data(5, i - 1) = 1 Then
-                    data(6, i - 1) = 1
-                    data(6, i) = 1
-                End If
-                If data(5, i) = 10 And data(5, i - 1) = 10 Then
-                    data(6, i - 1) = 1
-                    data(6, i) = 1
-                    i = i - 1
-                End If
-                If data(7, i) = 256 And data(8, i) = 256 And data(9, i) = 256 Then
-                End If
-                If data(3, i) = data(3, i - 1) Then
-                End If
-                ' A row whose end point matches the previous row is overwritten by the next line.
-                If data(3, i) = data(3, i - 1) And data(4, i) = data(4, i - 1) Then
-                    i = i - 1
-                End If
-                i = i + 1
-            End While
-            myReader.Close()
+                    ' A row of any type other than 1, 2 or 10 is overwritten by the next line because
+                    ' the index does not advance, and the checks against the previous row are skipped.
+                    If data(5, i) <> 1 And data(5, i) <> 2 And data(5, i) <> 10 Then
+                        Continue While
+                    End If
+                    ' Two type 1 rows in a row both get thickness 1. Two type 10 rows also get
+                    ' thickness 1, and the second is overwritten.
+                    If data(5, i) = 1 And data(5, i - 1) = 1 Then
+                        data(6, i - 1) = 1
+                        data(6, i) = 1
+                    End If
+                    If data(5, i) = 10 And data(5, i - 1) = 10 Then
+                        data(6, i - 1) = 1
+                        data(6, i) = 1
+                        i = i - 1
+                    End If
+                    If data(7, i) = 256 And data(8, i) = 256 And data(9, i) = 256 Then
+                    End If
+                    If data(3, i) = data(3, i - 1) Then
+                    End If
+                    ' A row whose end point matches the previous row is overwritten by the next line.
+                    If data(3, i) = data(3, i - 1) And data(4, i) = data(4, i - 1) Then
+                        i = i - 1
+                    End If
+                    i = i + 1
+                End While
+                ' A rejected last line is left in row i; type 0 ends the table there.
+                data(5, i) = 0
+                myReader.Close()
+            End Using
             Call 拡大縮小()
             Call センタリング() : Call センタリング() : Call センタリング()
             描画タイプ = 2 : Call 描画()
@@ -450,104 +453,107 @@ Partial Public Class Form1
             Dim n As Integer
             Dim j As Integer
             Dim マジック As Integer
-            ファイル名 = OpenFileDialog1.FileName
-            Dim myReader As New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("shift-jis"))
-            Me.Refresh() 'すべてクリア
-            Call 描画データ初期化()
-            ' The first eight lines are skipped. The ninth holds the frame length in its first
-            ' field, and an empty field gives サイクル 0.
-            For n = 1 To 8 Step 1
-                作業 = myReader.ReadLine()
-            Next n
-            作業 = myReader.ReadLine()
-            処理データ = 作業.Split(",")(0)
-            If 処理データ <> "" Then
-                サイクル = 処理データ
-            Else
-                サイクル = 0
-            End If
-            Call 線情報()
-            作業 = myReader.ReadLine()
-            i = 1 : n = 0
-            Dim 要素数 As Integer
             Dim 彩り As Integer
-            ' Each frame is サイクル points followed by one type 70 separator row, so frame k starts
-            ' at row (k-1)*(サイクル+1)+1; with サイクル 9, frame 2 starts at row 11.
-            Do While Not IsNothing(作業)
-                If Val(作業) <> 0 Then
-                    If 作業 <> "e" Then
-                        処理データ = 作業.Split(",")(0)
-                        要素数 = 1
-                        For j = 1 To Len(作業)
-                            If Mid(作業, j, 1) = "," Then
-                                要素数 = 要素数 + 1
-                            End If
-                        Next j
-                        ' A line whose first two fields are both 0 starts a new figure; the
-                        ' following line is read as its start point, stored as type 1, and the
-                        ' color step restarts at 0.
-                        If Val(作業.Split(",")(0)) = 0 And Val(作業.Split(",")(1)) = 0 Then
-                            作業 = myReader.ReadLine()
-                            彩り = 0
-                            ren = 1
-                            data(1, i) = Val(作業.Split(",")(0))
-                            data(2, i) = Val(作業.Split(",")(1))
-                            ' 要素数 is the comma count plus one. Exactly three fields means the line
-                            ' carries a third coordinate, kept in column 10 and as text in 文字.
-                            If 要素数 = 3 Then
-                                data(10, i) = Val(作業.Split(",")(2)) : 文字(i) = 作業.Split(",")(2)
-                            End If
-                            data(5, i) = ren
-                        ElseIf i = 1 Then
-                            ren = 1
-                            data(1, i) = Val(作業.Split(",")(0))
-                            data(2, i) = Val(作業.Split(",")(1))
-                            If 要素数 = 3 Then
-                                data(10, i) = Val(作業.Split(",")(2)) : 文字(i) = 作業.Split(",")(2)
-                            End If
-                            data(5, i) = ren
-                        Else
-                            彩り = 彩り + 40
-                            If 彩り > 255 Then
+            ファイル名 = OpenFileDialog1.FileName
+            Using myReader As New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("shift-jis"))
+                Me.Refresh() 'すべてクリア
+                Call 描画データ初期化()
+                ' The first eight lines are skipped. The ninth holds the frame length in its first
+                ' field, and an empty or missing field gives サイクル 0.
+                For n = 1 To 8 Step 1
+                    作業 = myReader.ReadLine()
+                Next n
+                作業 = myReader.ReadLine()
+                処理データ = Split(作業, ",")(0)
+                If 処理データ <> "" Then
+                    サイクル = 処理データ
+                Else
+                    サイクル = 0
+                End If
+                Call 線情報()
+                作業 = myReader.ReadLine()
+                i = 1 : n = 0
+                Dim 要素数 As Integer
+                ' Each frame is サイクル points followed by one type 70 separator row, so frame k starts
+                ' at row (k-1)*(サイクル+1)+1; with サイクル 9, frame 2 starts at row 11.
+                Do While Not IsNothing(作業)
+                    ' Point lines hold a comma, so one whose first field is 0 (such as the 0,0
+                    ' figure marker) is read as well.
+                    If Val(作業) <> 0 Or InStr(作業, ",") > 0 Then
+                        If 作業 <> "e" Then
+                            処理データ = 作業.Split(",")(0)
+                            要素数 = 1
+                            For j = 1 To Len(作業)
+                                If Mid(作業, j, 1) = "," Then
+                                    要素数 = 要素数 + 1
+                                End If
+                            Next j
+                            ' A line whose first two fields are both 0 starts a new figure; the
+                            ' following line is read as its start point, stored as type 1, and the
+                            ' color step restarts at 0.
+                            If Val(作業.Split(",")(0)) = 0 And Val(作業.Split(",")(1)) = 0 Then
+                                作業 = myReader.ReadLine()
                                 彩り = 0
+                                ren = 1
+                                data(1, i) = Val(作業.Split(",")(0))
+                                data(2, i) = Val(作業.Split(",")(1))
+                                ' 要素数 is the comma count plus one. Exactly three fields means the line
+                                ' carries a third coordinate, kept in column 10 and as text in 文字.
+                                If 要素数 = 3 Then
+                                    data(10, i) = Val(作業.Split(",")(2)) : 文字(i) = 作業.Split(",")(2)
+                                End If
+                                data(5, i) = ren
+                            ElseIf i = 1 Then
+                                ren = 1
+                                data(1, i) = Val(作業.Split(",")(0))
+                                data(2, i) = Val(作業.Split(",")(1))
+                                If 要素数 = 3 Then
+                                    data(10, i) = Val(作業.Split(",")(2)) : 文字(i) = 作業.Split(",")(2)
+                                End If
+                                data(5, i) = ren
+                            Else
+                                彩り = 彩り + 40
+                                If 彩り > 255 Then
+                                    彩り = 0
+                                End If
+                                ren = 2
+                                data(5, i) = ren
                             End If
-                            ren = 2
-                            data(5, i) = ren
-                        End If
-                        data(3, i) = Val(作業.Split(",")(0))
-                        data(4, i) = Val(作業.Split(",")(1))
-                        If 要素数 = 3 Then
-                            data(10, i) = Val(作業.Split(",")(2)) : 文字(i) = 作業.Split(",")(2)
-                        End If
-
-                        data(7, i) = 255 - 彩り : data(8, i) = 彩り : data(9, i) = 255 - 彩り
-
-
-                        ' The first point of every frame is forced to type 1 with equal start and
-                        ' end, so a frame never continues the previous frame's line.
-                        If n = 0 Then
-                            ren = 1
-                            data(1, i) = Val(作業.Split(",")(0))
-                            data(2, i) = Val(作業.Split(",")(1))
+                            data(3, i) = Val(作業.Split(",")(0))
+                            data(4, i) = Val(作業.Split(",")(1))
                             If 要素数 = 3 Then
                                 data(10, i) = Val(作業.Split(",")(2)) : 文字(i) = 作業.Split(",")(2)
                             End If
-                            data(5, i) = ren
-                        End If
-                        i = i + 1 : n = n + 1
-                        ' data and 文字 need room for one extra row per frame, since each separator
-                        ' takes its own index.
-                        If n = サイクル Then
-                            data(1, i) = 0 : data(2, i) = 0 : data(3, i) = 0 : data(4, i) = 0 : data(5, i) = 70 : data(10, i) = 0 : 文字(i) = ""
-                            彩り = 0
-                            i = i + 1 : n = 0
+
+                            data(7, i) = 255 - 彩り : data(8, i) = 彩り : data(9, i) = 255 - 彩り
+
+
+                            ' The first point of every frame is forced to type 1 with equal start and
+                            ' end, so a frame never continues the previous frame's line.
+                            If n = 0 Then
+                                ren = 1
+                                data(1, i) = Val(作業.Split(",")(0))
+                                data(2, i) = Val(作業.Split(",")(1))
+                                If 要素数 = 3 Then
+                                    data(10, i) = Val(作業.Split(",")(2)) : 文字(i) = 作業.Split(",")(2)
+                                End If
+                                data(5, i) = ren
+                            End If
+                            i = i + 1 : n = n + 1
+                            ' data and 文字 need room for one extra row per frame, since each separator
+                            ' takes its own index.
+                            If n = サイクル Then
+                                data(1, i) = 0 : data(2, i) = 0 : data(3, i) = 0 : data(4, i) = 0 : data(5, i) = 70 : data(10, i) = 0 : 文字(i) = ""
+                                彩り = 0
+                                i = i + 1 : n = 0
+                            End If
                         End If
                     End If
-                End If
-                作業 = myReader.ReadLine()
+                    作業 = myReader.ReadLine()
 
-            Loop
-            myReader.Close()
+                Loop
+                myReader.Close()
+            End Using
             Do While data(5, i) <> 0
                 data(6, i) = 10
                 i = i + 1
