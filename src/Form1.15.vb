@@ -81,208 +81,209 @@ Partial Public Class Form1
         Dim 配列 As String()
 
         ' Files are read as Shift-JIS, so text fields keep their Japanese characters.
-        Dim fstr As New System.IO.StreamReader(名前, System.Text.Encoding.GetEncoding("shift-jis"))
-        読込データ = fstr.ReadLine()
+        Using fstr As New System.IO.StreamReader(名前, System.Text.Encoding.GetEncoding("shift-jis"))
+            読込データ = fstr.ReadLine()
 
-        ' An empty header marks the file with 書太郎 = 1, which doubles every width below. The header
-        ' is then treated as "0", so 配列(0) is not empty and the data lines are still parsed.
-        書太郎 = 0
-        If 読込データ = "" Then
-            書太郎 = 1
-            読込データ = "0"
-        End If
+            ' An empty header marks the file with 書太郎 = 1, which doubles every width below. The header
+            ' is then treated as "0", so 配列(0) is not empty and the data lines are still parsed.
+            書太郎 = 0
+            If 読込データ = "" Then
+                書太郎 = 1
+                読込データ = "0"
+            End If
 
-        配列 = 読込データ.Split(",")
+            配列 = 読込データ.Split(",")
 
-        If 配列(0) <> "" Then
-            回転角 = 配列(0)
-        End If
+            If 配列(0) <> "" Then
+                回転角 = 配列(0)
+            End If
 
-        ' Label5 takes the header's first field only while it still shows "0".
-        If Label5.Text = "0" Then
-            Label5.Text = 配列(0)
-        End If
+            ' Label5 takes the header's first field only while it still shows "0".
+            If Label5.Text = "0" Then
+                Label5.Text = 配列(0)
+            End If
 
-        線情報()
+            線情報()
 
-        読込データ = fstr.ReadLine()
-        ' Data rows start at 行 (1 in 再呼出). Row 0 is left as cleared and is read only by the look-back checks.
-        i = 行
+            読込データ = fstr.ReadLine()
+            ' Data rows start at 行 (1 in 再呼出). Row 0 is left as cleared and is read only by the look-back checks.
+            i = 行
 
-        ' Reading stops at end of file or at the first line whose leading number is 99999. Any
-        ' lines after that marker are ignored.
-        While (IsNothing(読込データ) Or Val(読込データ) = 99999) = False
+            ' Reading stops at end of file or at the first line whose leading number is 99999. Any
+            ' lines after that marker are ignored.
+            While (IsNothing(読込データ) Or Val(読込データ) = 99999) = False
 
-            ' A line whose leading number is 0 or not numeric is skipped, but i still advances, so
-            ' a row index always equals the line's position after the header.
-            If Val(読込データ) <> 0 Then
+                ' A line whose leading number is 0 or not numeric is skipped, but i still advances, so
+                ' a row index always equals the line's position after the header.
+                If Val(読込データ) <> 0 Then
 
-                ' On the first pass 配列 still holds the header fields, so a header starting with a
-                ' comma stops every line from being parsed. After that it holds the previous data
-                ' line, whose first field passed the Val check and so is never empty.
-                If 配列(0) <> "" Then
+                    ' On the first pass 配列 still holds the header fields, so a header starting with a
+                    ' comma stops every line from being parsed. After that it holds the previous data
+                    ' line, whose first field passed the Val check and so is never empty.
+                    If 配列(0) <> "" Then
 
-                    配列 = 読込データ.Split(",")
+                        配列 = 読込データ.Split(",")
 
-                    data(1, i) = Val(配列(1))
-                    data(2, i) = Val(配列(2))
-                    data(3, i) = Val(配列(3))
-                    data(4, i) = Val(配列(4))
-                    data(5, i) = Val(配列(5))
-                    data(6, i) = Val(配列(6))
-                    ' Widths below 1 are raised to 1 before doubling, so a 書太郎 file ends with at
-                    ' least 2. Example: width 0 becomes 1, then 2.
-                    If data(6, i) < 1 Then
+                        data(1, i) = Val(配列(1))
+                        data(2, i) = Val(配列(2))
+                        data(3, i) = Val(配列(3))
+                        data(4, i) = Val(配列(4))
+                        data(5, i) = Val(配列(5))
+                        data(6, i) = Val(配列(6))
+                        ' Widths below 1 are raised to 1 before doubling, so a 書太郎 file ends with at
+                        ' least 2. Example: width 0 becomes 1, then 2.
+                        If data(6, i) < 1 Then
+                            data(6, i) = 1
+                        End If
+                        If 書太郎 = 1 Then
+                            data(6, i) = data(6, i) * 2
+                        End If
+                        data(7, i) = Val(配列(7))
+                        data(8, i) = Val(配列(8))
+                        data(9, i) = Val(配列(9))
+
+                        ' For these line types fields 3 and 4 are zeroed whatever the file holds.
+                        If data(5, i) = 60 Or data(5, i) = 61 Or data(5, i) = 70 Or data(5, i) = 90 Or data(5, i) = 91 Or data(5, i) = 96 Then
+                            data(3, i) = 0
+                            data(4, i) = 0
+                        End If
+                    End If
+
+                    If data(5, i) = 100 Then
+                        作業フォルダ = "\MIDI関係"
+                        MIDI拡張設定 = 6
+                    End If
+
+                    ' A width of 1 is forced on up to six type-1 rows that directly follow a type-100
+                    ' row. This runs after the doubling, so it overrides it. Example: types 100,1,1,1
+                    ' give rows 2 to 4 width 1. At i = 1 the look-back reads row 0.
+                    If data(5, i - 1) = 100 And data(5, i) = 1 Then
                         data(6, i) = 1
                     End If
-                    If 書太郎 = 1 Then
-                        data(6, i) = data(6, i) * 2
-                    End If
-                    data(7, i) = Val(配列(7))
-                    data(8, i) = Val(配列(8))
-                    data(9, i) = Val(配列(9))
 
-                    ' For these line types fields 3 and 4 are zeroed whatever the file holds.
-                    If data(5, i) = 60 Or data(5, i) = 61 Or data(5, i) = 70 Or data(5, i) = 90 Or data(5, i) = 91 Or data(5, i) = 96 Then
-                        data(3, i) = 0
-                        data(4, i) = 0
-                    End If
-                End If
-
-                If data(5, i) = 100 Then
-                    作業フォルダ = "\MIDI関係"
-                    MIDI拡張設定 = 6
-                End If
-
-                ' A width of 1 is forced on up to six type-1 rows that directly follow a type-100
-                ' row. This runs after the doubling, so it overrides it. Example: types 100,1,1,1
-                ' give rows 2 to 4 width 1. At i = 1 the look-back reads row 0.
-                If data(5, i - 1) = 100 And data(5, i) = 1 Then
-                    data(6, i) = 1
-                End If
-
-                If i > 2 Then
-                    If data(5, i - 2) = 100 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 3 Then
-                    If data(5, i - 3) = 100 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 4 Then
-                    If data(5, i - 4) = 100 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 5 Then
-                    If data(5, i - 5) = 100 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 6 Then
-                    If i > 3 And data(5, i - 6) = 100 And data(5, i - 5) = 1 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                ' The same width-1 rule applies to up to six type-1 rows directly after a type-90
-                ' row.
-                If data(5, i - 1) = 90 And data(5, i) = 1 Then
-                    data(6, i) = 1
-                End If
-
-                If i > 2 Then
-                    If data(5, i - 2) = 90 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 3 Then
-                    If data(5, i - 3) = 90 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 4 Then
-                    If data(5, i - 4) = 90 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 5 Then
-                    If i > 5 Then
-                        If data(5, i - 5) = 90 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                    If i > 2 Then
+                        If data(5, i - 2) = 100 And data(5, i - 1) = 1 And data(5, i) = 1 Then
                             data(6, i) = 1
                         End If
                     End If
-                End If
 
-                If i > 6 Then
-                    If data(5, i - 6) = 90 And data(5, i - 5) = 1 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                ' Only the upper bound of each colour channel is enforced. Negative values pass
-                ' through unchanged.
-                If data(7, i) > 255 Then
-                    data(7, i) = 255
-                End If
-
-                If data(8, i) > 255 Then
-                    data(8, i) = 255
-                End If
-
-                If data(9, i) > 255 Then
-                    data(9, i) = 255
-                End If
-
-                If data(7, i) > 255 Then
-                    data(7, i) = 255
-                End If
-
-                If data(8, i) > 255 Then
-                    data(8, i) = 255
-                End If
-
-                If data(9, i) > 255 Then
-                    data(9, i) = 255
-                End If
-
-                ' Every data line needs at least 11 comma-separated fields, or 配列(10) is out of
-                ' range. Field 10 is text for these types, a font for the row after a type-50 row,
-                ' and a Z value for all others.
-                If 碁盤 = 1 Or data(5, i) = 50 Or data(5, i) >= 90 Or data(5, i) = 100 Or data(5, i) = 101 Or data(5, i) = 102 Then
-                    文字(i) = 配列(10)
-                Else
-                    If data(5, i - 1) = 50 Or data(5, i) >= 90 Then
-                        フォント(i) = 配列(10)
-                    Else
-                        ' XZ比率 0 means Z is read unscaled. Example: XZ比率 0.5 and field "40" give
-                        ' 20.
-                        If XZ比率 <> 0 Then
-                            data(10, i) = Val(配列(10)) * XZ比率
-                        Else
-                            data(10, i) = Val(配列(10))
+                    If i > 3 Then
+                        If data(5, i - 3) = 100 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
                         End If
                     End If
+
+                    If i > 4 Then
+                        If data(5, i - 4) = 100 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    If i > 5 Then
+                        If data(5, i - 5) = 100 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    If i > 6 Then
+                        If i > 3 And data(5, i - 6) = 100 And data(5, i - 5) = 1 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    ' The same width-1 rule applies to up to six type-1 rows directly after a type-90
+                    ' row.
+                    If data(5, i - 1) = 90 And data(5, i) = 1 Then
+                        data(6, i) = 1
+                    End If
+
+                    If i > 2 Then
+                        If data(5, i - 2) = 90 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    If i > 3 Then
+                        If data(5, i - 3) = 90 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    If i > 4 Then
+                        If data(5, i - 4) = 90 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    If i > 5 Then
+                        If i > 5 Then
+                            If data(5, i - 5) = 90 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                                data(6, i) = 1
+                            End If
+                        End If
+                    End If
+
+                    If i > 6 Then
+                        If data(5, i - 6) = 90 And data(5, i - 5) = 1 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    ' Only the upper bound of each colour channel is enforced. Negative values pass
+                    ' through unchanged.
+                    If data(7, i) > 255 Then
+                        data(7, i) = 255
+                    End If
+
+                    If data(8, i) > 255 Then
+                        data(8, i) = 255
+                    End If
+
+                    If data(9, i) > 255 Then
+                        data(9, i) = 255
+                    End If
+
+                    If data(7, i) > 255 Then
+                        data(7, i) = 255
+                    End If
+
+                    If data(8, i) > 255 Then
+                        data(8, i) = 255
+                    End If
+
+                    If data(9, i) > 255 Then
+                        data(9, i) = 255
+                    End If
+
+                    ' Every data line needs at least 11 comma-separated fields, or 配列(10) is out of
+                    ' range. Field 10 is text for these types, a font for the row after a type-50 row,
+                    ' and a Z value for all others.
+                    If 碁盤 = 1 Or data(5, i) = 50 Or data(5, i) >= 90 Or data(5, i) = 100 Or data(5, i) = 101 Or data(5, i) = 102 Then
+                        文字(i) = 配列(10)
+                    Else
+                        If data(5, i - 1) = 50 Or data(5, i) >= 90 Then
+                            フォント(i) = 配列(10)
+                        Else
+                            ' XZ比率 0 means Z is read unscaled. Example: XZ比率 0.5 and field "40" give
+                            ' 20.
+                            If XZ比率 <> 0 Then
+                                data(10, i) = Val(配列(10)) * XZ比率
+                            Else
+                                data(10, i) = Val(配列(10))
+                            End If
+                        End If
+                    End If
+
                 End If
 
-            End If
+                読込データ = fstr.ReadLine()
+                i = i + 1
 
-            読込データ = fstr.ReadLine()
-            i = i + 1
-
-        End While
+            End While
 
 
-        fstr.Close()
+            fstr.Close()
+        End Using
     End Sub
 
     Public Sub 再呼出2()
@@ -376,8 +377,8 @@ Partial Public Class Form1
             作業フォルダ = "\MIDI関係"
         End If
 
-        ' This handler repeats 再呼出 step for step. Any change to the parsing or the post-load steps
-        ' must be made in both.
+        ' This handler repeats 呼び出し (再呼出 after clearing ファイル名) step for step. Any change
+        ' to the parsing or the post-load steps must be made in both.
         If 拡張設定 = 2 And 作業フォルダ <> "\３Ｄ図形" And 作業フォルダ <> "手書き風描画" Then
             楽器呼出1()
             作業フォルダ = "\MIDI関係"
@@ -402,6 +403,9 @@ Partial Public Class Form1
             OpenFileDialog1.InitialDirectory = stCurrentDir + "\" + 作業フォルダ
         End If
 
+        ' ファイル名 is cleared so the dialog always opens; left set, the previous file would be
+        ' read again without asking.
+        ファイル名 = ""
         If ファイル名 = "" Then
 
             OpenFileDialog1.Filter = "描画 Files (*.txt *.mem *.csv)|*.txt;*.mem;*.csv|All Files (*.*)|*.*"
@@ -420,181 +424,183 @@ Partial Public Class Form1
         Dim 読込データ As String
         Dim 配列 As String()
 
-        Dim fstr As New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("shift-jis"))
+        Using fstr As New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("shift-jis"))
 
-        読込データ = fstr.ReadLine()
+            読込データ = fstr.ReadLine()
 
-        If 読込データ = "" Then
-            書太郎 = 1
-            読込データ = "0"
-        End If
+            書太郎 = 0
+            If 読込データ = "" Then
+                書太郎 = 1
+                読込データ = "0"
+            End If
 
-        配列 = 読込データ.Split(",")     '値の抽出
+            配列 = 読込データ.Split(",")     '値の抽出
 
-        If 配列(0) <> "" Then
-            回転角 = 配列(0)
-        End If
+            If 配列(0) <> "" Then
+                回転角 = 配列(0)
+            End If
 
-        If Label5.Text = "0" Then
-            Label5.Text = 配列(0)
-        End If
+            If Label5.Text = "0" Then
+                Label5.Text = 配列(0)
+            End If
 
-        線情報()
+            線情報()
 
-        読込データ = fstr.ReadLine()
-        i = 1
+            読込データ = fstr.ReadLine()
+            i = 1
 
-        While (IsNothing(読込データ) Or Val(読込データ) = 99999) = False
+            While (IsNothing(読込データ) Or Val(読込データ) = 99999) = False
 
-            If Val(読込データ) <> 0 Then
+                If Val(読込データ) <> 0 Then
 
-                ' As in 再呼出, 配列 holds the header on the first pass and the previous data line
-                ' after that.
-                If 配列(0) <> "" Then
-                    配列 = 読込データ.Split(",")
-                    data(1, i) = Val(配列(1))
-                    data(2, i) = Val(配列(2))
-                    data(3, i) = Val(配列(3))
-                    data(4, i) = Val(配列(4))
-                    data(5, i) = Val(配列(5))
-                    data(6, i) = Val(配列(6))
-                    If data(6, i) < 1 Then
+                    ' As in 再呼出, 配列 holds the header on the first pass and the previous data line
+                    ' after that.
+                    If 配列(0) <> "" Then
+                        配列 = 読込データ.Split(",")
+                        data(1, i) = Val(配列(1))
+                        data(2, i) = Val(配列(2))
+                        data(3, i) = Val(配列(3))
+                        data(4, i) = Val(配列(4))
+                        data(5, i) = Val(配列(5))
+                        data(6, i) = Val(配列(6))
+                        If data(6, i) < 1 Then
+                            data(6, i) = 1
+                        End If
+                        If 書太郎 = 1 Then
+                            data(6, i) = data(6, i) * 2
+                        End If
+                        data(7, i) = Val(配列(7))
+                        data(8, i) = Val(配列(8))
+                        data(9, i) = Val(配列(9))
+
+                        If data(5, i) = 60 Or data(5, i) = 61 Or data(5, i) = 70 Or data(5, i) = 90 Or data(5, i) = 91 Or data(5, i) = 96 Then
+                            data(3, i) = 0
+                            data(4, i) = 0
+                        End If
+                    End If
+
+                    If data(5, i) = 100 Then
+                        作業フォルダ = "\MIDI関係"
+                        MIDI拡張設定 = 6
+                    End If
+
+                    If data(5, i - 1) = 100 And data(5, i) = 1 Then
                         data(6, i) = 1
                     End If
-                    If 書太郎 = 1 Then
-                        data(6, i) = data(6, i) * 2
-                    End If
-                    data(7, i) = Val(配列(7))
-                    data(8, i) = Val(配列(8))
-                    data(9, i) = Val(配列(9))
 
-                    If data(5, i) = 60 Or data(5, i) = 61 Or data(5, i) = 70 Or data(5, i) = 90 Or data(5, i) = 91 Or data(5, i) = 96 Then
-                        data(3, i) = 0
-                        data(4, i) = 0
-                    End If
-                End If
-
-                If data(5, i) = 100 Then
-                    作業フォルダ = "\MIDI関係"
-                    MIDI拡張設定 = 6
-                End If
-
-                If data(5, i - 1) = 100 And data(5, i) = 1 Then
-                    data(6, i) = 1
-                End If
-
-                If i > 2 Then
-                    If data(5, i - 2) = 100 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 3 Then
-                    If data(5, i - 3) = 100 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 4 Then
-                    If data(5, i - 4) = 100 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 5 Then
-                    If data(5, i - 5) = 100 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 6 Then
-                    If i > 3 And data(5, i - 6) = 100 And data(5, i - 5) = 1 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If data(5, i - 1) = 90 And data(5, i) = 1 Then
-                    data(6, i) = 1
-                End If
-
-                If i > 2 Then
-                    If data(5, i - 2) = 90 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 3 Then
-                    If data(5, i - 3) = 90 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 4 Then
-                    If data(5, i - 4) = 90 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If i > 5 Then
-                    If i > 5 Then
-                        If data(5, i - 5) = 90 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                    If i > 2 Then
+                        If data(5, i - 2) = 100 And data(5, i - 1) = 1 And data(5, i) = 1 Then
                             data(6, i) = 1
                         End If
                     End If
-                End If
 
-                If i > 6 Then
-                    If data(5, i - 6) = 90 And data(5, i - 5) = 1 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
-                        data(6, i) = 1
-                    End If
-                End If
-
-                If data(7, i) > 255 Then
-                    data(7, i) = 255
-                End If
-
-                If data(8, i) > 255 Then
-                    data(8, i) = 255
-                End If
-
-                If data(9, i) > 255 Then
-                    data(9, i) = 255
-                End If
-
-                If data(7, i) > 255 Then
-                    data(7, i) = 255
-                End If
-
-                If data(8, i) > 255 Then
-                    data(8, i) = 255
-                End If
-
-                If data(9, i) > 255 Then
-                    data(9, i) = 255
-                End If
-
-                If 碁盤 = 1 Or data(5, i) = 50 Or data(5, i) >= 90 Or data(5, i) = 100 Or data(5, i) = 101 Or data(5, i) = 102 Then
-                    文字(i) = 配列(10)
-                Else
-                    If data(5, i - 1) = 50 Or data(5, i) >= 90 Then
-                        フォント(i) = 配列(10)
-                    Else
-                        If XZ比率 <> 0 Then
-                            data(10, i) = Val(配列(10)) * XZ比率
-                        Else
-                            data(10, i) = Val(配列(10))
+                    If i > 3 Then
+                        If data(5, i - 3) = 100 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
                         End If
                     End If
+
+                    If i > 4 Then
+                        If data(5, i - 4) = 100 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    If i > 5 Then
+                        If data(5, i - 5) = 100 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    If i > 6 Then
+                        If i > 3 And data(5, i - 6) = 100 And data(5, i - 5) = 1 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    If data(5, i - 1) = 90 And data(5, i) = 1 Then
+                        data(6, i) = 1
+                    End If
+
+                    If i > 2 Then
+                        If data(5, i - 2) = 90 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    If i > 3 Then
+                        If data(5, i - 3) = 90 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    If i > 4 Then
+                        If data(5, i - 4) = 90 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    If i > 5 Then
+                        If i > 5 Then
+                            If data(5, i - 5) = 90 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                                data(6, i) = 1
+                            End If
+                        End If
+                    End If
+
+                    If i > 6 Then
+                        If data(5, i - 6) = 90 And data(5, i - 5) = 1 And data(5, i - 4) = 1 And data(5, i - 3) = 1 And data(5, i - 2) = 1 And data(5, i - 1) = 1 And data(5, i) = 1 Then
+                            data(6, i) = 1
+                        End If
+                    End If
+
+                    If data(7, i) > 255 Then
+                        data(7, i) = 255
+                    End If
+
+                    If data(8, i) > 255 Then
+                        data(8, i) = 255
+                    End If
+
+                    If data(9, i) > 255 Then
+                        data(9, i) = 255
+                    End If
+
+                    If data(7, i) > 255 Then
+                        data(7, i) = 255
+                    End If
+
+                    If data(8, i) > 255 Then
+                        data(8, i) = 255
+                    End If
+
+                    If data(9, i) > 255 Then
+                        data(9, i) = 255
+                    End If
+
+                    If 碁盤 = 1 Or data(5, i) = 50 Or data(5, i) >= 90 Or data(5, i) = 100 Or data(5, i) = 101 Or data(5, i) = 102 Then
+                        文字(i) = 配列(10)
+                    Else
+                        If data(5, i - 1) = 50 Or data(5, i) >= 90 Then
+                            フォント(i) = 配列(10)
+                        Else
+                            If XZ比率 <> 0 Then
+                                data(10, i) = Val(配列(10)) * XZ比率
+                            Else
+                                data(10, i) = Val(配列(10))
+                            End If
+                        End If
+                    End If
+
                 End If
 
-            End If
+                読込データ = fstr.ReadLine()
+                i = i + 1
 
-            読込データ = fstr.ReadLine()
-            i = i + 1
+            End While
 
-        End While
-
-        fstr.Close() 'ファイルクローズ
+            fstr.Close() 'ファイルクローズ
+        End Using
 
         If XZ比率 <> 0 Then
             MsgBox("Ｚ座標を修正しました。", MsgBoxStyle.Exclamation, "ガイド")
@@ -692,88 +698,90 @@ Partial Public Class Form1
             Dim 改行 As String
             Dim 配列 As String()
 
-            Dim 入力 As New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("shift-jis"))
+            Using 入力 As New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("shift-jis"))
 
-            描画データ初期化()
+                描画データ初期化()
 
-            改行 = 入力.ReadLine()
-            配列 = 改行.Split(",")
+                ' An empty file gives Nothing here, which Split turns into one empty field.
+                改行 = 入力.ReadLine()
+                配列 = Split(改行, ",")
 
-            If 配列(0) <> "" Then
-                回転角 = 配列(0)
-            End If
-
-            ' cnt is the number of comma-separated header fields, that is, commas plus one.
-            cnt = 1
-            For srg As Integer = 1 To Len(改行)
-                If Mid(改行, srg, 1) = "," Then
-                    cnt = cnt + 1
+                If 配列(0) <> "" Then
+                    回転角 = 配列(0)
                 End If
-            Next srg
 
-            ' Only a header of exactly two fields sets サイクル. Example: "30,12" gives 回転角 "30" and
-            ' サイクル 12.
-            If cnt = 2 Then
-                サイクル = Val(配列(1))
-            End If
-
-            線情報()
-
-            改行 = 入力.ReadLine()
-
-            i = 1
-            ' Stick-picture files have no 99999 marker, so every line up to end of file is read.
-            While IsNothing(改行) = False
-
-                If Val(改行) <> 0 And 配列(0) <> "" Then
-                    配列 = 改行.Split(",")
-                    data(1, i) = Val(配列(1))
-                    data(2, i) = Val(配列(2))
-                    data(3, i) = Val(配列(3))
-                    data(4, i) = Val(配列(4))
-                    data(5, i) = Val(配列(5))
-                    data(6, i) = Val(配列(6))
-                    data(7, i) = Val(配列(7))
-                    data(8, i) = Val(配列(8))
-                    data(9, i) = Val(配列(9))
-                    ' Unlike the handwriting loader, this path has no width minimum or doubling,
-                    ' and it zeroes fields 3 and 4 for fewer types.
-                    If data(5, i) = 60 Or data(5, i) = 61 Or data(5, i) = 70 Then
-                        data(3, i) = 0
-                        data(4, i) = 0
+                ' cnt is the number of comma-separated header fields, that is, commas plus one.
+                cnt = 1
+                For srg As Integer = 1 To Len(改行)
+                    If Mid(改行, srg, 1) = "," Then
+                        cnt = cnt + 1
                     End If
+                Next srg
 
-                    If data(7, i) > 255 Then
-                        data(7, i) = 255
-                    End If
-                    If data(8, i) > 255 Then
-                        data(8, i) = 255
-                    End If
-                    If data(9, i) > 255 Then
-                        data(9, i) = 255
-                    End If
+                ' Only a header of exactly two fields sets サイクル. Example: "30,12" gives 回転角 "30" and
+                ' サイクル 12.
+                If cnt = 2 Then
+                    サイクル = Val(配列(1))
+                End If
 
-                    ' Only types 50, 90 and 100 store text here.
-                    If data(5, i) = 50 Or data(5, i) = 90 Or data(5, i) = 100 Then
-                        文字(i) = 配列(10)
-                    Else
-                        If data(5, i - 1) = 50 Then
-                            フォント(i) = 配列(10)
+                線情報()
+
+                改行 = 入力.ReadLine()
+
+                i = 1
+                ' Stick-picture files have no 99999 marker, so every line up to end of file is read.
+                While IsNothing(改行) = False
+
+                    If Val(改行) <> 0 And 配列(0) <> "" Then
+                        配列 = 改行.Split(",")
+                        data(1, i) = Val(配列(1))
+                        data(2, i) = Val(配列(2))
+                        data(3, i) = Val(配列(3))
+                        data(4, i) = Val(配列(4))
+                        data(5, i) = Val(配列(5))
+                        data(6, i) = Val(配列(6))
+                        data(7, i) = Val(配列(7))
+                        data(8, i) = Val(配列(8))
+                        data(9, i) = Val(配列(9))
+                        ' Unlike the handwriting loader, this path has no width minimum or doubling,
+                        ' and it zeroes fields 3 and 4 for fewer types.
+                        If data(5, i) = 60 Or data(5, i) = 61 Or data(5, i) = 70 Then
+                            data(3, i) = 0
+                            data(4, i) = 0
+                        End If
+
+                        If data(7, i) > 255 Then
+                            data(7, i) = 255
+                        End If
+                        If data(8, i) > 255 Then
+                            data(8, i) = 255
+                        End If
+                        If data(9, i) > 255 Then
+                            data(9, i) = 255
+                        End If
+
+                        ' Only types 50, 90 and 100 store text here.
+                        If data(5, i) = 50 Or data(5, i) = 90 Or data(5, i) = 100 Then
+                            文字(i) = 配列(10)
                         Else
-                            If XZ比率 <> 0 Then
-                                data(10, i) = Val(配列(10)) * XZ比率
+                            If data(5, i - 1) = 50 Then
+                                フォント(i) = 配列(10)
                             Else
-                                data(10, i) = Val(配列(10))
+                                If XZ比率 <> 0 Then
+                                    data(10, i) = Val(配列(10)) * XZ比率
+                                Else
+                                    data(10, i) = Val(配列(10))
+                                End If
                             End If
                         End If
+
                     End If
+                    改行 = 入力.ReadLine()
+                    i = i + 1
+                End While
 
-                End If
-                改行 = 入力.ReadLine()
-                i = i + 1
-            End While
-
-            入力.Close() 'ファイルクローズ
+                入力.Close() 'ファイルクローズ
+            End Using
 
             ' Here XZ比率 is reset without rescaling or the second centring.
             If XZ比率 <> 0 Then
