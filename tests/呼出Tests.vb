@@ -83,4 +83,38 @@ Public Class 呼出Tests
                Assert.Equal(StrDup(15, "　") & "古池や", f.文字(1))
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub 旧ｽﾃｨｯｸﾋﾟｸﾁｬｰの00の行で次の図を始める()
+        File.WriteAllLines(机("旧スティックピクチャー/二つ.2D"), {"二つ", "0", "0", "0", "0", "0", "0", "0", "5", "100,400", "200,200", "0,0", "400,400", "500,200", "300,300", "e"}, Text.Encoding.GetEncoding("shift-jis"))
+        実行(Sub(f)
+               ダイアログを押しながら(Sub() f.旧ｽﾃｨｯｸﾋﾟｸﾁｬｰToolStripMenuItem.PerformClick(), "二つ.2D")
+               ' 0,0 の後の 400,400 は前の図に続けず、始点 (1) になる
+               Assert.Equal({1.0F, 2, 1, 2, 2, 70, 0}, Enumerable.Range(1, 7).Select(Function(r) f.data(5, r)).ToArray())
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 旧呼出は1行目を捨てても読み込む()
+        File.WriteAllLines(机("旧.mem"), {"0", "1,1400,1400,1400,1400,5,70,255,0,0", "2,1400,1400,1400,1400,1,70,255,0,0", "3,0,0,4200,2800,2,70,255,0,0"}, Text.Encoding.GetEncoding("shift-jis"))
+        実行(Sub(f)
+               ダイアログを押しながら(Sub() f.旧呼出ToolStripMenuItem.PerformClick(), "旧.mem")
+               Assert.Equal({1.0F, 2, 0}, {f.data(5, 1), f.data(5, 2), f.data(5, 3)})
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 頭の行が空のファイルの後のファイルは太さを倍にしない()
+        Dim 線 = {"1,100,100,100,100,1,5,0,0,255,", "2,0,0,300,200,2,5,0,0,255,"}
+        File.WriteAllLines(机("手書き風描画/空頭.txt"), {""}.Concat(線), Text.Encoding.GetEncoding("shift-jis"))
+        File.WriteAllLines(机("手書き風描画/普通.txt"), {"0"}.Concat(線), Text.Encoding.GetEncoding("shift-jis"))
+        実行(Sub(f)
+               For Each 項目 In {f.初回呼び出しToolStripMenuItem, f.手書き風呼び出しToolStripMenuItem}
+                   ダイアログを押しながら(Sub() 項目.PerformClick(), "空頭.txt")
+                   Assert.Equal(10.0F, f.data(6, 2))
+                   ダイアログを押しながら(Sub() 項目.PerformClick(), "普通.txt")
+                   Assert.Equal(5.0F, f.data(6, 2))
+               Next
+           End Sub)
+    End Sub
 End Class
