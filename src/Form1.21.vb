@@ -250,90 +250,93 @@ Partial Public Class Form1
 
 
             Dim r As New StreamReader(OpenFileDialog1.FileName, Encoding.GetEncoding("shift-jis"))
-            描画データ初期化()
-            s = r.ReadLine()
+            Try
+                描画データ初期化()
+                s = r.ReadLine()
 
-            Dim parts As String() = s.Split((","))
-            If parts(0) <> "" Then
-                回転角 = parts(0)
-            End If
-            rit = 1
-            For k = 1 To Len(s)
-                If (Mid(s, k, 1) = ",") Then
-                    rit = rit + 1
+                Dim parts As String() = s.Split((","))
+                If parts(0) <> "" Then
+                    回転角 = parts(0)
                 End If
-            Next
+                rit = 1
+                For k = 1 To Len(s)
+                    If (Mid(s, k, 1) = ",") Then
+                        rit = rit + 1
+                    End If
+                Next
 
-            ' Example: header "45,3" has one comma, so rit=2 and サイクル=3. A header of "45" leaves
-            ' サイクル unchanged.
-            If rit = 2 Then
-                サイクル = Val(parts(1))
-            End If
-            線情報()
+                ' Example: header "45,3" has one comma, so rit=2 and サイクル=3. A header of "45" leaves
+                ' サイクル unchanged.
+                If rit = 2 Then
+                    サイクル = Val(parts(1))
+                End If
+                線情報()
 
-            s = r.ReadLine()
-            Dim ritu As Integer
-            ' i advances for every line, skipped ones included. A skipped line leaves type 0 in
-            ' its slot, and loops that stop at the first 0 type treat that slot as the end.
-            i = 1
-            Do While (Not IsNothing(s))
-                If Val(s) <> 0 Then
-                    ' On the first record, parts still holds the header, so an empty rotation
-                    ' field in the header skips every record.
-                    If (parts(0) <> "") Then
+                s = r.ReadLine()
+                Dim ritu As Integer
+                ' i advances for every line, skipped ones included. A skipped line leaves type 0 in
+                ' its slot, and loops that stop at the first 0 type treat that slot as the end.
+                i = 1
+                Do While (Not IsNothing(s))
+                    If Val(s) <> 0 Then
                         parts = s.Split(",")
-                        ' ritu starts at 0 and shifts fields 1 and 3 right by 太さ for each type 70
-                        ' record already read. Example: with 太さ=5, records after the second type
-                        ' 70 record move by 10.
-                        data(1, i) = CSng(Val(parts(1)) + ritu)
-                        data(2, i) = CSng(Val(parts(2)))
-                        data(3, i) = CSng(Val(parts(3)) + ritu)
-                        data(4, i) = CSng(Val(parts(4)))
-                        data(5, i) = CSng(Val(parts(5)))
-                        data(6, i) = CSng(Val(parts(6)))
-                        data(7, i) = CSng(Val(parts(7)))
-                        data(8, i) = CSng(Val(parts(8)))
-                        data(9, i) = CSng(Val(parts(9)))
-                        ' Types 60, 61 and 70 carry no second point, so fields 3 and 4 are zeroed
-                        ' after any shift.
-                        If data(5, i) = 60 Or data(5, i) = 61 Or data(5, i) = 70 Then
-                            data(3, i) = 0
-                            data(4, i) = 0
-                        End If
-                        If data(5, i) = 70 Then
-                            ritu = ritu + 太さ
-                        End If
-                        ' Fields 7 to 9 are capped at 255. Lower values, negatives included, pass
-                        ' through unchanged.
-                        If (data(7, i)) > 255 Then
-                            data(7, i) = 255
-                        End If
-                        If (data(8, i)) > 255 Then
-                            data(8, i) = 255
-                        End If
-                        If (data(9, i)) > 255 Then
-                            data(9, i) = 255
-                        End If
-                        ' Field 10 of the line is text in board mode or for type 50. The record
-                        ' right after a type 50 record takes it as a font name. Otherwise it is a
-                        ' number, scaled by XZ比率 when that is set.
-                        If 碁盤 = 1 Or data(5, i) = 50 Then
-                            文字(i) = CStr(parts(10))
-                        Else
-                            If data(5, i - 1) = 50 Then
-                                フォント(i) = CStr(parts(10))
-                            ElseIf XZ比率 <> 0 Then
-                                data(10, i) = CSng(Val(parts(10)) * XZ比率)
+                        If (parts(0) <> "") Then
+                            ' ritu starts at 0 and shifts fields 1 and 3 right by 太さ for each type 70
+                            ' record already read. Example: with 太さ=5, records after the second type
+                            ' 70 record move by 10.
+                            data(1, i) = CSng(Val(parts(1)) + ritu)
+                            data(2, i) = CSng(Val(parts(2)))
+                            data(3, i) = CSng(Val(parts(3)) + ritu)
+                            data(4, i) = CSng(Val(parts(4)))
+                            data(5, i) = CSng(Val(parts(5)))
+                            data(6, i) = CSng(Val(parts(6)))
+                            data(7, i) = CSng(Val(parts(7)))
+                            data(8, i) = CSng(Val(parts(8)))
+                            data(9, i) = CSng(Val(parts(9)))
+                            ' Types 60, 61 and 70 carry no second point, so fields 3 and 4 are zeroed
+                            ' after any shift.
+                            If data(5, i) = 60 Or data(5, i) = 61 Or data(5, i) = 70 Then
+                                data(3, i) = 0
+                                data(4, i) = 0
+                            End If
+                            If data(5, i) = 70 Then
+                                ritu = ritu + 太さ
+                            End If
+                            ' Fields 7 to 9 are capped at 255. Lower values, negatives included, pass
+                            ' through unchanged.
+                            If (data(7, i)) > 255 Then
+                                data(7, i) = 255
+                            End If
+                            If (data(8, i)) > 255 Then
+                                data(8, i) = 255
+                            End If
+                            If (data(9, i)) > 255 Then
+                                data(9, i) = 255
+                            End If
+                            ' Field 10 of the line is text in board mode or for type 50. The record
+                            ' right after a type 50 record takes it as a font name. Otherwise it is a
+                            ' number, scaled by XZ比率 when that is set.
+                            If 碁盤 = 1 Or data(5, i) = 50 Then
+                                文字(i) = CStr(parts(10))
                             Else
-                                data(10, i) = CSng(Val(parts(10)))
+                                If data(5, i - 1) = 50 Then
+                                    フォント(i) = CStr(parts(10))
+                                ElseIf XZ比率 <> 0 Then
+                                    data(10, i) = CSng(Val(parts(10)) * XZ比率)
+                                Else
+                                    data(10, i) = CSng(Val(parts(10)))
+                                End If
                             End If
                         End If
                     End If
-                End If
-                s = r.ReadLine()
-                i = i + 1
-            Loop
-            r.Close()
+                    s = r.ReadLine()
+                    i = i + 1
+                Loop
+            Catch ex As Exception
+                MessageBox.Show("読み込みエラーが発生しました。", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                r.Close()
+            End Try
             ' XZ比率 is cleared after one file, so the scaling applies to that load only.
             If XZ比率 <> 0 Then
                 MsgBox("Ｚ座標を修正しました。", MsgBoxStyle.Exclamation, "ガイド")
@@ -379,71 +382,76 @@ Partial Public Class Form1
 
 
             Dim r As New StreamReader(OpenFileDialog1.FileName, Encoding.GetEncoding("shift-jis"))
-            描画データ初期化()
-            s = r.ReadLine()
+            Try
+                描画データ初期化()
+                s = r.ReadLine()
 
-            Dim parts As String() = s.Split((","))
-            If parts(0) <> "" Then
-                回転角 = parts(0)
-            End If
-            rit = 1
-            For k = 1 To Len(s)
-                If Mid(s, k, 1) = "," Then
-                    rit = rit + 1
+                Dim parts As String() = s.Split((","))
+                If parts(0) <> "" Then
+                    回転角 = parts(0)
                 End If
-            Next
+                rit = 1
+                For k = 1 To Len(s)
+                    If Mid(s, k, 1) = "," Then
+                        rit = rit + 1
+                    End If
+                Next
 
-            If rit = 2 Then
-                サイクル = Val(parts(1))
-            End If
-            線情報()
+                If rit = 2 Then
+                    サイクル = Val(parts(1))
+                End If
+                線情報()
 
-            s = r.ReadLine()
-            i = 20000
-            Do While (Not IsNothing(s))
-                If Val(s) <> 0 Then
-                    If parts(0) <> "" Then
+                s = r.ReadLine()
+                i = 20000
+                Do While (Not IsNothing(s))
+                    If Val(s) <> 0 Then
                         parts = s.Split(",")
-                        data(1, i) = CSng(Val(parts(1)))
-                        data(2, i) = CSng(Val(parts(2)))
-                        data(3, i) = CSng(Val(parts(3)))
-                        data(4, i) = CSng(Val(parts(4)))
-                        data(5, i) = CSng(Val(parts(5)))
-                        data(6, i) = CSng(Val(parts(6)))
-                        data(7, i) = CSng(Val(parts(7)))
-                        data(8, i) = CSng(Val(parts(8)))
-                        data(9, i) = CSng(Val(parts(9)))
-                        If data(5, i) = 60 Or data(5, i) = 61 Or data(5, i) = 70 Then
-                            data(3, i) = 0
-                            data(4, i) = 0
-                        End If
-                        If (data(7, i)) > 255 Then
-                            data(7, i) = 255
-                        End If
-                        If (data(8, i)) > 255 Then
-                            data(8, i) = 255
-                        End If
-                        If (data(9, i)) > 255 Then
-                            data(9, i) = 255
-                        End If
+                        If parts(0) <> "" Then
+                            data(1, i) = CSng(Val(parts(1)))
+                            data(2, i) = CSng(Val(parts(2)))
+                            data(3, i) = CSng(Val(parts(3)))
+                            data(4, i) = CSng(Val(parts(4)))
+                            data(5, i) = CSng(Val(parts(5)))
+                            data(6, i) = CSng(Val(parts(6)))
+                            data(7, i) = CSng(Val(parts(7)))
+                            data(8, i) = CSng(Val(parts(8)))
+                            data(9, i) = CSng(Val(parts(9)))
+                            If data(5, i) = 60 Or data(5, i) = 61 Or data(5, i) = 70 Then
+                                data(3, i) = 0
+                                data(4, i) = 0
+                            End If
+                            If (data(7, i)) > 255 Then
+                                data(7, i) = 255
+                            End If
+                            If (data(8, i)) > 255 Then
+                                data(8, i) = 255
+                            End If
+                            If (data(9, i)) > 255 Then
+                                data(9, i) = 255
+                            End If
 
-                        If 碁盤 = 1 Or data(5, i) = 50 Then
-                            文字(i) = CStr(parts(10))
-                        Else
-                            If data(5, i - 1) = 50 Then
-                                フォント(i) = CStr(parts(10))
-                            ElseIf XZ比率 <> 0 Then
-                                data(10, i) = CSng(Val(parts(10)) * XZ比率)
+                            If 碁盤 = 1 Or data(5, i) = 50 Then
+                                文字(i) = CStr(parts(10))
                             Else
-                                data(10, i) = CSng(Val(parts(10)))
+                                If data(5, i - 1) = 50 Then
+                                    フォント(i) = CStr(parts(10))
+                                ElseIf XZ比率 <> 0 Then
+                                    data(10, i) = CSng(Val(parts(10)) * XZ比率)
+                                Else
+                                    data(10, i) = CSng(Val(parts(10)))
+                                End If
                             End If
                         End If
                     End If
-                End If
-                s = r.ReadLine()
-                i = i + 1
-            Loop
-            r.Close()
+                    s = r.ReadLine()
+                    i = i + 1
+                Loop
+            Catch ex As Exception
+                MessageBox.Show("読み込みエラーが発生しました。", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                r.Close()
+            End Try
             If XZ比率 <> 0 Then
                 MsgBox("Ｚ座標を修正しました。", MsgBoxStyle.Exclamation, "ガイド")
                 XZ比率 = 0
@@ -502,10 +510,10 @@ Partial Public Class Form1
                 Next
                 ' A type 70 record or the end of a source switches to the next source. The old
                 ' foreground takes part only when data(5,30000) is nonzero; otherwise the sources
-                ' alternate between background and staged file.
+                ' alternate between background and staged file. A source taken up in the same pass
+                ' writes over the same slot, so only the last source's type 70 record stays.
                 If data(5, i) = 70 Then
                     pc = 2
-                    i = i - 1
                 End If
                 If data(5, i) = 0 Then
                     pc = 2
@@ -528,6 +536,9 @@ Partial Public Class Form1
                         pc = 3
                     Else
                         pc = 1
+                        ' The empty slot is used again by the next pass, so no 0 type is left
+                        ' between records.
+                        i = i - 1
                     End If
                 End If
                 k = k + 1
@@ -541,6 +552,7 @@ Partial Public Class Form1
                 End If
                 If data(5, i) = 0 Then
                     pc = 1
+                    i = i - 1
                 End If
                 l = l + 1
             End If

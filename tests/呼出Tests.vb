@@ -83,4 +83,62 @@ Public Class 呼出Tests
                Assert.Equal(StrDup(15, "　") & "古池や", f.文字(1))
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub 移動呼出と結合呼出は短い行や空のファイルを知らせて読めた行を残す()
+        File.WriteAllLines(机("短い.txt"), {"", "1,10,10,100,100,1,5,0,0,0,0", "2,50,50"}, Text.Encoding.GetEncoding("shift-jis"))
+        File.WriteAllText(机("空.txt"), "")
+        実行(Sub(f)
+               ' 見出しの角度が空でも行は読まれ、短い行で知らせて止まる
+               Assert.Contains("Error", ダイアログを押しながら(Sub() f.移動呼出ToolStripMenuItem.PerformClick(), "短い.txt"))
+               Assert.Equal({1.0F, 100, 0}, {f.data(5, 1), f.data(3, 1), f.data(5, 2)})
+               Assert.Contains("Error", ダイアログを押しながら(Sub() f.結合呼出ToolStripMenuItem.PerformClick(), "空.txt"))
+               File.Open(机("短い.txt"), FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ファイル結合は70の所に次の組を入れ尽きた組の後も詰めて続ける()
+        実行(Sub(f)
+               ' 背景 1,70,3 と結合ファイル 2
+               行(f, 10000, 1, 0, 0, 0, 1, 5, 0, 0, 0, 0)
+               行(f, 10001, 0, 0, 0, 0, 70, 5, 0, 0, 0, 0)
+               行(f, 10002, 3, 0, 0, 0, 1, 5, 0, 0, 0, 0)
+               行(f, 20000, 2, 0, 0, 0, 1, 5, 0, 0, 0, 0)
+               f.ファイル結合()
+               Assert.Equal({1.0F, 2, 3, 0}, {f.data(1, 1), f.data(1, 2), f.data(1, 3), f.data(5, 4)})
+               ' 前景 1,2,3 は元の前景に回り、背景 4,70,6 の 70 の所に入る
+               行(f, 10000, 4, 0, 0, 0, 1, 5, 0, 0, 0, 0)
+               行(f, 10001, 0, 0, 0, 0, 70, 5, 0, 0, 0, 0)
+               行(f, 10002, 6, 0, 0, 0, 1, 5, 0, 0, 0, 0)
+               f.ファイル結合()
+               Assert.Equal({4.0F, 1, 2, 3, 6, 0}, {f.data(1, 1), f.data(1, 2), f.data(1, 3), f.data(1, 4), f.data(1, 5), f.data(5, 6)})
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 背景呼出は一桁目が0の行の後の背景も消す()
+        File.WriteAllLines(机("背景1行.txt"), {"0", "1,5,5,5,5,1,5,0,0,0,0"}, Text.Encoding.GetEncoding("shift-jis"))
+        実行(Sub(f)
+               行(f, 10000, 10, 10, 20, 20, 1, 5, 0, 0, 0, 0)
+               行(f, 10001, 0, 0, 30, 30, 2, 5, 0, 0, 0, 0)
+               行(f, 10002, 40, 40, 50, 50, 1, 5, 0, 0, 0, 0)
+               f.作業フォルダ = ""
+               ダイアログを押しながら(Sub() f.背景呼出ToolStripMenuItem.PerformClick(), "背景1行.txt")
+               Assert.Equal({5.0F, 0, 0}, {f.data(1, 10000), f.data(5, 10001), f.data(5, 10002)})
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Ｚ座標結合ファイルからは角度の無い見出しや一桁目の無い行の後も読む()
+        File.WriteAllLines(机("Ｚ.txt"), {"", "1,0,0,7", ",0,0,5", "3,0,0,9"}, Text.Encoding.GetEncoding("shift-jis"))
+        実行(Sub(f)
+               For r = 1 To 3
+                   行(f, r, 10, 20, 10, 20, 1, 5, 0, 0, 0, 0)
+               Next
+               f.OpenFileDialog1.InitialDirectory = 机("")
+               ダイアログを押しながら(Sub() f.ファイルからToolStripMenuItem.PerformClick(), "Ｚ.txt")
+               Assert.Equal({7.0F, 9}, {f.data(10, 1), f.data(10, 3)})
+           End Sub)
+    End Sub
 End Class
