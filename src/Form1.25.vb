@@ -231,29 +231,32 @@ Partial Public Class Form1
         作業フォルダ = "\楽器作成"
         ファイル名 = stCurrentDir & 作業フォルダ & "\楽器コード一覧.csv"
         sr = New StreamReader(ファイル名, System.Text.Encoding.GetEncoding("shift-jis"))
-        buf = sr.ReadLine()
-        i = 1
-        Do While Not IsNothing(buf)
-            ' Lines whose text does not start with a nonzero number are skipped, but i still
-            ' counts them. So data2 row i is always file line i, and the first line is never
-            ' written.
-            If Val(buf) = 0 Then GoTo jump1
-            buf2 = buf.Split(","c) '半角カンマ区切りの場合
+        Try
+            buf = sr.ReadLine()
+            i = 1
+            Do While Not IsNothing(buf)
+                ' Lines whose text does not start with a nonzero number are skipped, but i still
+                ' counts them. So data2 row i is always file line i, and the first line is never
+                ' written.
+                If Val(buf) = 0 Then GoTo jump1
+                buf2 = buf.Split(","c) '半角カンマ区切りの場合
 
 
-            If buf2(0) = "" Then GoTo jump1
+                If buf2(0) = "" Then GoTo jump1
 
-            ' Each kept line needs at least three comma fields, and the file at most 130 lines, or
-            ' an index error is thrown.
-            data2(i, 1) = buf2(0)
-            data2(i, 2) = buf2(1)
-            data2(i, 3) = buf2(2)
+                ' Each kept line needs at least three comma fields, and the file at most 130 lines, or
+                ' an index error is thrown.
+                data2(i, 1) = buf2(0)
+                data2(i, 2) = buf2(1)
+                data2(i, 3) = buf2(2)
 
 jump1:
-            i = i + 1
-            buf = sr.ReadLine()
-        Loop
-        sr.Close()
+                i = i + 1
+                buf = sr.ReadLine()
+            Loop
+        Finally
+            sr.Close()
+        End Try
 
         i = 2
         ' Writing stops at the first data2 row left empty, so a skipped line in the middle of the
@@ -388,45 +391,48 @@ jump1:
             System.IO.StreamReader(OpenFileDialog1.FileName, _
              System.Text.Encoding.GetEncoding("shift-jis"))
 
-            Dim buf As String
-            Dim words As String()
-            buf = sr.ReadLine()
-            ' The first line holds the angle in field 0. It may also hold a cycle count in field
-            ' 1, which is read only when the line has exactly two fields: "30,5" gives 回転角 "30"
-            ' and サイクル 5. An empty file gives Nothing here and Split throws.
-            words = buf.Split(","c)
-            '角度の情報の有無確認
-
-            If words(0) <> "" Then
-                回転角 = words(0)
-            End If
-
-            Dim kisu As Integer = 1
-            Dim pos As Integer
-            For pos = 1 To Len(buf)
-                If Mid(buf, pos, 1) = "," Then
-                    kisu = kisu + 1
-                End If
-            Next pos
-            If kisu = 2 Then
-                サイクル = CType(Val(words(1)), Integer)
-            End If
-
-            線情報()
-            buf = sr.ReadLine()
-
-            ' Field 3 of every later line goes to column 10 of rows 1, 2, 3 and so on, in line
-            ' order, so each line must have at least four fields.
-            i = 1
-            Do While Not IsNothing(buf)
-                If words(0) <> "" Then
-                    words = buf.Split(","c)
-                    data(10, i) = CType(Val(words(3)), Single)
-                End If
+            Try
+                Dim buf As String
+                Dim words As String()
                 buf = sr.ReadLine()
-                i = i + 1
-            Loop
-            sr.Close()
+                ' The first line holds the angle in field 0. It may also hold a cycle count in field
+                ' 1, which is read only when the line has exactly two fields: "30,5" gives 回転角 "30"
+                ' and サイクル 5. An empty file gives Nothing here and Split throws.
+                words = buf.Split(","c)
+                '角度の情報の有無確認
+
+                If words(0) <> "" Then
+                    回転角 = words(0)
+                End If
+
+                Dim kisu As Integer = 1
+                Dim pos As Integer
+                For pos = 1 To Len(buf)
+                    If Mid(buf, pos, 1) = "," Then
+                        kisu = kisu + 1
+                    End If
+                Next pos
+                If kisu = 2 Then
+                    サイクル = CType(Val(words(1)), Integer)
+                End If
+
+                線情報()
+                buf = sr.ReadLine()
+
+                ' Field 3 of every later line goes to column 10 of rows 1, 2, 3 and so on, in line
+                ' order, so each line must have at least four fields.
+                i = 1
+                Do While Not IsNothing(buf)
+                    words = buf.Split(","c)
+                    If words(0) <> "" Then
+                        data(10, i) = CType(Val(words(3)), Single)
+                    End If
+                    buf = sr.ReadLine()
+                    i = i + 1
+                Loop
+            Finally
+                sr.Close()
+            End Try
             MsgBox("カーソルキーで回転させて下さい。", MsgBoxStyle.Exclamation, "ガイド")
             ZtoY()
             Me.Refresh()
