@@ -202,7 +202,7 @@ Partial Public Class Form1
             Do Until IsNothing(str)
                 ' Only lines whose leading value is nonzero are parsed. Other lines still advance
                 ' i, so their row keeps its earlier contents.
-                If Val(str) <> 0 AndAlso data_bun(0) <> "" Then
+                If Val(str) <> 0 AndAlso str.Split(","c)(0) <> "" Then
                     data_bun = str.Split(","c)
                     data(1, i) = Val(data_bun(1))
                     data(2, i) = Val(data_bun(2))
@@ -248,8 +248,9 @@ Partial Public Class Form1
             bun_suu = i - 1
             ' Tile the loaded rows until the table passes index 59950. For example, 20 rows are
             ' copied to 21..40, 41..60 and so on. Only columns 1 to 9 are copied, and text is
-            ' copied only for type 50 rows; every other row copies its font.
-            Do While bun_suu <= 59950
+            ' copied only for type 50 rows; every other row copies its font. A file with no data
+            ' lines has nothing to tile.
+            Do While i > 1 And bun_suu <= 59950
                 For j = 1 To i - 1
                     For ii = 1 To 9
                         data(ii, bun_suu + j) = data(ii, j)
@@ -487,12 +488,13 @@ Partial Public Class Form1
     Private Sub PlayHarmony(ByVal notes As UInt32(), ByVal duration As Integer)
         Dim msg As UInt32 = &H0
         Dim i As Integer
+        Dim 強さ As String = 強弱
 
-        ' Velocity is shifted by 太さ - 10 before a chord. For example, 強弱 40 with 太さ 20 becomes 50.
-        ' The change persists into later calls.
+        ' Velocity is shifted by 太さ - 10 for this chord. For example, 強弱 40 with 太さ 20 gives 50.
+        ' 強弱 itself is kept for later calls.
         If 太さ <> 1 Then
-            If 強弱 - 太さ > 0 Then
-                強弱 = 強弱 + 太さ - 10
+            If 強さ - 太さ > 0 Then
+                強さ = 強さ + 太さ - 10
             End If
         End If
 
@@ -505,15 +507,19 @@ Partial Public Class Form1
                     msg = 楽器コード1
                 ElseIf 楽器コード2 <> "" Then
                     msg = 楽器コード2
+                Else
+                    msg = 楽器コード1
                 End If
+            Else
+                msg = &H1C0                        ' The same Program Change as PlayNote
             End If
             midiOutShortMsg(hMidi, msg)
 
             '音の設定
-            If 強弱 = 0 Then
+            If 強さ = 0 Then
                 msg = &H600090                    ' Note On event (強弱 , 鳴らす音(ド), Channel 0)
             Else
-                msg = CUInt("&H" & 強弱 & "0090")
+                msg = CUInt("&H" & 強さ & "0090")
             End If
 
             msg = msg + (notes(i) << 8)
@@ -540,61 +546,67 @@ Partial Public Class Form1
         midiOutOpen(hMidi, -1, 0, 0, 0)
         Dim myDate, myHantei1, myHantei2, myHantei3, myHantei4, myHantei5, myHantei6, myHantei7 As String
         Dim myNote As UInt32()
-        If オカリナ = 1 Then
-            ' The duration in milliseconds is column 6 times 30. For example, 10 gives 300 ms.
-            myDate = data(6, suu) * 30
-        Else
-            myDate = data(6, suu) * 30
-        End If
-        ' A positive speed shortens the note. For example, 2 gives 70% of the duration, and -2
-        ' below gives 130%.
-        If Val(Label5.Text) > 0 Then
-            myDate = myDate - myDate * (Val(Label5.Text) + 1) / 10
-        End If
-        If Val(Label5.Text) < 0 Then
-            myDate = myDate - myDate * (Val(Label5.Text) - 1) / 10
-        End If
-        If myDate < 0 Then
-            myDate = 0
-        End If
-        If 作業フォルダ = "\スライドショー" Then
-            ' This subtraction comes after the zero clamp.
-            myDate = myDate - Val(Label5.Text) * 30 / 2
-        End If
-        myHantei1 = data(1, suu)
-        myHantei2 = data(2, suu)
-        myHantei3 = data(3, suu)
-        myHantei4 = data(4, suu)
-        myHantei5 = data(7, suu)
-        myHantei6 = data(8, suu)
-        myHantei7 = data(9, suu)
-        ' The value 132 plays nothing and only waits a quarter of the duration.
-        If myHantei1 = "132" Then
-            System.Threading.Thread.Sleep(myDate / 4)   'Sleep for the duration
-        ElseIf Not myHantei1 = "0" And myHantei2 = "0" Then
-            PlayNote(myHantei1, myDate)
-        Else
-            If myHantei3 = "0" Then
-                myNote = {myHantei1, myHantei2}
-                PlayHarmony(myNote, myDate)
-            ElseIf myHantei4 = "0" Then
-                myNote = {myHantei1, myHantei2, myHantei3}
-                PlayHarmony(myNote, myDate)
-            ElseIf myHantei5 = "0" Then
-                myNote = {myHantei1, myHantei2, myHantei3, myHantei4}
-                PlayHarmony(myNote, myDate)
-            ElseIf myHantei6 = "0" Then
-                myNote = {myHantei1, myHantei2, myHantei3, myHantei4, myHantei5}
-                PlayHarmony(myNote, myDate)
-            ElseIf myHantei7 = "0" Then
-                myNote = {myHantei1, myHantei2, myHantei3, myHantei4, myHantei5, myHantei6}
-                PlayHarmony(myNote, myDate)
+        Try
+            If オカリナ = 1 Then
+                ' The duration in milliseconds is column 6 times 30. For example, 10 gives 300 ms.
+                myDate = data(6, suu) * 30
             Else
-                myNote = {myHantei1, myHantei2, myHantei3, myHantei4, myHantei5, myHantei6, myHantei7}
-                PlayHarmony(myNote, myDate)
+                myDate = data(6, suu) * 30
             End If
-        End If
-        midiOutClose(hMidi)
+            ' A positive speed shortens the note. For example, 2 gives 70% of the duration, and -2
+            ' below gives 130%.
+            If Val(Label5.Text) > 0 Then
+                myDate = myDate - myDate * (Val(Label5.Text) + 1) / 10
+            End If
+            If Val(Label5.Text) < 0 Then
+                myDate = myDate - myDate * (Val(Label5.Text) - 1) / 10
+            End If
+            If 作業フォルダ = "\スライドショー" Then
+                ' This subtraction comes before the zero clamp.
+                myDate = myDate - Val(Label5.Text) * 30 / 2
+            End If
+            If myDate < 0 Then
+                myDate = 0
+            End If
+            myHantei1 = data(1, suu)
+            myHantei2 = data(2, suu)
+            myHantei3 = data(3, suu)
+            myHantei4 = data(4, suu)
+            myHantei5 = data(7, suu)
+            myHantei6 = data(8, suu)
+            myHantei7 = data(9, suu)
+            ' The value 132 plays nothing and only waits a quarter of the duration.
+            If myHantei1 = "132" Then
+                System.Threading.Thread.Sleep(myDate / 4)   'Sleep for the duration
+            ElseIf Not myHantei1 = "0" And myHantei2 = "0" Then
+                PlayNote(myHantei1, myDate)
+            ElseIf myHantei2 = "0" Then
+                ' A row whose notes are all zero is a rest: it waits without a note.
+                System.Threading.Thread.Sleep(myDate)
+            Else
+                If myHantei3 = "0" Then
+                    myNote = {myHantei1, myHantei2}
+                    PlayHarmony(myNote, myDate)
+                ElseIf myHantei4 = "0" Then
+                    myNote = {myHantei1, myHantei2, myHantei3}
+                    PlayHarmony(myNote, myDate)
+                ElseIf myHantei5 = "0" Then
+                    myNote = {myHantei1, myHantei2, myHantei3, myHantei4}
+                    PlayHarmony(myNote, myDate)
+                ElseIf myHantei6 = "0" Then
+                    myNote = {myHantei1, myHantei2, myHantei3, myHantei4, myHantei5}
+                    PlayHarmony(myNote, myDate)
+                ElseIf myHantei7 = "0" Then
+                    myNote = {myHantei1, myHantei2, myHantei3, myHantei4, myHantei5, myHantei6}
+                    PlayHarmony(myNote, myDate)
+                Else
+                    myNote = {myHantei1, myHantei2, myHantei3, myHantei4, myHantei5, myHantei6, myHantei7}
+                    PlayHarmony(myNote, myDate)
+                End If
+            End If
+        Finally
+            midiOutClose(hMidi)
+        End Try
     End Sub
     ''' <summary>
     ''' Plays column 1 of the current row at a fixed length.

@@ -88,7 +88,7 @@ Public Class MIDITests
                f.拡張設定 = 2
                ' ダイアログ (曲、案内、楽器) には名前を入れて OK を押す
                Dim 音 = ノートオン(Sub() ダイアログを押しながら(Sub() f.描画データ初期化ToolStripMenuItem.PerformClick(), "きらきら星.txt", "ピアノ.txt"))
-               ' 楽器の 101、102 の行は midi3 が音 0 で鳴らすので除く
+               ' 鳴った音の高さを比べる (音 0 は除く)
                Assert.Equal({"60", "60", "67", "67", "69", "69", "67"}, Array.FindAll(Array.ConvertAll(音, Function(s) s.Split(" "c)(2)), Function(n) n <> "0"))
            End Sub)
     End Sub
@@ -101,6 +101,17 @@ Public Class MIDITests
                キー(f, Keys.X)
                キー(f, Keys.C)
                Assert.Equal({"MIDI 90 48 96", "MIDI 90 50 96", "MIDI 90 52 96"}, ノートオン(Sub() f.MIDIToolStripMenuItem.PerformClick()))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub スライドショーでK数が大きくても鍵盤の音が鳴る()
+        実行(Sub(f)
+               鍵盤モード(f)
+               ' 短歌等 の 575 フォーマットの後のように、スライドショーで K 数 18
+               f.作業フォルダ = "\スライドショー"
+               f.Label5.Text = "18"
+               Assert.Equal({"MIDI 90 48 96"}, ノートオン(Sub() キー(f, Keys.Z)))
            End Sub)
     End Sub
 End Class

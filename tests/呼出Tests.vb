@@ -83,4 +83,12 @@ Public Class 呼出Tests
                Assert.Equal(StrDup(15, "　") & "古池や", f.文字(1))
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub 短歌等で見出しの行だけのフォーマットを選んでも止まらない()
+        File.WriteAllLines(机("短歌等/フォーマット/見出しだけ.txt"), {"0"}, Text.Encoding.GetEncoding("shift-jis"))
+        ' 止まると画面スレッドが戻らないので、決まった間だけ待つ
+        Dim 作業 = Threading.Tasks.Task.Run(Sub() 実行(Sub(f) ダイアログを押しながら(Sub() f.短歌等ToolStripMenuItem.PerformClick(), "見出しだけ.txt", "俳句.txt")))
+        Assert.True(作業.Wait(60000))
+    End Sub
 End Class
