@@ -108,6 +108,7 @@ Partial Public Class Form1
             和音指定 = 0
             If 和音 = 10 Then
                 If keycode = 65 Or keycode = 83 Or keycode = 68 Or keycode = 70 Or keycode = 71 Or keycode = 72 Or keycode = 74 Or keycode = 75 Or keycode = 76 Or keycode = 187 Or keycode = 186 Then
+                    和音 = 0
                     Exit Sub
                 End If
                 和音コード10(keycode)
@@ -552,7 +553,7 @@ Partial Public Class Form1
             ' A line whose leading value reads as 0 is skipped, but i still advances, so that row
             ' keeps its old contents.
             If Val(stBuffer) = 0 Then
-            ElseIf a_coordinate(0) <> "" Then
+            ElseIf stBuffer.Split(","c)(0) <> "" Then
                 a_coordinate = stBuffer.Split(","c)
                 data(1, i) = CSng(Val(a_coordinate(1)))
                 data(2, i) = CSng(Val(a_coordinate(2)))
@@ -625,6 +626,7 @@ Partial Public Class Form1
         Dim image_file As Image
         If MIDI拡張設定 <> 4 AndAlso MIDI拡張設定 <> 8 Then
             image_file = Image.FromFile(画像ファイル名.Replace("\", "/"))
+            If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
             PictureBox1.Image = image_file
             ' These are how far the picture box overhangs the form. They come out near zero after
             ' the resize above.
@@ -669,140 +671,147 @@ Partial Public Class Form1
 
         Call midiOutOpen(hMidi, -1, 0, 0, 0)
 
-        If MIDI拡張設定 = 8 Then
-        End If
-
-        For x = 10000 To 19999
-
-            ' Tags 101 and 102 set the instrument codes from the step's text. This check runs
-            ' before the end test.
-            If MIDI拡張設定 <> 10 Then
-                If data(5, x) = 101 Then
-                    楽器コード1 = 文字(x)
-                End If
-                If data(5, x) = 102 Then
-                    楽器コード2 = 文字(x)
-
-                End If
+        Try
+            If MIDI拡張設定 = 8 Then
             End If
 
-            If data(5, x) = 0 Then Exit For
+            For x = 10000 To 19999
 
-            ' Only tags of 90 and above play, unless 拡張設定 modes 0 to 3 allow every step.
-            If MIDI拡張設定 <= 3 OrElse data(5, x) >= 90 Then
-                If MIDI拡張設定 <> 4 Then Refresh()
-                ' A tag-90 step with text loads that picture from the slideshow folder before its
-                ' notes.
-                If data(5, x) = 90 AndAlso 拡張設定 <> 1 AndAlso (MIDI拡張設定 <> 6 And 文字(x) <> "") Then
-                    画像ファイル名 = stCurrentDir + "\スライドショー\" + 文字(x)
-                    Dim image_file As Image = Image.FromFile(画像ファイル名.Replace("\", "/"))
-                    PictureBox1.Image = image_file
-                    x_max = PictureBox1.Width - Me.Width
-                    y_max = PictureBox1.Height - Me.Height
-                    If 画像縦変換 = 1 Then
-                        With PictureBox1
-                            .Image.RotateFlip(System.Drawing.RotateFlipType.Rotate90FlipNone)
-                            ' Reassigning the same image makes the box redraw the rotated bitmap.
-                            .Image = .Image
-                        End With
+                ' Tags 101 and 102 set the instrument codes from the step's text. This check runs
+                ' before the end test.
+                If MIDI拡張設定 <> 10 Then
+                    If data(5, x) = 101 Then
+                        楽器コード1 = 文字(x)
+                    End If
+                    If data(5, x) = 102 Then
+                        楽器コード2 = 文字(x)
 
                     End If
                 End If
 
+                If data(5, x) = 0 Then Exit For
 
-                If オカリナ = 1 Then
-                    ' Row 6 is the step length. Each unit is 40, so 12 gives 480.
-                    intBuffer = CInt(data(6, x) * 40)
-                Else
-                    intBuffer = CInt(data(6, x) * 40)
+                ' Only tags of 90 and above play, unless 拡張設定 modes 0 to 3 allow every step.
+                If MIDI拡張設定 <= 3 OrElse data(5, x) >= 90 Then
+                    If MIDI拡張設定 <> 4 Then Refresh()
+                    ' A tag-90 step with text loads that picture from the slideshow folder before its
+                    ' notes.
+                    If data(5, x) = 90 AndAlso 拡張設定 <> 1 AndAlso (MIDI拡張設定 <> 6 And 文字(x) <> "") Then
+                        画像ファイル名 = stCurrentDir + "\スライドショー\" + 文字(x)
+                        Dim image_file As Image = Image.FromFile(画像ファイル名.Replace("\", "/"))
+                        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
+                        PictureBox1.Image = image_file
+                        x_max = PictureBox1.Width - Me.Width
+                        y_max = PictureBox1.Height - Me.Height
+                        If 画像縦変換 = 1 Then
+                            With PictureBox1
+                                .Image.RotateFlip(System.Drawing.RotateFlipType.Rotate90FlipNone)
+                                ' Reassigning the same image makes the box redraw the rotated bitmap.
+                                .Image = .Image
+                            End With
 
-                End If
-
-                ' A tempo of v > 0 cuts the length by (v + 1) tenths. 500 with v = 2 gives 350.
-                If Val(Label5.Text) > 0 Then
-                    intBuffer = CInt(intBuffer - (intBuffer * (Val(Label5.Text) + 1) / 10))
-                End If
-                ' A tempo of v < 0 adds (|v| + 1) tenths. 500 with v = -2 gives 650.
-                If Val(Label5.Text) < 0 Then
-                    intBuffer = CInt(intBuffer - (intBuffer * (Val(Label5.Text) - 1) / 10))
-                End If
-                ' A tempo of 9 or more gives zero or less, which is held at 0.
-                If intBuffer < 0 Then
-                    intBuffer = 0
-                End If
-
-
-                Dim b As String
-                Dim c As String
-                Dim d As String
-                Dim e As String
-                Dim f As String
-                Dim g As String
-                Dim h As String
-
-                ' Rows 1 to 4 and 7 to 9 hold the step's notes, skipping the tag and length rows.
-                ' They are compared as text, where "0" marks an unused slot.
-                b = CStr(data(1, x))
-                c = CStr(data(2, x))
-                d = CStr(data(3, x))
-                e = CStr(data(4, x))
-                f = CStr(data(7, x))
-                g = CStr(data(8, x))
-                h = CStr(data(9, x))
-
-                ' Row 9 also serves as the velocity. 0 gives 60, and 24 to 95 is used as given. 1
-                ' to 9 only sets the tempo label while it reads "0".
-                If CDbl(h) = 0 Then
-                    強弱 = CStr(60)
-                ElseIf CDbl(h) > 0 And CDbl(h) < 10 Then
-                    If Label5.Text = "0" Then
-                        Label5.Text = Str(h)
+                        End If
                     End If
-                ElseIf CDbl(h) > 23 And CDbl(h) < 96 Then
-                    強弱 = h
-                End If
 
-                If 単音設定 = 1 Then
-                    ' Note value 132 is a rest that waits for the step length.
-                    If b = "132" Then Thread.Sleep(intBuffer) Else PlayNote(CUInt(b), intBuffer)
-                Else
-                    If b = "132" Then
-                        Thread.Sleep(intBuffer)
+
+                    If オカリナ = 1 Then
+                        ' Row 6 is the step length. Each unit is 40, so 12 gives 480.
+                        intBuffer = CInt(data(6, x) * 40)
                     Else
-                        ' The chord grows until the first "0" slot. At most six notes are sent.
-                        If b <> "0" And c = "0" Then
-                            PlayNote(CUInt(b), intBuffer)
+                        intBuffer = CInt(data(6, x) * 40)
+
+                    End If
+
+                    ' A tempo of v > 0 cuts the length by (v + 1) tenths. 500 with v = 2 gives 350.
+                    If Val(Label5.Text) > 0 Then
+                        intBuffer = CInt(intBuffer - (intBuffer * (Val(Label5.Text) + 1) / 10))
+                    End If
+                    ' A tempo of v < 0 adds (|v| + 1) tenths. 500 with v = -2 gives 650.
+                    If Val(Label5.Text) < 0 Then
+                        intBuffer = CInt(intBuffer - (intBuffer * (Val(Label5.Text) - 1) / 10))
+                    End If
+                    ' A tempo of 9 or more gives zero or less, which is held at 0.
+                    If intBuffer < 0 Then
+                        intBuffer = 0
+                    End If
+
+
+                    Dim b As String
+                    Dim c As String
+                    Dim d As String
+                    Dim e As String
+                    Dim f As String
+                    Dim g As String
+                    Dim h As String
+
+                    ' Rows 1 to 4 and 7 to 9 hold the step's notes, skipping the tag and length rows.
+                    ' They are compared as text, where "0" marks an unused slot.
+                    b = CStr(data(1, x))
+                    c = CStr(data(2, x))
+                    d = CStr(data(3, x))
+                    e = CStr(data(4, x))
+                    f = CStr(data(7, x))
+                    g = CStr(data(8, x))
+                    h = CStr(data(9, x))
+
+                    ' Row 9 also serves as the velocity. 0 gives 60, and 24 to 95 is used as given. 1
+                    ' to 9 only sets the tempo label while it reads "0".
+                    If CDbl(h) = 0 Then
+                        強弱 = CStr(60)
+                    ElseIf CDbl(h) > 0 And CDbl(h) < 10 Then
+                        If Label5.Text = "0" Then
+                            Label5.Text = Str(h)
+                        End If
+                    ElseIf CDbl(h) > 23 And CDbl(h) < 96 Then
+                        強弱 = h
+                    End If
+
+                    If 単音設定 = 1 Then
+                        ' Note value 132 is a rest that waits for the step length.
+                        If b = "132" Then Thread.Sleep(intBuffer) Else PlayNote(CUInt(b), intBuffer)
+                    Else
+                        If b = "132" Then
+                            Thread.Sleep(intBuffer)
                         Else
-
-
-                            If d = "0" Then
-                                sound = {CUInt(b), CUInt(c)}
-                                PlayHarmony(sound, intBuffer)
-                            ElseIf e = "0" Then
-                                sound = {CUInt(b), CUInt(c), CUInt(d)}
-                                PlayHarmony(sound, intBuffer)
-                            ElseIf f = "0" Then
-                                sound = {CUInt(b), CUInt(c), CUInt(d), CUInt(e)}
-                                PlayHarmony(sound, intBuffer)
-                            ElseIf g = "0" Then
-                                sound = {CUInt(b), CUInt(c), CUInt(d), CUInt(e), CUInt(f)}
-                                PlayHarmony(sound, intBuffer)
-                            ElseIf h = "0" Then
-                                sound = {CUInt(b), CUInt(c), CUInt(d), CUInt(e), CUInt(f), CUInt(g)}
-                                PlayHarmony(sound, intBuffer)
+                            ' The chord grows until the first "0" slot. At most six notes are sent.
+                            If b <> "0" And c = "0" Then
+                                PlayNote(CUInt(b), intBuffer)
+                            ElseIf c = "0" Then
+                                ' A step whose notes are all zero is a rest: it waits without a note.
+                                Thread.Sleep(intBuffer)
                             Else
-                                sound = {CUInt(b), CUInt(c), CUInt(d), CUInt(e), CUInt(f), CUInt(g)}
-                                PlayHarmony(sound, intBuffer)
+
+
+                                If d = "0" Then
+                                    sound = {CUInt(b), CUInt(c)}
+                                    PlayHarmony(sound, intBuffer)
+                                ElseIf e = "0" Then
+                                    sound = {CUInt(b), CUInt(c), CUInt(d)}
+                                    PlayHarmony(sound, intBuffer)
+                                ElseIf f = "0" Then
+                                    sound = {CUInt(b), CUInt(c), CUInt(d), CUInt(e)}
+                                    PlayHarmony(sound, intBuffer)
+                                ElseIf g = "0" Then
+                                    sound = {CUInt(b), CUInt(c), CUInt(d), CUInt(e), CUInt(f)}
+                                    PlayHarmony(sound, intBuffer)
+                                ElseIf h = "0" Then
+                                    sound = {CUInt(b), CUInt(c), CUInt(d), CUInt(e), CUInt(f), CUInt(g)}
+                                    PlayHarmony(sound, intBuffer)
+                                Else
+                                    sound = {CUInt(b), CUInt(c), CUInt(d), CUInt(e), CUInt(f), CUInt(g)}
+                                    PlayHarmony(sound, intBuffer)
+                                End If
                             End If
                         End If
                     End If
+
                 End If
 
-            End If
+            Next
 
-        Next
-
-        Call midiOutClose(hMidi)
+        Finally
+            Call midiOutClose(hMidi)
+        End Try
 
     End Sub
 
