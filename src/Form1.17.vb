@@ -583,7 +583,8 @@ Partial Public Class Form1
                 If j < data_suu Then
                     j = j + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
             Loop
 

@@ -39,12 +39,12 @@ Partial Public Class Form1
             ' next search finds the next empty one.
             Do Until data(5, a1) = 0
 
-                ' With data_suu slots full, End stops the application here rather than dropping
-                ' the copy.
+                ' With data_suu slots full, a message is shown and the copying stops here.
                 If a1 < data_suu Then
                     a1 = a1 + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
 
             Loop
@@ -273,7 +273,8 @@ Partial Public Class Form1
                 If a1 < data_suu Then
                     a1 = a1 + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
 
             Loop
@@ -549,7 +550,8 @@ Partial Public Class Form1
                 If a1 < data_suu Then
                     a1 = a1 + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
 
             Loop
@@ -817,7 +819,8 @@ Partial Public Class Form1
             If a1 < data_suu Then
                 a1 = a1 + 1
             Else
-                End
+                MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                Exit Sub
             End If
 
         Loop
@@ -846,7 +849,8 @@ Partial Public Class Form1
                 If a1 < data_suu Then
                     a1 = a1 + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
 
             Loop

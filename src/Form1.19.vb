@@ -35,12 +35,13 @@ Partial Public Class Form1
             ' below names the first copy only when all k copies land in consecutive slots, that
             ' is, when no free gap lies before the end of the used table.
             Do Until data(5, i) = 0
-                ' If the last slot is reached with no free space, End stops the whole program at
-                ' once, with no message.
+                ' If the last slot is reached with no free space, a message is shown and the
+                ' copying stops.
                 If i < data_suu Then
                     i = i + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
             Loop
             n = i
@@ -306,11 +307,12 @@ Partial Public Class Form1
             ' Same lowest-free-slot search. n - k + 1 holds only when the copies end up
             ' consecutive.
             Do Until data(5, i) = 0
-                ' End stops the program once slot data_suu is also taken.
+                ' The copying stops with a message once slot data_suu is also taken.
                 If i < data_suu Then
                     i = i + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
             Loop
             n = i
@@ -550,12 +552,13 @@ Partial Public Class Form1
             '書込み位置
             '----------------------------------------------------------------------------
             i = 1
-            ' Lowest-free-slot search. If the table is full, End stops the program.
+            ' Lowest-free-slot search. If the table is full, the copying stops with a message.
             Do Until data(5, i) = 0
                 If i < data_suu Then
                     i = i + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
             Loop
             n = i
@@ -739,7 +742,8 @@ Partial Public Class Form1
                 If i < data_suu Then
                     i = i + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
             Loop
             n = i

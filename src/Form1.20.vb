@@ -16,9 +16,9 @@ Partial Public Class Form1
     a = Val(Label5.Text)    '行追加数
     b = 1
     ' Finds the first empty row (0 in column 5); the a rows just before it are the block being
-    ' copied. If no empty row is found below data_suu, End stops the whole program.
+    ' copied. If no empty row is found below data_suu, a message is shown and nothing is added.
     Do Until data(5, b) = 0 '行追加位置
-      If b < data_suu Then b = b + 1 Else End
+      If b < data_suu Then b = b + 1 Else MsgBox("データがいっぱいで追加できません。", 48, "Error") : Exit Sub
     Loop
     追加開始 = b
     ' Each new row copies the row a places earlier, e.g. first empty row 21 with a = 4 copies rows

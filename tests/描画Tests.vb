@@ -210,4 +210,28 @@ Public Class 描画Tests
                Assert.Equal(New Size(150, 200), f.PictureBox1.Image.Size)
            End Sub)
     End Sub
+
+    ''' <summary>子のプロセスで呼ぶ: 表を全部埋めて 行追加2 と 行追加6 を呼び、戻ったらメッセージの題と "続く" を書く。</summary>
+    Public Shared Sub 満杯の表に行追加()
+        実行(Sub(f)
+               For r As Integer = 1 To 60000
+                   f.data(5, r) = 1
+               Next
+               f.Label5.Text = "1"
+               Dim 題 As List(Of String) = ダイアログを押しながら(Sub()
+                                                        f.行追加2()
+                                                        f.行追加6()
+                                                    End Sub)
+               Console.Write(String.Join(",", 題) & "続く")
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 表が満杯の行追加はメッセージを出して終わらない()
+        ' 満杯の表で End (Environment.Exit) に来るとプロセスごと終わるので、別の mono (csharp) で走らせる
+        Dim 子 As Diagnostics.Process = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("csharp", "-r:Syvolio.Tests.dll -e ""Syvolio.Tests.描画Tests.満杯の表に行追加();""") With {
+            .WorkingDirectory = IO.Path.GetDirectoryName(GetType(描画Tests).Assembly.Location), .UseShellExecute = False, .RedirectStandardOutput = True})
+        If Not 子.WaitForExit(120000) Then 子.Kill()
+        Assert.Equal("Error,Error続く", 子.StandardOutput.ReadToEnd())
+    End Sub
 End Class
