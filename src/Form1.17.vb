@@ -761,12 +761,14 @@ Partial Public Class Form1
             'item10以降で楽譜ではない物を回転の大的用
             i = 開始
             Do Until data(5, i) = 0
-                ' For types 10-39 the pair's column 3 values are swapped, and the next row's
-                ' column 1 becomes 180 minus columns 1 and 2. For example, 30 and 60 give 90.
+                ' For types 10-39 the pair's corners are swapped: this row's columns 1 and 3 take
+                ' the next row's column 3, which takes this row's column 1. The next row's column 1
+                ' becomes 180 minus columns 1 and 2. For example, 30 and 60 give 90.
                 If data(5, i) > 9 And data(5, i) < 40 Then
                     '３，４の左右交換
                     x1 = data(1, i)
                     x2 = data(3, i + 1)
+                    data(1, i) = x2
                     data(3, i) = x2
                     data(3, i + 1) = x1
 

@@ -155,13 +155,14 @@ Partial Public Class Form1
             ' This runs after mirroring, so the swap works on mirrored values.
             a1 = 開始
             Do Until data(5, a1) = 0
-                ' Types 10 to 39 pair with the next record. This record's second x takes the next
-                ' record's second x, and the next record's second x takes this record's first x.
-                ' The old second x of this record is not kept. The next record's first value
-                ' becomes 180 minus its first two values, so 30 and 40 give 110.
+                ' Types 10 to 39 pair with the next record. This record's first and second x take
+                ' the next record's second x, and the next record's second x takes this record's
+                ' first x. The next record's first value becomes 180 minus its first two values, so
+                ' 30 and 40 give 110.
                 If data(5, a1) > 9 And data(5, a1) < 40 Then
                     x1 = data(1, a1)
                     x2 = data(3, a1 + 1)
+                    data(1, a1) = x2
                     data(3, a1) = x2
                     data(3, a1 + 1) = x1
                     data(1, a1 + 1) = 180 - data(1, a1 + 1) - data(2, a1 + 1)
@@ -441,6 +442,7 @@ Partial Public Class Form1
                 If data(5, a1) > 9 And data(5, a1) < 40 Then
                     x1 = data(1, a1)
                     x2 = data(3, a1 + 1)
+                    data(1, a1) = x2
                     data(3, a1) = x2
                     data(3, a1 + 1) = x1
                     data(1, a1 + 1) = 180 - data(1, a1 + 1) - data(2, a1 + 1)
@@ -724,6 +726,7 @@ Partial Public Class Form1
                 If data(5, a1) > 9 And data(5, a1) < 40 Then
                     x1 = data(1, a1)
                     x2 = data(3, a1 + 1)
+                    data(1, a1) = x2
                     data(3, a1) = x2
                     data(3, a1 + 1) = x1
                     data(1, a1 + 1) = 180 - data(1, a1 + 1) - data(2, a1 + 1)
@@ -949,6 +952,7 @@ Partial Public Class Form1
                 If data(5, a1) > 9 And data(5, a1) < 40 Then
                     x1 = data(1, a1)
                     x2 = data(3, a1 + 1)
+                    data(1, a1) = x2
                     data(3, a1) = x2
                     data(3, a1 + 1) = x1
                     data(1, a1 + 1) = 180 - data(1, a1 + 1) - data(2, a1 + 1)

@@ -213,12 +213,13 @@ Partial Public Class Form1
             '計算図形入れ替え
             i = 開始
             Do Until data(5, i) = 0
-                ' Types 10 to 39 pair with the next record. This record's field 3 takes the next
-                ' record's field 3, and the next record's field 3 takes this record's field 1. The
-                ' next record is visited too, and is handled again if it is also typed 10 to 39.
+                ' Types 10 to 39 pair with the next record. This record's fields 1 and 3 take the
+                ' next record's field 3, and the next record's field 3 takes this record's field 1.
+                ' The next record is visited too, and is handled again if it is also typed 10 to 39.
                 If data(5, i) > 9 And data(5, i) < 40 Then
                     x1 = data(1, i)
                     x2 = data(3, i + 1)
+                    data(1, i) = x2
                     data(3, i) = x2
                     data(3, i + 1) = x1
                     ' Example: fields 1 and 2 of 50 and 30 make field 1 equal to 100.
@@ -466,6 +467,7 @@ Partial Public Class Form1
                 If data(5, i) > 9 And data(5, i) < 40 Then
                     x1 = data(1, i)
                     x2 = data(3, i + 1)
+                    data(1, i) = x2
                     data(3, i) = x2
                     data(3, i + 1) = x1
                     data(1, i + 1) = 180 - data(1, i + 1) - data(2, i + 1)
@@ -655,6 +657,7 @@ Partial Public Class Form1
                 If data(5, i) > 9 And data(5, i) < 40 Then
                     x1 = data(1, i)
                     x2 = data(3, i + 1)
+                    data(1, i) = x2
                     data(3, i) = x2
                     data(3, i + 1) = x1
                     data(1, i + 1) = 180 - data(1, i + 1) - data(2, i + 1)
@@ -885,11 +888,12 @@ Partial Public Class Form1
             '計算図形入れ替え
             i = 開始
             Do Until data(5, i) = 0
-                ' Types 10 to 39 swap field 3 with the next record, and that record's field 1
-                ' becomes 180 minus its fields 1 and 2.
+                ' Types 10 to 39 swap corners with the next record (fields 1 and 3 here, field 3
+                ' there), and that record's field 1 becomes 180 minus its fields 1 and 2.
                 If data(5, i) > 9 And data(5, i) < 40 Then
                     x1 = data(1, i)
                     x2 = data(3, i + 1)
+                    data(1, i) = x2
                     data(3, i) = x2
                     data(3, i + 1) = x1
                     data(1, i + 1) = 180 - data(1, i + 1) - data(2, i + 1)

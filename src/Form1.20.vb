@@ -93,12 +93,13 @@ Partial Public Class Form1
       Loop
       b = 開始
       Do Until data(5, b) = 0
-        ' Kinds 10 to 39 work on this row and the next: this row's column 3 takes the next row's
-        ' column 3, the next row's column 3 takes this row's column 1, and the next row's column 1
-        ' becomes 180 minus its columns 1 and 2, e.g. 40 and 20 give 120.
+        ' Kinds 10 to 39 work on this row and the next: this row's columns 1 and 3 take the next
+        ' row's column 3, the next row's column 3 takes this row's column 1, and the next row's
+        ' column 1 becomes 180 minus its columns 1 and 2, e.g. 40 and 20 give 120.
         If data(5, b) > 9 And data(5, b) < 40 Then   '反転図印
           x1 = data(1, b)
           x2 = data(3, b + 1)
+          data(1, b) = x2
           data(3, b) = x2
           data(3, b + 1) = x1
           data(1, b + 1) = 180 - data(1, b + 1) - data(2, b + 1)

@@ -234,4 +234,24 @@ Public Class 描画Tests
         If Not 子.WaitForExit(120000) Then 子.Kill()
         Assert.Equal("Error,Error続く", 子.StandardOutput.ReadToEnd())
     End Sub
+
+    <Fact>
+    Public Sub 鏡の行追加で写した図形は枠の幅を保つ()
+        実行(Sub(f)
+               ' 1-2 行目に四角 (100,100)-(300,120) を置き、鏡 (拡張設定 1) で写す
+               For Each 行 As Single() In {New Single() {1, 100, 100, 100, 100, 20, 5, 255}, New Single() {2, 0, 0, 300, 120, 2, 5, 255}}
+                   For c As Integer = 1 To 7
+                       f.data(c, 行(0)) = 行(c)
+                   Next
+               Next
+               f.Label5.Text = "2"
+               f.拡張設定 = 1
+               f.mou_x = 400 : f.mou_y = 300
+               f.行追加1()
+               Assert.True(Math.Abs(f.data(3, 4) - f.data(1, 3)) > 50)
+               f.data(5, 3) = 0 : f.data(5, 4) = 0
+               f.行追加8()
+               Assert.Equal(200.0F, Math.Abs(f.data(3, 4) - f.data(1, 3)))
+           End Sub)
+    End Sub
 End Class
