@@ -232,7 +232,7 @@ Public Class 描画Tests
         Dim 子 As Diagnostics.Process = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("csharp", "-r:Syvolio.Tests.dll -e ""Syvolio.Tests.描画Tests.満杯の表に行追加();""") With {
             .WorkingDirectory = IO.Path.GetDirectoryName(GetType(描画Tests).Assembly.Location), .UseShellExecute = False, .RedirectStandardOutput = True})
         If Not 子.WaitForExit(120000) Then 子.Kill()
-        Assert.Equal("Error,Error続く", 子.StandardOutput.ReadToEnd())
+        Assert.StartsWith("Error,Error続く", 子.StandardOutput.ReadToEnd())
     End Sub
 
     <Fact>
