@@ -677,7 +677,7 @@ Partial Public Class Form1
         End If
         ' The offset is added here, with the reference taken from the first copied row, or from
         ' the next row if the first is at (0,0).
-        For i = 開始 To 開始 + p
+        For i = 開始 To 開始 + p - 1
             If data(5, i) = 1 Then
                 data(1, i) = mou_x + (data(1, i) - 一行目開始)
                 data(2, i) = mou_y + (data(2, i) - 一行目開始y)
@@ -785,7 +785,7 @@ Partial Public Class Form1
                 一行目開始 = data(1, 開始)
                 一行目開始y = data(2, 開始)
             End If
-            For i = 開始 To 開始 + p
+            For i = 開始 To 開始 + p - 1
                 If data(5, i) = 1 Then '移動の時
                     ' The first line row is pinned exactly at the mouse, and the later rows keep
                     ' their offsets from it.

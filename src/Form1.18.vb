@@ -181,8 +181,8 @@ Partial Public Class Form1
                 new_line = data(2, 開始)
             End If
 
-            ' This covers mou_suu + 1 records, one past the block.
-            For i = 開始 To 開始 + mou_suu
+            ' This covers the mou_suu copied records.
+            For i = 開始 To 開始 + mou_suu - 1
                 If data(5, i) = 1 Then
 
                     ' A type 1 record at 開始 has both its points placed on the mouse.
@@ -357,7 +357,7 @@ Partial Public Class Form1
 
         ' Unlike the mirror pass below, a type 1 record at 開始 is moved by its offset here, not
         ' pinned to the mouse.
-        For i = 開始 To 開始 + mou_suu
+        For i = 開始 To 開始 + mou_suu - 1
             If data(5, i) = 1 Then
                 data(1, i) = mou_x + (data(1, i) - sen)
                 data(2, i) = mou_y + (data(2, i) - new_line)
@@ -459,7 +459,7 @@ Partial Public Class Form1
                 new_line = data(2, 開始)
             End If
 
-            For i = 開始 To 開始 + mou_suu
+            For i = 開始 To 開始 + mou_suu - 1
                 If data(5, i) = 1 Then
 
                     If i = 開始 Then
@@ -626,7 +626,7 @@ Partial Public Class Form1
             new_line = data(2, 開始)
         End If
 
-        For i = 開始 To 開始 + mou_suu
+        For i = 開始 To 開始 + mou_suu - 1
             If data(5, i) = 1 Then
 
                 If i = 開始 Then
@@ -743,7 +743,7 @@ Partial Public Class Form1
                 new_line = data(2, 開始)
             End If
 
-            For i = 開始 To 開始 + mou_suu
+            For i = 開始 To 開始 + mou_suu - 1
                 If data(5, i) = 1 Then
 
                     If i = 開始 Then
@@ -971,7 +971,7 @@ Partial Public Class Form1
 
 
 
-            For i = 開始 To 開始 + mou_suu
+            For i = 開始 To 開始 + mou_suu - 1
                 If data(5, i) = 1 Then
 
                     If i = 開始 Then

@@ -114,10 +114,9 @@ Partial Public Class Form1
             i_top = data(1, 開始)
             i_tai = data(2, 開始)
         End If
-        ' The range is inclusive and reaches one slot past the last copy. That slot is normally
-        ' free and matches no coordinate branch. The reference was captured above because the
-        ' first iteration rewrites the first copy's start.
-        For i_sosa = 開始 To 開始 + k
+        ' The range covers the k copies. The reference was captured above because the first
+        ' iteration rewrites the first copy's start.
+        For i_sosa = 開始 To 開始 + k - 1
             'ラッピングなし
             '---------------------------------------------------------------------------
             If data(5, i_sosa) = 1 Then
@@ -238,7 +237,7 @@ Partial Public Class Form1
                 i_tai = data(2, 開始)
             End If
             ' Same placement as before the mirror, but without the colour step.
-            For i_sosa = 開始 To 開始 + k
+            For i_sosa = 開始 To 開始 + k - 1
                 'ラッピングなし
                 '---------------------------------------------------------------------------
                 If data(5, i_sosa) = 1 Then
@@ -383,7 +382,7 @@ Partial Public Class Form1
             i_top = data(1, 開始)
             i_tai = data(2, 開始)
         End If
-        For i_sosa = 開始 To 開始 + k
+        For i_sosa = 開始 To 開始 + k - 1
             'ラッピングなし
             '---------------------------------------------------------------------------
             If data(5, i_sosa) = 1 Then
@@ -426,8 +425,7 @@ Partial Public Class Form1
             '----------------------------------------------------------------------------
             If 拡張設定 > 1 Then
 
-                ' This replaces the colour copied from the source, including on the extra slot the
-                ' inclusive range reaches.
+                ' This replaces the colour copied from the source.
                 If data(5, i_sosa) = 1 Then
                     data(7, i_sosa) = M1赤
                     data(8, i_sosa) = M1緑
@@ -483,7 +481,7 @@ Partial Public Class Form1
                 i_top = data(1, 開始)
                 i_tai = data(2, 開始)
             End If
-            For i_sosa = 開始 To 開始 + k
+            For i_sosa = 開始 To 開始 + k - 1
                 'ラッピングなし
                 '---------------------------------------------------------------------------
                 If data(5, i_sosa) = 1 Then
@@ -674,7 +672,7 @@ Partial Public Class Form1
                 i_top = data(1, 開始)
                 i_tai = data(2, 開始)
             End If
-            For i_sosa = 開始 To 開始 + k
+            For i_sosa = 開始 To 開始 + k - 1
                 'ラッピングなし
                 '---------------------------------------------------------------------------
                 If data(5, i_sosa) = 1 Then
@@ -812,7 +810,7 @@ Partial Public Class Form1
             i_top = data(1, 開始)
             i_tai = data(2, 開始)
         End If
-        For i_sosa = 開始 To 開始 + k
+        For i_sosa = 開始 To 開始 + k - 1
             'ラッピングなし
             '---------------------------------------------------------------------------
             If data(5, i_sosa) = 1 Then
@@ -854,7 +852,7 @@ Partial Public Class Form1
             '----------------------------------------------------------------------------
             If 拡張設定 > 1 Then
 
-                ' This overwrites the source colour on every slot of the inclusive range.
+                ' This overwrites the source colour on every copy.
                 If data(5, i_sosa) = 1 Then
                     data(7, i_sosa) = M1赤
                     data(8, i_sosa) = M1緑
@@ -909,7 +907,7 @@ Partial Public Class Form1
                 i_top = data(1, 開始)
                 i_tai = data(2, 開始)
             End If
-            For i_sosa = 開始 To 開始 + k
+            For i_sosa = 開始 To 開始 + k - 1
                 'ラッピングなし
                 '---------------------------------------------------------------------------
                 If data(5, i_sosa) = 1 Then

@@ -115,8 +115,8 @@ Partial Public Class Form1
         e = data(1, 開始)
         f = data(2, 開始)
       End If
-      ' Covers a + 1 rows, from 開始 to 開始 + a inclusive.
-      For i = 開始 To 開始 + a
+      ' Covers the a copied rows, from 開始 to 開始 + a - 1.
+      For i = 開始 To 開始 + a - 1
         If data(5, i) = 1 Then   '線
           ' The first line row collapses to a point at the mouse.
           If i = 開始 Then
