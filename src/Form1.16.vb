@@ -26,21 +26,21 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub ポイント色結合ToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ポイント色結合ToolStripMenuItem.Click
         If MessageBox.Show("現在のファイルにサイクルデータを結合しますか？", "確認", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
-            i = 1
-            ' Before merging, every solid (40) or brush (41) line type reverts to normal (1). The
-            ' scan stops at the first type 0 entry.
-            Do While data(5, i) <> 0
-                If data(5, i) = 40 Or data(5, i) = 41 Then
-                    data(5, i) = 1
-                End If
-                i += 1
-            Loop
-
             ' ファイルクリック
             OpenFileDialog1.Filter = "描画 Files (*.txt *.mem *.csv)|*.txt;*.mem;*.csv|All Files (*.*)|*.*"
             OpenFileDialog1.FilterIndex = 1
             OpenFileDialog1.FileName = ""
             If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+                i = 1
+                ' Before merging, every solid (40) or brush (41) line type reverts to normal (1).
+                ' The scan stops at the first type 0 entry.
+                Do While data(5, i) <> 0
+                    If data(5, i) = 40 Or data(5, i) = 41 Then
+                        data(5, i) = 1
+                    End If
+                    i += 1
+                Loop
+
                 Dim x, y As Integer
                 Dim データ_line As String
                 Dim 配列() As String
@@ -66,10 +66,8 @@ Partial Public Class Form1
 
                 データ_line = f.ReadLine()
                 i = 1
-                ' Reads サイクル lines into entries 1 to サイクル. The file must hold that many lines
-                ' after the header, since a missing line leaves データ_line as Nothing and Split then
-                ' fails.
-                Do Until i = サイクル + 1
+                ' Reads サイクル lines into entries 1 to サイクル, or fewer when the file ends first.
+                Do Until i = サイクル + 1 Or データ_line Is Nothing
                     If 配列(0) <> "" Then
                         配列 = データ_line.Split(",")
                         data(5, i) = Val(配列(5))
@@ -131,7 +129,7 @@ Partial Public Class Form1
                     i = i + サイクル + 1
                 Loop
             Else
-                MessageBox.Show("現在サイクルは設定されていませんので No" & Label5.Text & " のみ変更します", "ガイド", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
+                If MessageBox.Show("現在サイクルは設定されていませんので No" & Label5.Text & " のみ変更します", "ガイド", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) <> DialogResult.OK Then Exit Sub
                 data(6, x) = 太さ
             End If
             Me.Refresh()
@@ -182,7 +180,7 @@ Partial Public Class Form1
                     i = i + サイクル + 1
                 Loop
             Else
-                MessageBox.Show("現在サイクルは設定されていませんので No" & Label5.Text & " のみ変更します", "ガイド", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
+                If MessageBox.Show("現在サイクルは設定されていませんので No" & Label5.Text & " のみ変更します", "ガイド", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) <> DialogResult.OK Then Exit Sub
                 data(7, x) = 赤
                 data(8, x) = 緑
                 data(9, x) = 青
@@ -214,7 +212,7 @@ Partial Public Class Form1
                     i = i + サイクル + 1
                 Loop
             Else
-                MessageBox.Show("現在サイクルは設定されていませんので No" & Label5.Text & " のみ変更します", "ガイド", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
+                If MessageBox.Show("現在サイクルは設定されていませんので No" & Label5.Text & " のみ変更します", "ガイド", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) <> DialogResult.OK Then Exit Sub
                 data(5, x) = 太さ
             End If
             Me.Refresh()
@@ -284,44 +282,44 @@ Partial Public Class Form1
     End Sub
 
     Private Sub 指定ポイントToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 指定ポイントToolStripMenuItem.Click
-        Dim g = PictureBox1.CreateGraphics()
-        Dim a As Integer = Val(Label5.Text)
-        Dim m As Integer = 太さ / 2
-        If MessageBox.Show("ポイント " & Label5.Text & " を表示します。(変更は [PgUp ／ PgDown] で変更できます", "確認", MessageBoxButtons.OKCancel) = DialogResult.OK Then
-            If サイクル = 0 Then
-                MsgBox("サイクルを設定してください。", MsgBoxStyle.Exclamation, "ガイド")
-                Exit Sub
-            End If
-            If a > 0 And a <= サイクル - 1 Then
-            Else
-                MsgBox("ポイントが合いません。 1 ～ " & サイクル - 1 & " の範囲で設定してください", MsgBoxStyle.Exclamation, "ガイド")
-                Exit Sub
-            End If
-            suu = 1
-            Do While data(5, suu) <> 0
-                If data(5, suu) < 50 Then
-                    If suu = a Then
-                        myBrush.Color = Color.FromArgb(M1赤, M1緑, M1青)
-                        g.FillPie(myBrush, data(3, suu) - m, data(4, suu) - m, 太さ, 太さ, 0, 360)
-                        myPen.Color = Color.FromArgb(M2赤, M2緑, M2青)
-                        myPen.Width = 3
-                        g.DrawArc(myPen, data(3, suu) - m, data(4, suu) - m, 太さ, 太さ, 0, 360)
-                    End If
-
-                    ' Matches every entry whose position within a block of サイクル + 1 equals a. With
-                    ' サイクル = 3 and a = 2, that is entries 2, 6, 10 ….
-                    If a = suu - Int(suu / (サイクル + 1)) * (サイクル + 1) Then
-                        myBrush.Color = Color.FromArgb(M1赤, M1緑, M1青)
-                        g.FillPie(myBrush, data(3, suu) - m, data(4, suu) - m, 太さ, 太さ, 0, 360)
-                        myPen.Color = Color.FromArgb(M2赤, M2緑, M2青)
-                        myPen.Width = 3
-                        g.DrawArc(myPen, data(3, suu) - m, data(4, suu) - m, 太さ, 太さ, 0, 360)
-                    End If
+        Using g = PictureBox1.CreateGraphics()
+            Dim a As Integer = Val(Label5.Text)
+            Dim m As Integer = 太さ / 2
+            If MessageBox.Show("ポイント " & Label5.Text & " を表示します。(変更は [PgUp ／ PgDown] で変更できます", "確認", MessageBoxButtons.OKCancel) = DialogResult.OK Then
+                If サイクル = 0 Then
+                    MsgBox("サイクルを設定してください。", MsgBoxStyle.Exclamation, "ガイド")
+                    Exit Sub
                 End If
-                suu += 1
-            Loop
-            g.Dispose()
-        End If
+                If a > 0 And a <= サイクル - 1 Then
+                Else
+                    MsgBox("ポイントが合いません。 1 ～ " & サイクル - 1 & " の範囲で設定してください", MsgBoxStyle.Exclamation, "ガイド")
+                    Exit Sub
+                End If
+                suu = 1
+                Do While data(5, suu) <> 0
+                    If data(5, suu) < 50 Then
+                        If suu = a Then
+                            myBrush.Color = Color.FromArgb(M1赤, M1緑, M1青)
+                            g.FillPie(myBrush, data(3, suu) - m, data(4, suu) - m, 太さ, 太さ, 0, 360)
+                            myPen.Color = Color.FromArgb(M2赤, M2緑, M2青)
+                            myPen.Width = 3
+                            g.DrawArc(myPen, data(3, suu) - m, data(4, suu) - m, 太さ, 太さ, 0, 360)
+                        End If
+
+                        ' Matches every entry whose position within a block of サイクル + 1 equals a.
+                        ' With サイクル = 3 and a = 2, that is entries 2, 6, 10 ….
+                        If a = suu - Int(suu / (サイクル + 1)) * (サイクル + 1) Then
+                            myBrush.Color = Color.FromArgb(M1赤, M1緑, M1青)
+                            g.FillPie(myBrush, data(3, suu) - m, data(4, suu) - m, 太さ, 太さ, 0, 360)
+                            myPen.Color = Color.FromArgb(M2赤, M2緑, M2青)
+                            myPen.Width = 3
+                            g.DrawArc(myPen, data(3, suu) - m, data(4, suu) - m, 太さ, 太さ, 0, 360)
+                        End If
+                    End If
+                    suu += 1
+                Loop
+            End If
+        End Using
     End Sub
 
     Private Sub ＺToＸToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ＺToＸToolStripMenuItem.Click
