@@ -279,6 +279,8 @@ Partial Public Class Form1
       End If
 
     End If
+    fnt.Dispose()
+    g.Dispose()
     ' In draw type 4 each entry pauses Label5 × 100 ms, except rows whose column 7 is 230; Sleep
     ' blocks the UI thread for that time.
     If 描画タイプ = 4 And suu > 1 And data(7, suu) <> 230 Then
