@@ -583,7 +583,8 @@ Partial Public Class Form1
                 If j < data_suu Then
                     j = j + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
             Loop
 
@@ -676,7 +677,7 @@ Partial Public Class Form1
         End If
         ' The offset is added here, with the reference taken from the first copied row, or from
         ' the next row if the first is at (0,0).
-        For i = 開始 To 開始 + p
+        For i = 開始 To 開始 + p - 1
             If data(5, i) = 1 Then
                 data(1, i) = mou_x + (data(1, i) - 一行目開始)
                 data(2, i) = mou_y + (data(2, i) - 一行目開始y)
@@ -760,12 +761,14 @@ Partial Public Class Form1
             'item10以降で楽譜ではない物を回転の大的用
             i = 開始
             Do Until data(5, i) = 0
-                ' For types 10-39 the pair's column 3 values are swapped, and the next row's
-                ' column 1 becomes 180 minus columns 1 and 2. For example, 30 and 60 give 90.
+                ' For types 10-39 the pair's corners are swapped: this row's columns 1 and 3 take
+                ' the next row's column 3, which takes this row's column 1. The next row's column 1
+                ' becomes 180 minus columns 1 and 2. For example, 30 and 60 give 90.
                 If data(5, i) > 9 And data(5, i) < 40 Then
                     '３，４の左右交換
                     x1 = data(1, i)
                     x2 = data(3, i + 1)
+                    data(1, i) = x2
                     data(3, i) = x2
                     data(3, i + 1) = x1
 
@@ -782,7 +785,7 @@ Partial Public Class Form1
                 一行目開始 = data(1, 開始)
                 一行目開始y = data(2, 開始)
             End If
-            For i = 開始 To 開始 + p
+            For i = 開始 To 開始 + p - 1
                 If data(5, i) = 1 Then '移動の時
                     ' The first line row is pinned exactly at the mouse, and the later rows keep
                     ' their offsets from it.

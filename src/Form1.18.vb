@@ -39,12 +39,12 @@ Partial Public Class Form1
             ' next search finds the next empty one.
             Do Until data(5, a1) = 0
 
-                ' With data_suu slots full, End stops the application here rather than dropping
-                ' the copy.
+                ' With data_suu slots full, a message is shown and the copying stops here.
                 If a1 < data_suu Then
                     a1 = a1 + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
 
             Loop
@@ -155,13 +155,14 @@ Partial Public Class Form1
             ' This runs after mirroring, so the swap works on mirrored values.
             a1 = 開始
             Do Until data(5, a1) = 0
-                ' Types 10 to 39 pair with the next record. This record's second x takes the next
-                ' record's second x, and the next record's second x takes this record's first x.
-                ' The old second x of this record is not kept. The next record's first value
-                ' becomes 180 minus its first two values, so 30 and 40 give 110.
+                ' Types 10 to 39 pair with the next record. This record's first and second x take
+                ' the next record's second x, and the next record's second x takes this record's
+                ' first x. The next record's first value becomes 180 minus its first two values, so
+                ' 30 and 40 give 110.
                 If data(5, a1) > 9 And data(5, a1) < 40 Then
                     x1 = data(1, a1)
                     x2 = data(3, a1 + 1)
+                    data(1, a1) = x2
                     data(3, a1) = x2
                     data(3, a1 + 1) = x1
                     data(1, a1 + 1) = 180 - data(1, a1 + 1) - data(2, a1 + 1)
@@ -180,8 +181,8 @@ Partial Public Class Form1
                 new_line = data(2, 開始)
             End If
 
-            ' This covers mou_suu + 1 records, one past the block.
-            For i = 開始 To 開始 + mou_suu
+            ' This covers the mou_suu copied records.
+            For i = 開始 To 開始 + mou_suu - 1
                 If data(5, i) = 1 Then
 
                     ' A type 1 record at 開始 has both its points placed on the mouse.
@@ -273,7 +274,8 @@ Partial Public Class Form1
                 If a1 < data_suu Then
                     a1 = a1 + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
 
             Loop
@@ -355,7 +357,7 @@ Partial Public Class Form1
 
         ' Unlike the mirror pass below, a type 1 record at 開始 is moved by its offset here, not
         ' pinned to the mouse.
-        For i = 開始 To 開始 + mou_suu
+        For i = 開始 To 開始 + mou_suu - 1
             If data(5, i) = 1 Then
                 data(1, i) = mou_x + (data(1, i) - sen)
                 data(2, i) = mou_y + (data(2, i) - new_line)
@@ -440,6 +442,7 @@ Partial Public Class Form1
                 If data(5, a1) > 9 And data(5, a1) < 40 Then
                     x1 = data(1, a1)
                     x2 = data(3, a1 + 1)
+                    data(1, a1) = x2
                     data(3, a1) = x2
                     data(3, a1 + 1) = x1
                     data(1, a1 + 1) = 180 - data(1, a1 + 1) - data(2, a1 + 1)
@@ -456,7 +459,7 @@ Partial Public Class Form1
                 new_line = data(2, 開始)
             End If
 
-            For i = 開始 To 開始 + mou_suu
+            For i = 開始 To 開始 + mou_suu - 1
                 If data(5, i) = 1 Then
 
                     If i = 開始 Then
@@ -549,7 +552,8 @@ Partial Public Class Form1
                 If a1 < data_suu Then
                     a1 = a1 + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
 
             Loop
@@ -622,7 +626,7 @@ Partial Public Class Form1
             new_line = data(2, 開始)
         End If
 
-        For i = 開始 To 開始 + mou_suu
+        For i = 開始 To 開始 + mou_suu - 1
             If data(5, i) = 1 Then
 
                 If i = 開始 Then
@@ -722,6 +726,7 @@ Partial Public Class Form1
                 If data(5, a1) > 9 And data(5, a1) < 40 Then
                     x1 = data(1, a1)
                     x2 = data(3, a1 + 1)
+                    data(1, a1) = x2
                     data(3, a1) = x2
                     data(3, a1 + 1) = x1
                     data(1, a1 + 1) = 180 - data(1, a1 + 1) - data(2, a1 + 1)
@@ -738,7 +743,7 @@ Partial Public Class Form1
                 new_line = data(2, 開始)
             End If
 
-            For i = 開始 To 開始 + mou_suu
+            For i = 開始 To 開始 + mou_suu - 1
                 If data(5, i) = 1 Then
 
                     If i = 開始 Then
@@ -817,7 +822,8 @@ Partial Public Class Form1
             If a1 < data_suu Then
                 a1 = a1 + 1
             Else
-                End
+                MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                Exit Sub
             End If
 
         Loop
@@ -846,7 +852,8 @@ Partial Public Class Form1
                 If a1 < data_suu Then
                     a1 = a1 + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
 
             Loop
@@ -945,6 +952,7 @@ Partial Public Class Form1
                 If data(5, a1) > 9 And data(5, a1) < 40 Then
                     x1 = data(1, a1)
                     x2 = data(3, a1 + 1)
+                    data(1, a1) = x2
                     data(3, a1) = x2
                     data(3, a1 + 1) = x1
                     data(1, a1 + 1) = 180 - data(1, a1 + 1) - data(2, a1 + 1)
@@ -963,7 +971,7 @@ Partial Public Class Form1
 
 
 
-            For i = 開始 To 開始 + mou_suu
+            For i = 開始 To 開始 + mou_suu - 1
                 If data(5, i) = 1 Then
 
                     If i = 開始 Then

@@ -35,12 +35,13 @@ Partial Public Class Form1
             ' below names the first copy only when all k copies land in consecutive slots, that
             ' is, when no free gap lies before the end of the used table.
             Do Until data(5, i) = 0
-                ' If the last slot is reached with no free space, End stops the whole program at
-                ' once, with no message.
+                ' If the last slot is reached with no free space, a message is shown and the
+                ' copying stops.
                 If i < data_suu Then
                     i = i + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
             Loop
             n = i
@@ -113,10 +114,9 @@ Partial Public Class Form1
             i_top = data(1, 開始)
             i_tai = data(2, 開始)
         End If
-        ' The range is inclusive and reaches one slot past the last copy. That slot is normally
-        ' free and matches no coordinate branch. The reference was captured above because the
-        ' first iteration rewrites the first copy's start.
-        For i_sosa = 開始 To 開始 + k
+        ' The range covers the k copies. The reference was captured above because the first
+        ' iteration rewrites the first copy's start.
+        For i_sosa = 開始 To 開始 + k - 1
             'ラッピングなし
             '---------------------------------------------------------------------------
             If data(5, i_sosa) = 1 Then
@@ -212,12 +212,13 @@ Partial Public Class Form1
             '計算図形入れ替え
             i = 開始
             Do Until data(5, i) = 0
-                ' Types 10 to 39 pair with the next record. This record's field 3 takes the next
-                ' record's field 3, and the next record's field 3 takes this record's field 1. The
-                ' next record is visited too, and is handled again if it is also typed 10 to 39.
+                ' Types 10 to 39 pair with the next record. This record's fields 1 and 3 take the
+                ' next record's field 3, and the next record's field 3 takes this record's field 1.
+                ' The next record is visited too, and is handled again if it is also typed 10 to 39.
                 If data(5, i) > 9 And data(5, i) < 40 Then
                     x1 = data(1, i)
                     x2 = data(3, i + 1)
+                    data(1, i) = x2
                     data(3, i) = x2
                     data(3, i + 1) = x1
                     ' Example: fields 1 and 2 of 50 and 30 make field 1 equal to 100.
@@ -236,7 +237,7 @@ Partial Public Class Form1
                 i_tai = data(2, 開始)
             End If
             ' Same placement as before the mirror, but without the colour step.
-            For i_sosa = 開始 To 開始 + k
+            For i_sosa = 開始 To 開始 + k - 1
                 'ラッピングなし
                 '---------------------------------------------------------------------------
                 If data(5, i_sosa) = 1 Then
@@ -306,11 +307,12 @@ Partial Public Class Form1
             ' Same lowest-free-slot search. n - k + 1 holds only when the copies end up
             ' consecutive.
             Do Until data(5, i) = 0
-                ' End stops the program once slot data_suu is also taken.
+                ' The copying stops with a message once slot data_suu is also taken.
                 If i < data_suu Then
                     i = i + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
             Loop
             n = i
@@ -380,7 +382,7 @@ Partial Public Class Form1
             i_top = data(1, 開始)
             i_tai = data(2, 開始)
         End If
-        For i_sosa = 開始 To 開始 + k
+        For i_sosa = 開始 To 開始 + k - 1
             'ラッピングなし
             '---------------------------------------------------------------------------
             If data(5, i_sosa) = 1 Then
@@ -423,8 +425,7 @@ Partial Public Class Form1
             '----------------------------------------------------------------------------
             If 拡張設定 > 1 Then
 
-                ' This replaces the colour copied from the source, including on the extra slot the
-                ' inclusive range reaches.
+                ' This replaces the colour copied from the source.
                 If data(5, i_sosa) = 1 Then
                     data(7, i_sosa) = M1赤
                     data(8, i_sosa) = M1緑
@@ -464,6 +465,7 @@ Partial Public Class Form1
                 If data(5, i) > 9 And data(5, i) < 40 Then
                     x1 = data(1, i)
                     x2 = data(3, i + 1)
+                    data(1, i) = x2
                     data(3, i) = x2
                     data(3, i + 1) = x1
                     data(1, i + 1) = 180 - data(1, i + 1) - data(2, i + 1)
@@ -479,7 +481,7 @@ Partial Public Class Form1
                 i_top = data(1, 開始)
                 i_tai = data(2, 開始)
             End If
-            For i_sosa = 開始 To 開始 + k
+            For i_sosa = 開始 To 開始 + k - 1
                 'ラッピングなし
                 '---------------------------------------------------------------------------
                 If data(5, i_sosa) = 1 Then
@@ -550,12 +552,13 @@ Partial Public Class Form1
             '書込み位置
             '----------------------------------------------------------------------------
             i = 1
-            ' Lowest-free-slot search. If the table is full, End stops the program.
+            ' Lowest-free-slot search. If the table is full, the copying stops with a message.
             Do Until data(5, i) = 0
                 If i < data_suu Then
                     i = i + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
             Loop
             n = i
@@ -652,6 +655,7 @@ Partial Public Class Form1
                 If data(5, i) > 9 And data(5, i) < 40 Then
                     x1 = data(1, i)
                     x2 = data(3, i + 1)
+                    data(1, i) = x2
                     data(3, i) = x2
                     data(3, i + 1) = x1
                     data(1, i + 1) = 180 - data(1, i + 1) - data(2, i + 1)
@@ -668,7 +672,7 @@ Partial Public Class Form1
                 i_top = data(1, 開始)
                 i_tai = data(2, 開始)
             End If
-            For i_sosa = 開始 To 開始 + k
+            For i_sosa = 開始 To 開始 + k - 1
                 'ラッピングなし
                 '---------------------------------------------------------------------------
                 If data(5, i_sosa) = 1 Then
@@ -739,7 +743,8 @@ Partial Public Class Form1
                 If i < data_suu Then
                     i = i + 1
                 Else
-                    End
+                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    Exit Sub
                 End If
             Loop
             n = i
@@ -805,7 +810,7 @@ Partial Public Class Form1
             i_top = data(1, 開始)
             i_tai = data(2, 開始)
         End If
-        For i_sosa = 開始 To 開始 + k
+        For i_sosa = 開始 To 開始 + k - 1
             'ラッピングなし
             '---------------------------------------------------------------------------
             If data(5, i_sosa) = 1 Then
@@ -847,7 +852,7 @@ Partial Public Class Form1
             '----------------------------------------------------------------------------
             If 拡張設定 > 1 Then
 
-                ' This overwrites the source colour on every slot of the inclusive range.
+                ' This overwrites the source colour on every copy.
                 If data(5, i_sosa) = 1 Then
                     data(7, i_sosa) = M1赤
                     data(8, i_sosa) = M1緑
@@ -881,11 +886,12 @@ Partial Public Class Form1
             '計算図形入れ替え
             i = 開始
             Do Until data(5, i) = 0
-                ' Types 10 to 39 swap field 3 with the next record, and that record's field 1
-                ' becomes 180 minus its fields 1 and 2.
+                ' Types 10 to 39 swap corners with the next record (fields 1 and 3 here, field 3
+                ' there), and that record's field 1 becomes 180 minus its fields 1 and 2.
                 If data(5, i) > 9 And data(5, i) < 40 Then
                     x1 = data(1, i)
                     x2 = data(3, i + 1)
+                    data(1, i) = x2
                     data(3, i) = x2
                     data(3, i + 1) = x1
                     data(1, i + 1) = 180 - data(1, i + 1) - data(2, i + 1)
@@ -901,7 +907,7 @@ Partial Public Class Form1
                 i_top = data(1, 開始)
                 i_tai = data(2, 開始)
             End If
-            For i_sosa = 開始 To 開始 + k
+            For i_sosa = 開始 To 開始 + k - 1
                 'ラッピングなし
                 '---------------------------------------------------------------------------
                 If data(5, i_sosa) = 1 Then

@@ -16,9 +16,9 @@ Partial Public Class Form1
     a = Val(Label5.Text)    '行追加数
     b = 1
     ' Finds the first empty row (0 in column 5); the a rows just before it are the block being
-    ' copied. If no empty row is found below data_suu, End stops the whole program.
+    ' copied. If no empty row is found below data_suu, a message is shown and nothing is added.
     Do Until data(5, b) = 0 '行追加位置
-      If b < data_suu Then b = b + 1 Else End
+      If b < data_suu Then b = b + 1 Else MsgBox("データがいっぱいで追加できません。", 48, "Error") : Exit Sub
     Loop
     追加開始 = b
     ' Each new row copies the row a places earlier, e.g. first empty row 21 with a = 4 copies rows
@@ -93,12 +93,13 @@ Partial Public Class Form1
       Loop
       b = 開始
       Do Until data(5, b) = 0
-        ' Kinds 10 to 39 work on this row and the next: this row's column 3 takes the next row's
-        ' column 3, the next row's column 3 takes this row's column 1, and the next row's column 1
-        ' becomes 180 minus its columns 1 and 2, e.g. 40 and 20 give 120.
+        ' Kinds 10 to 39 work on this row and the next: this row's columns 1 and 3 take the next
+        ' row's column 3, the next row's column 3 takes this row's column 1, and the next row's
+        ' column 1 becomes 180 minus its columns 1 and 2, e.g. 40 and 20 give 120.
         If data(5, b) > 9 And data(5, b) < 40 Then   '反転図印
           x1 = data(1, b)
           x2 = data(3, b + 1)
+          data(1, b) = x2
           data(3, b) = x2
           data(3, b + 1) = x1
           data(1, b + 1) = 180 - data(1, b + 1) - data(2, b + 1)
@@ -114,8 +115,8 @@ Partial Public Class Form1
         e = data(1, 開始)
         f = data(2, 開始)
       End If
-      ' Covers a + 1 rows, from 開始 to 開始 + a inclusive.
-      For i = 開始 To 開始 + a
+      ' Covers the a copied rows, from 開始 to 開始 + a - 1.
+      For i = 開始 To 開始 + a - 1
         If data(5, i) = 1 Then   '線
           ' The first line row collapses to a point at the mouse.
           If i = 開始 Then
@@ -278,6 +279,8 @@ Partial Public Class Form1
       End If
 
     End If
+    fnt.Dispose()
+    g.Dispose()
     ' In draw type 4 each entry pauses Label5 × 100 ms, except rows whose column 7 is 230; Sleep
     ' blocks the UI thread for that time.
     If 描画タイプ = 4 And suu > 1 And data(7, suu) <> 230 Then

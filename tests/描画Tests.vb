@@ -264,6 +264,22 @@ Public Class 描画Tests
     End Sub
 
     <Fact>
+    ''' <summary>子のプロセスで呼ぶ: 表を全部埋めて 行追加2 と 行追加6 を呼び、戻ったらメッセージの題と "続く" を書く。</summary>
+    Public Shared Sub 満杯の表に行追加()
+        実行(Sub(f)
+               For r As Integer = 1 To 60000
+                   f.data(5, r) = 1
+               Next
+               f.Label5.Text = "1"
+               Dim 題 As List(Of String) = ダイアログを押しながら(Sub()
+                                                        f.行追加2()
+                                                        f.行追加6()
+                                                    End Sub)
+               Console.Write(String.Join(",", 題) & "続く")
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub 拡大縮小は最後の行が2でも始点で幅を合わせる()
         実行(Sub(f)
                ' 右の始点 (300, 100) から左の (100, 150) へ描いた円。suu は最後の 2 の行
@@ -320,6 +336,35 @@ Public Class 描画Tests
                f.PictureBox1.Image = 絵
                ダイアログを押しながら(Sub() f.透明イメージToolStripMenuItem.PerformClick())
                Assert.Equal(色, 画面の絵(f).GetPixel(50, 50))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 表が満杯の行追加はメッセージを出して終わらない()
+        ' 満杯の表で End (Environment.Exit) に来るとプロセスごと終わるので、別の mono (csharp) で走らせる
+        Dim 子 As Diagnostics.Process = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("csharp", "-r:Syvolio.Tests.dll -e ""Syvolio.Tests.描画Tests.満杯の表に行追加();""") With {
+            .WorkingDirectory = IO.Path.GetDirectoryName(GetType(描画Tests).Assembly.Location), .UseShellExecute = False, .RedirectStandardOutput = True})
+        If Not 子.WaitForExit(120000) Then 子.Kill()
+        Assert.StartsWith("Error,Error続く", 子.StandardOutput.ReadToEnd())
+    End Sub
+
+    <Fact>
+    Public Sub 鏡の行追加で写した図形は枠の幅を保つ()
+        実行(Sub(f)
+               ' 1-2 行目に四角 (100,100)-(300,120) を置き、鏡 (拡張設定 1) で写す
+               For Each 行 As Single() In {New Single() {1, 100, 100, 100, 100, 20, 5, 255}, New Single() {2, 0, 0, 300, 120, 2, 5, 255}}
+                   For c As Integer = 1 To 7
+                       f.data(c, 行(0)) = 行(c)
+                   Next
+               Next
+               f.Label5.Text = "2"
+               f.拡張設定 = 1
+               f.mou_x = 400 : f.mou_y = 300
+               f.行追加1()
+               Assert.True(Math.Abs(f.data(3, 4) - f.data(1, 3)) > 50)
+               f.data(5, 3) = 0 : f.data(5, 4) = 0
+               f.行追加8()
+               Assert.Equal(200.0F, Math.Abs(f.data(3, 4) - f.data(1, 3)))
            End Sub)
     End Sub
 End Class
