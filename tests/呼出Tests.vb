@@ -95,15 +95,31 @@ Public Class 呼出Tests
     End Sub
 
     <Fact>
-    Public Sub 移動呼出と結合呼出は短い行や空のファイルを知らせて読めた行を残す()
-        File.WriteAllLines(机("短い.txt"), {"", "1,10,10,100,100,1,5,0,0,0,0", "2,50,50"}, Text.Encoding.GetEncoding("shift-jis"))
-        File.WriteAllText(机("空.txt"), "")
+    Public Sub データ追加でＫ数0の保存と上書き保存は線の行を落とさない()
         実行(Sub(f)
-               ' 見出しの角度が空でも行は読まれ、短い行で知らせて止まる
-               Assert.Contains("Error", ダイアログを押しながら(Sub() f.移動呼出ToolStripMenuItem.PerformClick(), "短い.txt"))
-               Assert.Equal({1.0F, 100, 0}, {f.data(5, 1), f.data(3, 1), f.data(5, 2)})
-               Assert.Contains("Error", ダイアログを押しながら(Sub() f.結合呼出ToolStripMenuItem.PerformClick(), "空.txt"))
-               File.Open(机("短い.txt"), FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
+               行(f, 1, 10, 20, 10, 20, 1, 5, 255, 0, 0, 0)
+               行(f, 2, 0, 0, 30, 40, 2, 5, 255, 0, 0, 0)
+               f.作業フォルダ = ""
+               f.データ追加 = 1
+               f.Label5.Text = "0"
+               Dim 書いた行 = {"0", "1,10,20,10,20,1,5,255,0,0,", "2,0,0,30,40,2,5,255,0,0,"}
+               ダイアログを押しながら(Sub() f.保存(), "追加.txt")
+               Assert.Equal(書いた行, File.ReadAllLines(机("追加.txt")))
+               File.Delete(机("追加.txt"))
+               f.ライセンス = 1
+               Assert.Equal({"確認"}, ダイアログを押しながら(Sub() f.上書き保存()))
+               Assert.Equal(書いた行, File.ReadAllLines(机("追加.txt")))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub テクスチャーの画像ファイルにbmpとpngも入る()
+        実行(Sub(f)
+               For Each 項目 In {f.テクスチャーToolStripMenuItem, f.テクスチャーToolStripMenuItem1}
+                   ダイアログを押しながら(Sub() 項目.PerformClick(), 机("カレンダー/カレンダー.jpg"))
+                   Assert.Equal({"*.jpg", "*.gif", "*.bmp", "*.png"}, f.OpenFileDialog1.Filter.Split("|"c)(3).Split(";"c))
+               Next
+               Assert.NotNull(f.PictureBox2.Image)
            End Sub)
     End Sub
 
@@ -114,6 +130,43 @@ Public Class 呼出Tests
                ダイアログを押しながら(Sub() f.旧ｽﾃｨｯｸﾋﾟｸﾁｬｰToolStripMenuItem.PerformClick(), "二つ.2D")
                ' 0,0 の後の 400,400 は前の図に続けず、始点 (1) になる
                Assert.Equal({1.0F, 2, 1, 2, 2, 70, 0}, Enumerable.Range(1, 7).Select(Function(r) f.data(5, r)).ToArray())
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 旧呼出は1行目を捨てても読み込む()
+        File.WriteAllLines(机("旧.mem"), {"0", "1,1400,1400,1400,1400,5,70,255,0,0", "2,1400,1400,1400,1400,1,70,255,0,0", "3,0,0,4200,2800,2,70,255,0,0"}, Text.Encoding.GetEncoding("shift-jis"))
+        実行(Sub(f)
+               ダイアログを押しながら(Sub() f.旧呼出ToolStripMenuItem.PerformClick(), "旧.mem")
+               Assert.Equal({1.0F, 2, 0}, {f.data(5, 1), f.data(5, 2), f.data(5, 3)})
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 頭の行が空のファイルの後のファイルは太さを倍にしない()
+        Dim 線 = {"1,100,100,100,100,1,5,0,0,255,", "2,0,0,300,200,2,5,0,0,255,"}
+        File.WriteAllLines(机("手書き風描画/空頭.txt"), {""}.Concat(線), Text.Encoding.GetEncoding("shift-jis"))
+        File.WriteAllLines(机("手書き風描画/普通.txt"), {"0"}.Concat(線), Text.Encoding.GetEncoding("shift-jis"))
+        実行(Sub(f)
+               For Each 項目 In {f.初回呼び出しToolStripMenuItem, f.手書き風呼び出しToolStripMenuItem}
+                   ダイアログを押しながら(Sub() 項目.PerformClick(), "空頭.txt")
+                   Assert.Equal(10.0F, f.data(6, 2))
+                   ダイアログを押しながら(Sub() 項目.PerformClick(), "普通.txt")
+                   Assert.Equal(5.0F, f.data(6, 2))
+               Next
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 移動呼出と結合呼出は短い行や空のファイルを知らせて読めた行を残す()
+        File.WriteAllLines(机("短い.txt"), {"", "1,10,10,100,100,1,5,0,0,0,0", "2,50,50"}, Text.Encoding.GetEncoding("shift-jis"))
+        File.WriteAllText(机("空.txt"), "")
+        実行(Sub(f)
+               ' 見出しの角度が空でも行は読まれ、短い行で知らせて止まる
+               Assert.Contains("Error", ダイアログを押しながら(Sub() f.移動呼出ToolStripMenuItem.PerformClick(), "短い.txt"))
+               Assert.Equal({1.0F, 100, 0}, {f.data(5, 1), f.data(3, 1), f.data(5, 2)})
+               Assert.Contains("Error", ダイアログを押しながら(Sub() f.結合呼出ToolStripMenuItem.PerformClick(), "空.txt"))
+               File.Open(机("短い.txt"), FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
            End Sub)
     End Sub
 
@@ -137,24 +190,6 @@ Public Class 呼出Tests
     End Sub
 
     <Fact>
-    Public Sub データ追加でＫ数0の保存と上書き保存は線の行を落とさない()
-        実行(Sub(f)
-               行(f, 1, 10, 20, 10, 20, 1, 5, 255, 0, 0, 0)
-               行(f, 2, 0, 0, 30, 40, 2, 5, 255, 0, 0, 0)
-               f.作業フォルダ = ""
-               f.データ追加 = 1
-               f.Label5.Text = "0"
-               Dim 書いた行 = {"0", "1,10,20,10,20,1,5,255,0,0,", "2,0,0,30,40,2,5,255,0,0,"}
-               ダイアログを押しながら(Sub() f.保存(), "追加.txt")
-               Assert.Equal(書いた行, File.ReadAllLines(机("追加.txt")))
-               File.Delete(机("追加.txt"))
-               f.ライセンス = 1
-               Assert.Equal({"確認"}, ダイアログを押しながら(Sub() f.上書き保存()))
-               Assert.Equal(書いた行, File.ReadAllLines(机("追加.txt")))
-           End Sub)
-    End Sub
-
-    <Fact>
     Public Sub 背景呼出は一桁目が0の行の後の背景も消す()
         File.WriteAllLines(机("背景1行.txt"), {"0", "1,5,5,5,5,1,5,0,0,0,0"}, Text.Encoding.GetEncoding("shift-jis"))
         実行(Sub(f)
@@ -168,41 +203,6 @@ Public Class 呼出Tests
     End Sub
 
     <Fact>
-    Public Sub 旧呼出は1行目を捨てても読み込む()
-        File.WriteAllLines(机("旧.mem"), {"0", "1,1400,1400,1400,1400,5,70,255,0,0", "2,1400,1400,1400,1400,1,70,255,0,0", "3,0,0,4200,2800,2,70,255,0,0"}, Text.Encoding.GetEncoding("shift-jis"))
-        実行(Sub(f)
-               ダイアログを押しながら(Sub() f.旧呼出ToolStripMenuItem.PerformClick(), "旧.mem")
-               Assert.Equal({1.0F, 2, 0}, {f.data(5, 1), f.data(5, 2), f.data(5, 3)})
-           End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub テクスチャーの画像ファイルにbmpとpngも入る()
-        実行(Sub(f)
-               For Each 項目 In {f.テクスチャーToolStripMenuItem, f.テクスチャーToolStripMenuItem1}
-                   ダイアログを押しながら(Sub() 項目.PerformClick(), 机("カレンダー/カレンダー.jpg"))
-                   Assert.Equal({"*.jpg", "*.gif", "*.bmp", "*.png"}, f.OpenFileDialog1.Filter.Split("|"c)(3).Split(";"c))
-               Next
-               Assert.NotNull(f.PictureBox2.Image)
-           End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub 頭の行が空のファイルの後のファイルは太さを倍にしない()
-        Dim 線 = {"1,100,100,100,100,1,5,0,0,255,", "2,0,0,300,200,2,5,0,0,255,"}
-        File.WriteAllLines(机("手書き風描画/空頭.txt"), {""}.Concat(線), Text.Encoding.GetEncoding("shift-jis"))
-        File.WriteAllLines(机("手書き風描画/普通.txt"), {"0"}.Concat(線), Text.Encoding.GetEncoding("shift-jis"))
-        実行(Sub(f)
-               For Each 項目 In {f.初回呼び出しToolStripMenuItem, f.手書き風呼び出しToolStripMenuItem}
-                   ダイアログを押しながら(Sub() 項目.PerformClick(), "空頭.txt")
-                   Assert.Equal(10.0F, f.data(6, 2))
-                   ダイアログを押しながら(Sub() 項目.PerformClick(), "普通.txt")
-                   Assert.Equal(5.0F, f.data(6, 2))
-               Next
-           End Sub)
-    End Sub
-
-    <Fact>
     Public Sub Ｚ座標結合ファイルからは角度の無い見出しや一桁目の無い行の後も読む()
         File.WriteAllLines(机("Ｚ.txt"), {"", "1,0,0,7", ",0,0,5", "3,0,0,9"}, Text.Encoding.GetEncoding("shift-jis"))
         実行(Sub(f)
@@ -212,7 +212,6 @@ Public Class 呼出Tests
                f.OpenFileDialog1.InitialDirectory = 机("")
                ダイアログを押しながら(Sub() f.ファイルからToolStripMenuItem.PerformClick(), "Ｚ.txt")
                Assert.Equal({7.0F, 9}, {f.data(10, 1), f.data(10, 3)})
-           End Sub)
            End Sub)
     End Sub
 

@@ -225,34 +225,6 @@ Public Class 描画Tests
     End Sub
 
     <Fact>
-    Public Sub 座標回転は点を歪めず逆に回すと戻る()
-        実行(Sub(f)
-               ' 円 (11) の行は始点を 1,2 列と 3,4 列に同じく持ち、終点は次の 2 の行の 3,4 列 (その 2 列は角度 360)
-               f.NumericUpDown1.Value = 10
-               点を打つ(f, New Point(100, 100), New Point(200, 200))
-               f.塗りつぶすToolStripMenuItem2.PerformClick()
-               Dim 確かめる = Sub(dx As Single, dy As Single)
-                                  Assert.InRange(f.data(3, 1) - f.data(1, 1), -0.5, 0.5)
-                                  Assert.InRange(f.data(4, 1) - f.data(2, 1), -0.5, 0.5)
-                                  Assert.InRange(f.data(3, 2) - f.data(1, 1) - dx, -1, 1)
-                                  Assert.InRange(f.data(4, 2) - f.data(2, 1) - dy, -1, 1)
-                                  Assert.Equal(360.0F, f.data(2, 2))
-                              End Sub
-               ' (100, 100) を 0.1816 回すと (80.3, 116.4)
-               f.時計方向ToolStripMenuItem.PerformClick()
-               確かめる(80.3, 116.4)
-               f.反時計方向ToolStripMenuItem.PerformClick()
-               確かめる(100, 100)
-               ' 行追加 の回転 (開始 から K数 行)
-               f.開始 = 1 : f.Label5.Text = "1"
-               f.グラフィクス回転1_2()
-               確かめる(80.3, 116.4)
-               GetType(Form1).GetMethod("グラフィクス回転2_2", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
-               確かめる(100, 100)
-           End Sub)
-    End Sub
-
-    <Fact>
     Public Sub 画像操作の回転と反転は絵が無くても止まらない()
         実行(Sub(f)
                f.PictureBox1.Image = Nothing
@@ -260,41 +232,6 @@ Public Class 描画Tests
                    項目.PerformClick()
                Next
                Assert.Null(f.PictureBox1.Image)
-           End Sub)
-    End Sub
-
-    <Fact>
-    ''' <summary>子のプロセスで呼ぶ: 表を全部埋めて 行追加2 と 行追加6 を呼び、戻ったらメッセージの題と "続く" を書く。</summary>
-    Public Shared Sub 満杯の表に行追加()
-        実行(Sub(f)
-               For r As Integer = 1 To 60000
-                   f.data(5, r) = 1
-               Next
-               f.Label5.Text = "1"
-               Dim 題 As List(Of String) = ダイアログを押しながら(Sub()
-                                                        f.行追加2()
-                                                        f.行追加6()
-                                                    End Sub)
-               Console.Write(String.Join(",", 題) & "続く")
-           End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub 拡大縮小は最後の行が2でも始点で幅を合わせる()
-        実行(Sub(f)
-               ' 右の始点 (300, 100) から左の (100, 150) へ描いた円。suu は最後の 2 の行
-               Dim 円 = Sub()
-                           f.data(1, 1) = 300 : f.data(2, 1) = 100 : f.data(5, 1) = 11 : f.data(6, 1) = 10
-                           f.data(3, 2) = 100 : f.data(4, 2) = 150 : f.data(5, 2) = 2 : f.data(6, 2) = 10
-                           f.suu = 2
-                       End Sub
-               f.Label5.Text = "0" : f.太さ = 12
-               円()
-               f.拡大縮小()
-               Assert.InRange(f.data(1, 1) - f.data(3, 2), f.PictureBox1.Width - 1, f.PictureBox1.Width + 1)
-               円()
-               f.拡大縮小2()
-               Assert.InRange(f.data(1, 1) - f.data(3, 2), f.PictureBox1.Width - 1, f.PictureBox1.Width + 1)
            End Sub)
     End Sub
 
@@ -324,6 +261,53 @@ Public Class 描画Tests
     End Sub
 
     <Fact>
+    Public Sub 座標回転は点を歪めず逆に回すと戻る()
+        実行(Sub(f)
+               ' 円 (11) の行は始点を 1,2 列と 3,4 列に同じく持ち、終点は次の 2 の行の 3,4 列 (その 2 列は角度 360)
+               f.NumericUpDown1.Value = 10
+               点を打つ(f, New Point(100, 100), New Point(200, 200))
+               f.塗りつぶすToolStripMenuItem2.PerformClick()
+               Dim 確かめる = Sub(dx As Single, dy As Single)
+                                  Assert.InRange(f.data(3, 1) - f.data(1, 1), -0.5, 0.5)
+                                  Assert.InRange(f.data(4, 1) - f.data(2, 1), -0.5, 0.5)
+                                  Assert.InRange(f.data(3, 2) - f.data(1, 1) - dx, -1, 1)
+                                  Assert.InRange(f.data(4, 2) - f.data(2, 1) - dy, -1, 1)
+                                  Assert.Equal(360.0F, f.data(2, 2))
+                              End Sub
+               ' (100, 100) を 0.1816 回すと (80.3, 116.4)
+               f.時計方向ToolStripMenuItem.PerformClick()
+               確かめる(80.3, 116.4)
+               f.反時計方向ToolStripMenuItem.PerformClick()
+               確かめる(100, 100)
+               ' 行追加 の回転 (開始 から K数 行)
+               f.開始 = 1 : f.Label5.Text = "1"
+               f.グラフィクス回転1_2()
+               確かめる(80.3, 116.4)
+               GetType(Form1).GetMethod("グラフィクス回転2_2", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
+               確かめる(100, 100)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub 拡大縮小は最後の行が2でも始点で幅を合わせる()
+        実行(Sub(f)
+               ' 右の始点 (300, 100) から左の (100, 150) へ描いた円。suu は最後の 2 の行
+               Dim 円 = Sub()
+                           f.data(1, 1) = 300 : f.data(2, 1) = 100 : f.data(5, 1) = 11 : f.data(6, 1) = 10
+                           f.data(3, 2) = 100 : f.data(4, 2) = 150 : f.data(5, 2) = 2 : f.data(6, 2) = 10
+                           f.suu = 2
+                       End Sub
+               f.Label5.Text = "0" : f.太さ = 12
+               円()
+               f.拡大縮小()
+               Assert.InRange(f.data(1, 1) - f.data(3, 2), f.PictureBox1.Width - 1, f.PictureBox1.Width + 1)
+               円()
+               f.拡大縮小2()
+               Assert.InRange(f.data(1, 1) - f.data(3, 2), f.PictureBox1.Width - 1, f.PictureBox1.Width + 1)
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub 透明イメージは色の範囲の外の色を残す()
         実行(Sub(f)
                ' 今の色 (100, 100, 100) と太さ 1 で範囲は (95, 95, 95)～(105, 105, 105)。緑 200 は範囲の外
@@ -341,11 +325,17 @@ Public Class 描画Tests
 
     <Fact>
     Public Sub 表が満杯の行追加はメッセージを出して終わらない()
-        ' 満杯の表で End (Environment.Exit) に来るとプロセスごと終わるので、別の mono (csharp) で走らせる
-        Dim 子 As Diagnostics.Process = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("csharp", "-r:Syvolio.Tests.dll -e ""Syvolio.Tests.描画Tests.満杯の表に行追加();""") With {
-            .WorkingDirectory = IO.Path.GetDirectoryName(GetType(描画Tests).Assembly.Location), .UseShellExecute = False, .RedirectStandardOutput = True})
-        If Not 子.WaitForExit(120000) Then 子.Kill()
-        Assert.StartsWith("Error,Error続く", 子.StandardOutput.ReadToEnd())
+        ' 満杯の表で End (Environment.Exit) に来ると、テストのプロセスごと終わる
+        実行(Sub(f)
+               For r As Integer = 1 To 60000
+                   f.data(5, r) = 1
+               Next
+               f.Label5.Text = "1"
+               Assert.Equal({"Error", "Error"}, ダイアログを押しながら(Sub()
+                                                                 f.行追加2()
+                                                                 f.行追加6()
+                                                             End Sub))
+           End Sub)
     End Sub
 
     <Fact>
