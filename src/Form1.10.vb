@@ -608,6 +608,7 @@ Partial Public Class Form1
             FontDialog1.Font = New Font(フォント名, 太さ, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
         End If
 
+        FontDialog1.Font = TextBox1.Font
         FontDialog1.ShowEffects = False
         ' The dialog result is not checked. On Cancel, FontDialog1.Font still holds the font set
         ' above, and that font is copied back.

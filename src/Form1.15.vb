@@ -117,12 +117,9 @@ Partial Public Class Form1
                 ' a row index always equals the line's position after the header.
                 If Val(読込データ) <> 0 Then
 
-                    ' On the first pass 配列 still holds the header fields, so a header starting with a
-                    ' comma stops every line from being parsed. After that it holds the previous data
-                    ' line, whose first field passed the Val check and so is never empty.
+                    配列 = 読込データ.Split(",")
                     If 配列(0) <> "" Then
 
-                        配列 = 読込データ.Split(",")
 
                         data(1, i) = Val(配列(1))
                         data(2, i) = Val(配列(2))
@@ -453,10 +450,8 @@ Partial Public Class Form1
 
                 If Val(読込データ) <> 0 Then
 
-                    ' As in 再呼出, 配列 holds the header on the first pass and the previous data line
-                    ' after that.
+                    配列 = 読込データ.Split(",")
                     If 配列(0) <> "" Then
-                        配列 = 読込データ.Split(",")
                         data(1, i) = Val(配列(1))
                         data(2, i) = Val(配列(2))
                         data(3, i) = Val(配列(3))
@@ -732,7 +727,7 @@ Partial Public Class Form1
                 ' Stick-picture files have no 99999 marker, so every line up to end of file is read.
                 While IsNothing(改行) = False
 
-                    If Val(改行) <> 0 And 配列(0) <> "" Then
+                    If Val(改行) <> 0 And 改行.Split(",")(0) <> "" Then
                         配列 = 改行.Split(",")
                         data(1, i) = Val(配列(1))
                         data(2, i) = Val(配列(2))

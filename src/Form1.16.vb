@@ -68,8 +68,8 @@ Partial Public Class Form1
                 i = 1
                 ' Reads サイクル lines into entries 1 to サイクル, or fewer when the file ends first.
                 Do Until i = サイクル + 1 Or データ_line Is Nothing
+                    配列 = データ_line.Split(",")
                     If 配列(0) <> "" Then
-                        配列 = データ_line.Split(",")
                         data(5, i) = Val(配列(5))
                         data(6, i) = Val(配列(6))
                         data(7, i) = Val(配列(7))
@@ -602,8 +602,8 @@ Partial Public Class Form1
                 ' Lines whose leading value is 0 or non-numeric are skipped, but i still advances,
                 ' so that slot keeps whatever it held.
                 If Val(データ_line) <> 0 Then
+                    配列 = データ_line.Split(",")
                     If 配列(0) <> "" Then
-                        配列 = データ_line.Split(",")
                         data(1, i) = Val(配列(1))
                         data(2, i) = Val(配列(2))
                         data(3, i) = Val(配列(3))

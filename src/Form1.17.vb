@@ -53,7 +53,7 @@ Partial Public Class Form1
         Do Until IsNothing(csvデータ) = True
             ' A line whose leading number is zero is not stored, but i still advances, which
             ' leaves an empty row in its place.
-            If Val(csvデータ) <> 0 AndAlso ss(0) <> "" Then
+            If Val(csvデータ) <> 0 AndAlso csvデータ.Split(",")(0) <> "" Then
                 ss = csvデータ.Split(",")
                 ' A zero coordinate is not written, so the row keeps its earlier value and gets no
                 ' x修正/y修正 offset.
@@ -139,7 +139,7 @@ Partial Public Class Form1
         Call 線情報()
         csvデータ = re.ReadLine() '2行目から終わりの１行手前まで
         Do Until IsNothing(csvデータ) = True
-            If Val(csvデータ) <> 0 AndAlso ss(0) <> "" Then
+            If Val(csvデータ) <> 0 AndAlso csvデータ.Split(",")(0) <> "" Then
                 ss = csvデータ.Split(",")
                 If Val(ss(1)) <> 0 Then
                     data(1, i) = Val(ss(1)) + x修正
@@ -583,7 +583,7 @@ Partial Public Class Form1
                 If j < data_suu Then
                     j = j + 1
                 Else
-                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    MsgBox("データがいっぱいで追加できません。", MsgBoxStyle.Exclamation, "Error")
                     Exit Sub
                 End If
             Loop

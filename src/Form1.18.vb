@@ -43,7 +43,7 @@ Partial Public Class Form1
                 If a1 < data_suu Then
                     a1 = a1 + 1
                 Else
-                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    MsgBox("データがいっぱいで追加できません。", MsgBoxStyle.Exclamation, "Error")
                     Exit Sub
                 End If
 
@@ -274,7 +274,7 @@ Partial Public Class Form1
                 If a1 < data_suu Then
                     a1 = a1 + 1
                 Else
-                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    MsgBox("データがいっぱいで追加できません。", MsgBoxStyle.Exclamation, "Error")
                     Exit Sub
                 End If
 
@@ -552,7 +552,7 @@ Partial Public Class Form1
                 If a1 < data_suu Then
                     a1 = a1 + 1
                 Else
-                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    MsgBox("データがいっぱいで追加できません。", MsgBoxStyle.Exclamation, "Error")
                     Exit Sub
                 End If
 
@@ -822,7 +822,7 @@ Partial Public Class Form1
             If a1 < data_suu Then
                 a1 = a1 + 1
             Else
-                MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                MsgBox("データがいっぱいで追加できません。", MsgBoxStyle.Exclamation, "Error")
                 Exit Sub
             End If
 
@@ -852,7 +852,7 @@ Partial Public Class Form1
                 If a1 < data_suu Then
                     a1 = a1 + 1
                 Else
-                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    MsgBox("データがいっぱいで追加できません。", MsgBoxStyle.Exclamation, "Error")
                     Exit Sub
                 End If
 

@@ -40,7 +40,7 @@ Partial Public Class Form1
                 If i < data_suu Then
                     i = i + 1
                 Else
-                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    MsgBox("データがいっぱいで追加できません。", MsgBoxStyle.Exclamation, "Error")
                     Exit Sub
                 End If
             Loop
@@ -311,7 +311,7 @@ Partial Public Class Form1
                 If i < data_suu Then
                     i = i + 1
                 Else
-                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    MsgBox("データがいっぱいで追加できません。", MsgBoxStyle.Exclamation, "Error")
                     Exit Sub
                 End If
             Loop
@@ -557,7 +557,7 @@ Partial Public Class Form1
                 If i < data_suu Then
                     i = i + 1
                 Else
-                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    MsgBox("データがいっぱいで追加できません。", MsgBoxStyle.Exclamation, "Error")
                     Exit Sub
                 End If
             Loop
@@ -743,7 +743,7 @@ Partial Public Class Form1
                 If i < data_suu Then
                     i = i + 1
                 Else
-                    MsgBox("データがいっぱいで追加できません。", 48, "Error")
+                    MsgBox("データがいっぱいで追加できません。", MsgBoxStyle.Exclamation, "Error")
                     Exit Sub
                 End If
             Loop

@@ -18,7 +18,7 @@ Partial Public Class Form1
     ' Finds the first empty row (0 in column 5); the a rows just before it are the block being
     ' copied. If no empty row is found below data_suu, a message is shown and nothing is added.
     Do Until data(5, b) = 0 '行追加位置
-      If b < data_suu Then b = b + 1 Else MsgBox("データがいっぱいで追加できません。", 48, "Error") : Exit Sub
+      If b < data_suu Then b = b + 1 Else MsgBox("データがいっぱいで追加できません。", MsgBoxStyle.Exclamation, "Error") : Exit Sub
     Loop
     追加開始 = b
     ' Each new row copies the row a places earlier, e.g. first empty row 21 with a = 4 copies rows
@@ -326,10 +326,9 @@ Partial Public Class Form1
     ' up a row.
     i = 10000
     While Not IsNothing(line)
-      ' Lines whose Val is 0, such as blank lines, are skipped. If the first line's first field is
-      ' empty, sp is never replaced and no row is loaded. Each loaded line needs at least 11
+      ' Lines whose Val is 0, such as blank lines, are skipped. Each loaded line needs at least 11
       ' fields.
-      If Val(line) <> Nothing AndAlso sp(0) <> "" Then
+      If Val(line) <> Nothing AndAlso line.Split(",")(0) <> "" Then
         sp = line.Split(",")
         data(1, i) = Val(sp(1))      '座標
         data(2, i) = Val(sp(2))      '座標
@@ -421,7 +420,7 @@ Partial Public Class Form1
     line = sr.ReadLine()    '２行目以降
     i = 10000
     While Not IsNothing(line)
-      If Val(line) <> Nothing AndAlso sp(0) <> "" Then
+      If Val(line) <> Nothing AndAlso line.Split(",")(0) <> "" Then
         sp = line.Split(",")
         data(1, i) = Val(sp(1))      '座標
         data(2, i) = Val(sp(2))      '座標
