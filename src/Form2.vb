@@ -9,7 +9,7 @@ Partial Public Class Form2
     Public 描画Loadﾌｧｲﾙ名 As String
     Public 画像Loadﾌｧｲﾙ名 As String
     Public 画像Saveﾌｧｲﾙ名 As String
-    Private originalImaga As System.Drawing.Bitmap
+    Private originalImage As System.Drawing.Bitmap
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
@@ -17,14 +17,14 @@ Partial Public Class Form2
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
 
     ''' <summary>
-    ''' Draws the picture on screen, then draws it again into a bitmap the size of originalImaga and
+    ''' Draws the picture on screen, then draws it again into a bitmap the size of originalImage and
     ''' saves that as BMP to the path in Label1.Text. The form closes at the end, so the first paint
     ''' both saves and closes.
     ''' </summary>
     Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
         Call HCopy(e.Graphics)
 
-        Dim bmp1 As New System.Drawing.Bitmap(originalImaga.Width, originalImaga.Height)
+        Dim bmp1 As New System.Drawing.Bitmap(originalImage.Width, originalImage.Height)
         Dim g As Graphics = Graphics.FromImage(bmp1)
         Call HCopy(g)
         g.Dispose()
@@ -55,7 +55,7 @@ Partial Public Class Form2
         Dim Row As Integer = DataGridView1.RowCount
         ' 表の行 1..Row と、その後の種類 0 の行 (描く範囲の終わり)
         ReDim data(10, Row + 1), 文字(Row + 1), フォント(Row + 1)
-        originalImaga = PictureBox1.Image
+        originalImage = PictureBox1.Image
         X1 = DataGridView1.ColumnCount      '列数
         For k1 = 1 To Row
             For j1 = 1 To X1 - 1
@@ -79,7 +79,7 @@ Partial Public Class Form2
     ''' "2" は上)、K (Label3)、回転角 (Label4)、M2 の色 (Label5-7)、ペイント描画 (Label8) は Form1 が渡した値。
     ''' </summary>
     Sub HCopy(ByVal g As Graphics)
-        g.DrawImage(originalImaga, 0, 0, originalImaga.Width, originalImaga.Height)
+        g.DrawImage(originalImage, 0, 0, originalImage.Width, originalImage.Height)
         Dim 処理 As New 描画処理 With {.data = data, .文字 = 文字, .フォント = フォント, .描画タイプ = 2, .K = Val(Label3.Text),
             .ペイント描画 = Val(Label8.Text), .回転角 = Label4.Text, .テクスチャー = PictureBox2.Image,
             .M2 = Color.FromArgb(Val(Label5.Text), Val(Label6.Text), Val(Label7.Text))}
