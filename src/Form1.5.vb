@@ -25,7 +25,7 @@ Partial Public Class Form1
     Private dr As DataRow
 
     Public Sub 上書き保存()
-        Dim my As Integer
+        Dim append As Integer
         ' Overwriting needs ライセンス = 1. 連続保存 has no such check.
         If ライセンス = 1 Then
             ' With no overwrite name set, nothing happens and no message is shown.
@@ -45,14 +45,14 @@ Partial Public Class Form1
                         End If
                         i = 1
                         While data(5, i) <> 0
-                            ' The flag my makes the two instrument-code lines (types 101 and 102)
+                            ' The flag append makes the two instrument-code lines (types 101 and 102)
                             ' go out only once, just before the first type 100 row. That row's
                             ' column 9 is then taken from Label5.
-                            If 楽器コード1 <> "" And data(5, i) = 100 And my = 0 Then
+                            If 楽器コード1 <> "" And data(5, i) = 100 And append = 0 Then
                                 PrintLine(1, "1,0,0,0,0,101,0,0,0,0," + 楽器コード1)
                                 PrintLine(1, "2,0,0,0,0,102,0,0,0,0," + 楽器コード2)
                                 data(9, i) = Label5.Text
-                                my = 1
+                                append = 1
                             End If
                             ' Stored instrument rows are left out when the two lines above come from
                             ' 楽器コード1/2, so they are not written twice.
