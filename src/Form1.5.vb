@@ -168,7 +168,7 @@ endyy:
         Else
             画像呼び出し()
         End If
-        ' Once loading is done, the series number is cleared and the step value goes back to 10.
+        ' Once loading is done, the series number is cleared and the width goes back to 10.
         Label5.Text = 0
         NumericUpDown1.Value = 10
         paint描画()
