@@ -33,8 +33,8 @@ Partial Public Class Form1
             End If
             ren = 1
         Else
-            Dim foo As Integer
-            Dim bar As Integer
+            Dim 赤保存 As Integer
+            Dim 緑保存 As Integer
             Dim ika As Integer
             Dim k As Integer
 
@@ -59,8 +59,8 @@ Partial Public Class Form1
                         suu = suu - 4
                     End If
                 End If
-                foo = data(7, suu - 1) 'x座標保存
-                bar = data(8, suu - 1) 'y座標保存
+                赤保存 = data(7, suu - 1) 'x座標保存
+                緑保存 = data(8, suu - 1) 'y座標保存
                 ika = data(9, suu - 1)
                 For i = suu To 9999
                     data(1, i) = 0
