@@ -511,13 +511,13 @@ Partial Public Class Form1
         Dim y1 As Single
         Dim x2 As Single
         Dim x4 As Single
-        Dim x3 As Single
+        Dim y2 As Single
         Dim y4 As Single
 
         x1 = PictureBox1.Width
         y1 = PictureBox1.Height
         x2 = 0
-        x3 = 0
+        y2 = 0
         i = 1
         ' After this loop suu is the first record whose type is 0, one past the last record.
         suu = 1
@@ -564,16 +564,16 @@ Partial Public Class Form1
 
                 End If
 
-                If data(2, i) > x3 And data(5, i) <> 2 And data(5, i) < 60 Then
+                If data(2, i) > y2 And data(5, i) <> 2 And data(5, i) < 60 Then
 
 
-                    x3 = data(2, i)
+                    y2 = data(2, i)
                 End If
                 If data(3, i) > x2 Then
                     x2 = data(3, i)
                 End If
-                If data(4, i) > x3 Then
-                    x3 = data(4, i)
+                If data(4, i) > y2 Then
+                    y2 = data(4, i)
 
                 End If
             End If
@@ -583,8 +583,7 @@ Partial Public Class Form1
         ' Shifts the box so its middle lands on the picture's middle. With width 600 and x from
         ' 100 to 300, x4 is 200, so 100 moves to 200 and 300 moves to 400.
         x4 = PictureBox1.Width / 2 - (x2 - x1) / 2  '中心点に割り当てる
-        ' x3 holds the largest y here, not an x value.
-        y4 = PictureBox1.Height / 2 - (x3 - y1) / 2   'x4,y4に中心点を作る
+        y4 = PictureBox1.Height / 2 - (y2 - y1) / 2   'x4,y4に中心点を作る
         While data(5, i) <> 0
             If data(5, i) <> 100 Then
                 If data(1, i) <> 0 And data(5, i) <> 2 And data(5, i) < 60 Then
