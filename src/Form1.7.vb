@@ -173,10 +173,10 @@ Partial Public Class Form1
 
     Private Sub 下反転ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 下反転ToolStripMenuItem.Click
 
-        Dim y3 As Integer
+        Dim x3 As Integer
         Dim y4 As Integer
 
-        y3 = PictureBox1.Width / 2
+        x3 = PictureBox1.Width / 2
         ' Integer assignment rounds half to even. A height of 401 gives 200, so the mirror line is
         ' 400 and y = 100 becomes 300.
         y4 = PictureBox1.Height / 2
