@@ -190,8 +190,7 @@ Partial Public Class Form1
                 data(2, i) = (y4 + y4) - data(2, i)
 
             End If
-            ' For the record after a type-50 record, column 2 becomes 180 minus itself. This
-            ' happens after the mirror above has already changed that value, when it was non-zero.
+            ' For the record after a type-50 record, column 2 becomes 180 minus itself.
             If data(5, i - 1) = 50 Then
                 data(2, i) = 180 - data(2, i)
 
