@@ -33,8 +33,8 @@ Partial Public Class Form1
             End If
             ren = 1
         Else
-            Dim foo As Integer
-            Dim bar As Integer
+            Dim 赤保存 As Integer
+            Dim 緑保存 As Integer
             Dim ika As Integer
             Dim k As Integer
 
@@ -59,8 +59,8 @@ Partial Public Class Form1
                         suu = suu - 4
                     End If
                 End If
-                foo = data(7, suu - 1) 'x座標保存
-                bar = data(8, suu - 1) 'y座標保存
+                赤保存 = data(7, suu - 1) 'x座標保存
+                緑保存 = data(8, suu - 1) 'y座標保存
                 ika = data(9, suu - 1)
                 For i = suu To 9999
                     data(1, i) = 0
@@ -173,10 +173,10 @@ Partial Public Class Form1
 
     Private Sub 下反転ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 下反転ToolStripMenuItem.Click
 
-        Dim y3 As Integer
+        Dim x3 As Integer
         Dim y4 As Integer
 
-        y3 = PictureBox1.Width / 2
+        x3 = PictureBox1.Width / 2
         ' Integer assignment rounds half to even. A height of 401 gives 200, so the mirror line is
         ' 400 and y = 100 becomes 300.
         y4 = PictureBox1.Height / 2
@@ -190,8 +190,7 @@ Partial Public Class Form1
                 data(2, i) = (y4 + y4) - data(2, i)
 
             End If
-            ' For the record after a type-50 record, column 2 becomes 180 minus itself. This
-            ' happens after the mirror above has already changed that value, when it was non-zero.
+            ' For the record after a type-50 record, column 2 becomes 180 minus itself.
             If data(5, i - 1) = 50 Then
                 data(2, i) = 180 - data(2, i)
 
@@ -511,13 +510,13 @@ Partial Public Class Form1
         Dim y1 As Single
         Dim x2 As Single
         Dim x4 As Single
-        Dim x3 As Single
+        Dim y2 As Single
         Dim y4 As Single
 
         x1 = PictureBox1.Width
         y1 = PictureBox1.Height
         x2 = 0
-        x3 = 0
+        y2 = 0
         i = 1
         ' After this loop suu is the first record whose type is 0, one past the last record.
         suu = 1
@@ -564,16 +563,16 @@ Partial Public Class Form1
 
                 End If
 
-                If data(2, i) > x3 And data(5, i) <> 2 And data(5, i) < 60 Then
+                If data(2, i) > y2 And data(5, i) <> 2 And data(5, i) < 60 Then
 
 
-                    x3 = data(2, i)
+                    y2 = data(2, i)
                 End If
                 If data(3, i) > x2 Then
                     x2 = data(3, i)
                 End If
-                If data(4, i) > x3 Then
-                    x3 = data(4, i)
+                If data(4, i) > y2 Then
+                    y2 = data(4, i)
 
                 End If
             End If
@@ -583,8 +582,7 @@ Partial Public Class Form1
         ' Shifts the box so its middle lands on the picture's middle. With width 600 and x from
         ' 100 to 300, x4 is 200, so 100 moves to 200 and 300 moves to 400.
         x4 = PictureBox1.Width / 2 - (x2 - x1) / 2  '中心点に割り当てる
-        ' x3 holds the largest y here, not an x value.
-        y4 = PictureBox1.Height / 2 - (x3 - y1) / 2   'x4,y4に中心点を作る
+        y4 = PictureBox1.Height / 2 - (y2 - y1) / 2   'x4,y4に中心点を作る
         While data(5, i) <> 0
             If data(5, i) <> 100 Then
                 If data(1, i) <> 0 And data(5, i) <> 2 And data(5, i) < 60 Then
