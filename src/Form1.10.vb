@@ -316,7 +316,6 @@ Partial Public Class Form1
         With PictureBox1
             If Not .Image Is Nothing Then
                 .Image.RotateFlip(RotateFlipType.Rotate90FlipNone)
-                ' POINT 2
                 .Image = .Image
             End If
         End With
@@ -359,7 +358,6 @@ Partial Public Class Form1
         With PictureBox1
             If Not .Image Is Nothing Then
                 .Image.RotateFlip(RotateFlipType.RotateNoneFlipX)
-                ' POINT 2
                 .Image = .Image
             End If
         End With
@@ -370,7 +368,6 @@ Partial Public Class Form1
         With PictureBox1
             If Not .Image Is Nothing Then
                 .Image.RotateFlip(RotateFlipType.RotateNoneFlipY)
-                ' POINT 2
                 .Image = .Image
             End If
         End With
@@ -380,7 +377,6 @@ Partial Public Class Form1
         With PictureBox1
             If Not .Image Is Nothing Then
                 .Image.RotateFlip(RotateFlipType.Rotate180FlipNone)
-                ' POINT 2
                 .Image = .Image
             End If
         End With
