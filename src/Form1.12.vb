@@ -479,7 +479,7 @@ Partial Public Class Form1
         PictureBox1.CreateGraphics.Clear(PictureBox1.BackColor)
     End Sub
 
-    Private Sub TexBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
+    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         If e.KeyChar = Chr(Keys.Return) Then
             TextBox1.Font = FontDialog1.Font
             ' An empty box brings up the text box and font prompt instead of placing text.
