@@ -524,26 +524,26 @@ Partial Public Class Form1
                     Label5.Text = "0"
                 End If
 
-                Dim xxx, add As Double
+                Dim mada1, mada2 As Double
                 ' Math.Atan2 takes (y, x) but is given the x difference first, so the angle is
                 ' measured from the y axis. The differences run from the first point of record suu
                 ' - 1 to the second point of record suu.
-                add = Math.Atan2(data(1, suu - 1) - data(3, suu), data(2, suu - 1) - data(4, suu))
+                mada2 = Math.Atan2(data(1, suu - 1) - data(3, suu), data(2, suu - 1) - data(4, suu))
                 If data(1, suu) = 12 Then
                     ' 90 / (π / 2) is 180 / π, which turns radians into degrees. Example: an x
-                    ' difference of 0 and a y difference of 10 give add = 0, so xxx is 180 when
+                    ' difference of 0 and a y difference of 10 give mada2 = 0, so mada1 is 180 when
                     ' the stored value is 12 and 270 otherwise.
-                    xxx = 90 - (90 / (Math.PI / 2)) * add + 90
+                    mada1 = 90 - (90 / (Math.PI / 2)) * mada2 + 90
                 Else
-                    xxx = 90 - (90 / (Math.PI / 2)) * add + 180
+                    mada1 = 90 - (90 / (Math.PI / 2)) * mada2 + 180
                 End If
-                ' add lies within ±π, so xxx starts between 0 and 450, and one subtraction is
+                ' mada2 lies within ±π, so mada1 starts between 0 and 450, and one subtraction is
                 ' enough to bring it to 360 or below.
-                If xxx > 360 Then
-                    xxx = xxx - 360
+                If mada1 > 360 Then
+                    mada1 = mada1 - 360
                 End If
-                ' Int(xxx + 0.5) rounds to the nearest whole degree, with halves going up.
-                data(2, suu) = Int(xxx + 0.5)
+                ' Int(mada1 + 0.5) rounds to the nearest whole degree, with halves going up.
+                data(2, suu) = Int(mada1 + 0.5)
 
                 data(6, suu) = FontDialog1.Font.Size
                 ren = 1
