@@ -266,7 +266,7 @@ Partial Public Class Form1
         ' Needs the two reference lines in rows 1 and 2, which give the top y in data(2,1) and the
         ' bottom y in data(4,2).
         If data(5, 1) = 0 Then
-            MsgBox("１・５番目の位置に線を引いてからです。（楽譜画像を表示した場合は右クリック後）", 48, "Error")
+            MsgBox("１・５番目の位置に線を引いてからです。（楽譜画像を表示した場合は右クリック後）", MsgBoxStyle.Exclamation, "Error")
             Exit Sub
         End If
 
