@@ -397,7 +397,7 @@ Partial Public Class Form1
 
         ' Starting at 2 keeps i - 1 at row 1 or above.
         i = 2
-        Dim time As Single
+        Dim 距離 As Single
         Do While data(5, i) <> 0
             If data(5, i - 1) = 1 Or data(5, i - 1) = 2 Then
                 If data(5, i) = 2 Then
@@ -410,13 +410,13 @@ Partial Public Class Form1
                     x = Abs(x1 - x2)
                     y = Abs(y1 - y2)
                     z = Abs(z1 - z2)
-                    time = time + Sqrt(x ^ 2 + y ^ 2 + z ^ 2)
+                    距離 = 距離 + Sqrt(x ^ 2 + y ^ 2 + z ^ 2)
                 End If
             End If
             i += 1
         Loop
         ' Str puts a leading space before a non-negative number.
-        TextBox1.Text = Str(time)
+        TextBox1.Text = Str(距離)
         TextBox1.Visible = True
     End Sub
 
