@@ -707,11 +707,11 @@ Partial Public Class Form1
 
                 ' cnt is the number of comma-separated header fields, that is, commas plus one.
                 cnt = 1
-                For srg As Integer = 1 To Len(改行)
-                    If Mid(改行, srg, 1) = "," Then
+                For n As Integer = 1 To Len(改行)
+                    If Mid(改行, n, 1) = "," Then
                         cnt = cnt + 1
                     End If
-                Next srg
+                Next n
 
                 ' Only a header of exactly two fields sets サイクル. Example: "30,12" gives 回転角 "30" and
                 ' サイクル 12.
