@@ -669,8 +669,7 @@ Partial Public Class Form1
         Label5.Text = 10
         線情報()
 
-        Dim p1 As Point = New Point(PictureBox1.Width / 2, PictureBox1.Height / 2)
-        Cursor.Position = p1
+        Cursor.Position = New Point(PictureBox1.Width / 2, PictureBox1.Height / 2)
         ' Windows counts Hide and Show calls, so each Hide needs a matching Show. マウス表示 = 0
         ' records the hidden state.
         Cursor.Hide()
