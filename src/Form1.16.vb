@@ -5,7 +5,7 @@ Imports System.Drawing.Imaging
 Imports System.Text
 Imports System.Drawing.Drawing2D
 Imports System.Math
-Imports Microsoft.win32
+Imports Microsoft.Win32
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
@@ -54,7 +54,7 @@ Partial Public Class Form1
                 ' Counts fields as commas + 1. Only a header with exactly two fields, such as
                 ' "0,12", sets サイクル (to 12 here); a one-field header leaves it unchanged.
                 x = 1
-                For y = 1 To Len(データ_Line)
+                For y = 1 To Len(データ_line)
                     If Mid(データ_line, y, 1) = "," Then
                         x += 1
                     End If
