@@ -452,7 +452,6 @@ Partial Public Class Form1
             Dim 作業, 処理データ As String
             Dim n As Integer
             Dim j As Integer
-            Dim マジック As Integer
             Dim 彩り As Integer
             ファイル名 = OpenFileDialog1.FileName
             Using myReader As New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("shift-jis"))
