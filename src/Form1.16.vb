@@ -5,7 +5,7 @@ Imports System.Drawing.Imaging
 Imports System.Text
 Imports System.Drawing.Drawing2D
 Imports System.Math
-Imports Microsoft.win32
+Imports Microsoft.Win32
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
@@ -54,7 +54,7 @@ Partial Public Class Form1
                 ' Counts fields as commas + 1. Only a header with exactly two fields, such as
                 ' "0,12", sets サイクル (to 12 here); a one-field header leaves it unchanged.
                 x = 1
-                For y = 1 To Len(データ_Line)
+                For y = 1 To Len(データ_line)
                     If Mid(データ_line, y, 1) = "," Then
                         x += 1
                     End If
@@ -397,7 +397,7 @@ Partial Public Class Form1
 
         ' Starting at 2 keeps i - 1 at row 1 or above.
         i = 2
-        Dim time As Single
+        Dim 距離 As Single
         Do While data(5, i) <> 0
             If data(5, i - 1) = 1 Or data(5, i - 1) = 2 Then
                 If data(5, i) = 2 Then
@@ -410,13 +410,13 @@ Partial Public Class Form1
                     x = Abs(x1 - x2)
                     y = Abs(y1 - y2)
                     z = Abs(z1 - z2)
-                    time = time + Sqrt(x ^ 2 + y ^ 2 + z ^ 2)
+                    距離 = 距離 + Sqrt(x ^ 2 + y ^ 2 + z ^ 2)
                 End If
             End If
             i += 1
         Loop
         ' Str puts a leading space before a non-negative number.
-        TextBox1.Text = Str(time)
+        TextBox1.Text = Str(距離)
         TextBox1.Visible = True
     End Sub
 
@@ -669,8 +669,7 @@ Partial Public Class Form1
         Label5.Text = 10
         線情報()
 
-        Dim p1 As Point = New Point(PictureBox1.Width / 2, PictureBox1.Height / 2)
-        Cursor.Position = p1
+        Cursor.Position = New Point(PictureBox1.Width / 2, PictureBox1.Height / 2)
         ' Windows counts Hide and Show calls, so each Hide needs a matching Show. マウス表示 = 0
         ' records the hidden state.
         Cursor.Hide()
