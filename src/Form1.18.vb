@@ -12,7 +12,7 @@ Partial Public Class Form1
     ''' </summary>
     Public Sub 行追加2()
 
-        Dim a1, i, i3, sen, mou_suu, new_line As Integer
+        Dim a1, i, i3, sen, mou_suu, sen_y As Integer
 
         ' Label5 holds the group size. Val gives 0 for text that is not a number, and then no copy
         ' is made.
@@ -24,10 +24,10 @@ Partial Public Class Form1
         ' record.
         If data(1, 1) = 0 And data(2, 1) = 0 Then
             sen = data(1, 2)
-            new_line = data(2, 2)
+            sen_y = data(2, 2)
         Else
             sen = data(1, 1)
-            new_line = data(2, 1)
+            sen_y = data(2, 1)
         End If
 
         Dim i2 As Integer
@@ -59,17 +59,17 @@ Partial Public Class Form1
             ' 100, source x 130 and mouse x 400 give 370.
             If data(5, i2) = 1 Then
                 data(1, i2) = mou_x - (data(1, i3) - sen)
-                data(2, i2) = mou_y - (data(2, i3) - new_line)
+                data(2, i2) = mou_y - (data(2, i3) - sen_y)
                 data(3, i2) = mou_x - (data(3, i3) - sen)
-                data(4, i2) = mou_y - (data(4, i3) - new_line)
+                data(4, i2) = mou_y - (data(4, i3) - sen_y)
             End If
 
             ' Type 3 matches none of these branches, so its coordinates stay as copied.
             If data(5, i2) > 3 Then
                 data(1, i2) = mou_x - (data(1, i3) - sen)
-                data(2, i2) = mou_y - (data(2, i3) - new_line)
+                data(2, i2) = mou_y - (data(2, i3) - sen_y)
                 data(3, i2) = mou_x - (data(3, i3) - sen)
-                data(4, i2) = mou_y - (data(4, i3) - new_line)
+                data(4, i2) = mou_y - (data(4, i3) - sen_y)
             End If
 
             ' Type 2 moves only its second point. Its first point is zeroed when the record before
@@ -84,7 +84,7 @@ Partial Public Class Form1
                     data(2, i2) = data(2, i3)
                 End If
                 data(3, i2) = mou_x - (data(3, i3) - sen)
-                data(4, i2) = mou_y - (data(4, i3) - new_line)
+                data(4, i2) = mou_y - (data(4, i3) - sen_y)
             End If
 
             ' Types 60 and 61 end with all four coordinates at zero. This must run after the move
@@ -175,10 +175,10 @@ Partial Public Class Form1
             ' block is then shifted back so that point sits at the mouse.
             If data(1, 開始) = 0 And data(2, 開始) = 0 Then
                 sen = data(1, 開始 + 1)
-                new_line = data(2, 開始 + 1)
+                sen_y = data(2, 開始 + 1)
             Else
                 sen = data(1, 開始)
-                new_line = data(2, 開始)
+                sen_y = data(2, 開始)
             End If
 
             ' This covers the mou_suu copied records.
@@ -197,19 +197,19 @@ Partial Public Class Form1
                     Else
 
                         data(1, i) = mou_x + (data(1, i) - sen)
-                        data(2, i) = mou_y + (data(2, i) - new_line)
+                        data(2, i) = mou_y + (data(2, i) - sen_y)
 
                         data(3, i) = mou_x + (data(3, i) - sen)
-                        data(4, i) = mou_y + (data(4, i) - new_line)
+                        data(4, i) = mou_y + (data(4, i) - sen_y)
                     End If
                 End If
 
                 If data(5, i) > 3 Then
                     data(1, i) = mou_x + (data(1, i) - sen)
-                    data(2, i) = mou_y + (data(2, i) - new_line)
+                    data(2, i) = mou_y + (data(2, i) - sen_y)
 
                     data(3, i) = mou_x + (data(3, i) - sen)
-                    data(4, i) = mou_y + (data(4, i) - new_line)
+                    data(4, i) = mou_y + (data(4, i) - sen_y)
                 End If
 
                 If data(5, i) = 2 Then
@@ -219,7 +219,7 @@ Partial Public Class Form1
                         data(2, i) = 0
                     End If
                     data(3, i) = mou_x + (data(3, i) - sen)
-                    data(4, i) = mou_y + (data(4, i) - new_line)
+                    data(4, i) = mou_y + (data(4, i) - sen_y)
                 End If
 
                 If data(5, i) = 60 Then
@@ -252,16 +252,16 @@ Partial Public Class Form1
     ''' </summary>
     Public Sub 行追加3()
 
-        Dim a1, i, i3, sen, mou_suu, new_line As Integer
+        Dim a1, i, i3, sen, mou_suu, sen_y As Integer
 
         mou_suu = Val(Label5.Text)
 
         If data(1, 1) = 0 And data(2, 1) = 0 Then
             sen = data(1, 2)
-            new_line = data(2, 2)
+            sen_y = data(2, 2)
         Else
             sen = data(1, 1)
-            new_line = data(2, 1)
+            sen_y = data(2, 1)
         End If
 
         Dim i2 As Integer
@@ -289,16 +289,16 @@ Partial Public Class Form1
 
             If data(5, i2) = 1 Then
                 data(1, i2) = mou_x - (data(1, i3) - sen)
-                data(2, i2) = mou_y - (data(2, i3) - new_line)
+                data(2, i2) = mou_y - (data(2, i3) - sen_y)
                 data(3, i2) = mou_x - (data(3, i3) - sen)
-                data(4, i2) = mou_y - (data(4, i3) - new_line)
+                data(4, i2) = mou_y - (data(4, i3) - sen_y)
             End If
 
             If data(5, i2) > 3 Then
                 data(1, i2) = mou_x - (data(1, i3) - sen)
-                data(2, i2) = mou_y - (data(2, i3) - new_line)
+                data(2, i2) = mou_y - (data(2, i3) - sen_y)
                 data(3, i2) = mou_x - (data(3, i3) - sen)
-                data(4, i2) = mou_y - (data(4, i3) - new_line)
+                data(4, i2) = mou_y - (data(4, i3) - sen_y)
             End If
 
             If data(5, i2) = 2 Then
@@ -311,7 +311,7 @@ Partial Public Class Form1
                 End If
 
                 data(3, i2) = mou_x - (data(3, i3) - sen)
-                data(4, i2) = mou_y - (data(4, i3) - new_line)
+                data(4, i2) = mou_y - (data(4, i3) - sen_y)
             End If
 
             If data(5, i3) = 60 Then
@@ -349,10 +349,10 @@ Partial Public Class Form1
         ' reference was read.
         If data(1, 開始) = 0 And data(2, 開始) = 0 Then
             sen = data(1, 開始 + 1)
-            new_line = data(2, 開始 + 1)
+            sen_y = data(2, 開始 + 1)
         Else
             sen = data(1, 開始)
-            new_line = data(2, 開始)
+            sen_y = data(2, 開始)
         End If
 
         ' Unlike the mirror pass below, a type 1 record at 開始 is moved by its offset here, not
@@ -360,18 +360,18 @@ Partial Public Class Form1
         For i = 開始 To 開始 + mou_suu - 1
             If data(5, i) = 1 Then
                 data(1, i) = mou_x + (data(1, i) - sen)
-                data(2, i) = mou_y + (data(2, i) - new_line)
+                data(2, i) = mou_y + (data(2, i) - sen_y)
 
                 data(3, i) = mou_x + (data(3, i) - sen)
-                data(4, i) = mou_y + (data(4, i) - new_line)
+                data(4, i) = mou_y + (data(4, i) - sen_y)
             End If
 
             If data(5, i) > 3 Then
                 data(1, i) = mou_x + (data(1, i) - sen)
-                data(2, i) = mou_y + (data(2, i) - new_line)
+                data(2, i) = mou_y + (data(2, i) - sen_y)
 
                 data(3, i) = mou_x + (data(3, i) - sen)
-                data(4, i) = mou_y + (data(4, i) - new_line)
+                data(4, i) = mou_y + (data(4, i) - sen_y)
             End If
 
             If data(5, i) = 2 Then
@@ -380,7 +380,7 @@ Partial Public Class Form1
                     data(2, i) = 0
                 End If
                 data(3, i) = mou_x + (data(3, i) - sen)
-                data(4, i) = mou_y + (data(4, i) - new_line)
+                data(4, i) = mou_y + (data(4, i) - sen_y)
             End If
 
             If data(5, i) = 60 Then
@@ -453,10 +453,10 @@ Partial Public Class Form1
 
             If data(1, 開始) = 0 And data(2, 開始) = 0 Then
                 sen = data(1, 開始 + 1)
-                new_line = data(2, 開始 + 1)
+                sen_y = data(2, 開始 + 1)
             Else
                 sen = data(1, 開始)
-                new_line = data(2, 開始)
+                sen_y = data(2, 開始)
             End If
 
             For i = 開始 To 開始 + mou_suu - 1
@@ -473,19 +473,19 @@ Partial Public Class Form1
                     Else
 
                         data(1, i) = mou_x + (data(1, i) - sen)
-                        data(2, i) = mou_y + (data(2, i) - new_line)
+                        data(2, i) = mou_y + (data(2, i) - sen_y)
 
                         data(3, i) = mou_x + (data(3, i) - sen)
-                        data(4, i) = mou_y + (data(4, i) - new_line)
+                        data(4, i) = mou_y + (data(4, i) - sen_y)
                     End If
                 End If
 
                 If data(5, i) > 3 Then
                     data(1, i) = mou_x + (data(1, i) - sen)
-                    data(2, i) = mou_y + (data(2, i) - new_line)
+                    data(2, i) = mou_y + (data(2, i) - sen_y)
 
                     data(3, i) = mou_x + (data(3, i) - sen)
-                    data(4, i) = mou_y + (data(4, i) - new_line)
+                    data(4, i) = mou_y + (data(4, i) - sen_y)
                 End If
 
                 If data(5, i) = 2 Then
@@ -495,7 +495,7 @@ Partial Public Class Form1
                         data(2, i) = 0
                     End If
                     data(3, i) = mou_x + (data(3, i) - sen)
-                    data(4, i) = mou_y + (data(4, i) - new_line)
+                    data(4, i) = mou_y + (data(4, i) - sen_y)
                 End If
 
                 If data(5, i) = 60 Then
@@ -528,7 +528,7 @@ Partial Public Class Form1
     ''' </summary>
     Public Sub 行追加4()
 
-        Dim a1, i, i3, sen, mou_suu, new_line As Integer
+        Dim a1, i, i3, sen, mou_suu, sen_y As Integer
 
         mou_suu = Val(Label5.Text)
 
@@ -536,10 +536,10 @@ Partial Public Class Form1
 
         If data(1, 1) = 0 And data(2, 1) = 0 Then
             sen = data(1, 2)
-            new_line = data(2, 2)
+            sen_y = data(2, 2)
         Else
             sen = data(1, 1)
-            new_line = data(2, 1)
+            sen_y = data(2, 1)
         End If
 
         Dim i2 As Integer
@@ -568,16 +568,16 @@ Partial Public Class Form1
                 ' Offsets are added, a plain shift: reference x 100, source x 130 and mouse x 400
                 ' give 430.
                 data(1, i2) = mou_x + (data(1, i3) - sen)
-                data(2, i2) = mou_y + (data(2, i3) - new_line)
+                data(2, i2) = mou_y + (data(2, i3) - sen_y)
                 data(3, i2) = mou_x + (data(3, i3) - sen)
-                data(4, i2) = mou_y + (data(4, i3) - new_line)
+                data(4, i2) = mou_y + (data(4, i3) - sen_y)
             End If
 
             If data(5, i2) > 3 Then
                 data(1, i2) = mou_x + (data(1, i3) - sen)
-                data(2, i2) = mou_y + (data(2, i3) - new_line)
+                data(2, i2) = mou_y + (data(2, i3) - sen_y)
                 data(3, i2) = mou_x + (data(3, i3) - sen)
-                data(4, i2) = mou_y + (data(4, i3) - new_line)
+                data(4, i2) = mou_y + (data(4, i3) - sen_y)
             End If
 
             If data(5, i2) = 2 Then
@@ -590,7 +590,7 @@ Partial Public Class Form1
                     data(2, i2) = data(2, i3)
                 End If
                 data(3, i2) = mou_x + (data(3, i3) - sen)
-                data(4, i2) = mou_y + (data(4, i3) - new_line)
+                data(4, i2) = mou_y + (data(4, i3) - sen_y)
             End If
 
             If data(5, i3) = 60 Then
@@ -620,10 +620,10 @@ Partial Public Class Form1
         mou_suu = Val(Label5.Text)
         If data(1, 開始) = 0 And data(2, 開始) = 0 Then
             sen = data(1, 開始 + 1)
-            new_line = data(2, 開始 + 1)
+            sen_y = data(2, 開始 + 1)
         Else
             sen = data(1, 開始)
-            new_line = data(2, 開始)
+            sen_y = data(2, 開始)
         End If
 
         For i = 開始 To 開始 + mou_suu - 1
@@ -639,20 +639,20 @@ Partial Public Class Form1
                     data(4, i) = mou_y
                 Else
                     data(1, i) = mou_x + (data(1, i) - sen)
-                    data(2, i) = mou_y + (data(2, i) - new_line)
+                    data(2, i) = mou_y + (data(2, i) - sen_y)
 
                     data(3, i) = mou_x + (data(3, i) - sen)
-                    data(4, i) = mou_y + (data(4, i) - new_line)
+                    data(4, i) = mou_y + (data(4, i) - sen_y)
                 End If
 
             End If
 
             If data(5, i) > 3 Then
                 data(1, i) = mou_x + (data(1, i) - sen)
-                data(2, i) = mou_y + (data(2, i) - new_line)
+                data(2, i) = mou_y + (data(2, i) - sen_y)
 
                 data(3, i) = mou_x + (data(3, i) - sen)
-                data(4, i) = mou_y + (data(4, i) - new_line)
+                data(4, i) = mou_y + (data(4, i) - sen_y)
             End If
 
             If data(5, i) = 2 Then
@@ -662,7 +662,7 @@ Partial Public Class Form1
                     data(2, i) = 0
                 End If
                 data(3, i) = mou_x + (data(3, i) - sen)
-                data(4, i) = mou_y + (data(4, i) - new_line)
+                data(4, i) = mou_y + (data(4, i) - sen_y)
             End If
 
             If data(5, i) = 60 Then
@@ -737,10 +737,10 @@ Partial Public Class Form1
 
             If data(1, 開始) = 0 And data(2, 開始) = 0 Then
                 sen = data(1, 開始 + 1)
-                new_line = data(2, 開始 + 1)
+                sen_y = data(2, 開始 + 1)
             Else
                 sen = data(1, 開始)
-                new_line = data(2, 開始)
+                sen_y = data(2, 開始)
             End If
 
             For i = 開始 To 開始 + mou_suu - 1
@@ -757,19 +757,19 @@ Partial Public Class Form1
                     Else
 
                         data(1, i) = mou_x + (data(1, i) - sen)
-                        data(2, i) = mou_y + (data(2, i) - new_line)
+                        data(2, i) = mou_y + (data(2, i) - sen_y)
 
                         data(3, i) = mou_x + (data(3, i) - sen)
-                        data(4, i) = mou_y + (data(4, i) - new_line)
+                        data(4, i) = mou_y + (data(4, i) - sen_y)
                     End If
                 End If
 
                 If data(5, i) > 3 Then
                     data(1, i) = mou_x + (data(1, i) - sen)
-                    data(2, i) = mou_y + (data(2, i) - new_line)
+                    data(2, i) = mou_y + (data(2, i) - sen_y)
 
                     data(3, i) = mou_x + (data(3, i) - sen)
-                    data(4, i) = mou_y + (data(4, i) - new_line)
+                    data(4, i) = mou_y + (data(4, i) - sen_y)
                 End If
 
                 If data(5, i) = 2 Then
@@ -779,7 +779,7 @@ Partial Public Class Form1
                         data(2, i) = 0
                     End If
                     data(3, i) = mou_x + (data(3, i) - sen)
-                    data(4, i) = mou_y + (data(4, i) - new_line)
+                    data(4, i) = mou_y + (data(4, i) - sen_y)
                 End If
 
                 If data(5, i) = 60 Then
@@ -812,7 +812,7 @@ Partial Public Class Form1
     ''' </summary>
     Public Sub 行追加5()
 
-        Dim a1, i, i3, sen, mou_suu, new_line As Integer
+        Dim a1, i, i3, sen, mou_suu, sen_y As Integer
 
         mou_suu = Val(Label5.Text)
 
@@ -837,10 +837,10 @@ Partial Public Class Form1
         ' Same reference rule as in 行追加2, applied to the first record of that block.
         If data(1, i2) = 0 And data(2, i2) = 0 Then
             sen = data(1, i2 + 1)
-            new_line = data(2, i2 + 1)
+            sen_y = data(2, i2 + 1)
         Else
             sen = data(1, i2)
-            new_line = data(2, i2)
+            sen_y = data(2, i2)
         End If
 
         For i3 = i2 To i2 + mou_suu - 1
@@ -867,16 +867,16 @@ Partial Public Class Form1
 
             If data(5, i4) = 1 Then
                 data(1, i4) = mou_x + (data(1, i3) - sen)
-                data(2, i4) = mou_y + (data(2, i3) - new_line)
+                data(2, i4) = mou_y + (data(2, i3) - sen_y)
                 data(3, i4) = mou_x + (data(3, i3) - sen)
-                data(4, i4) = mou_y + (data(4, i3) - new_line)
+                data(4, i4) = mou_y + (data(4, i3) - sen_y)
             End If
 
             If data(5, i4) > 3 Then
                 data(1, i4) = mou_x + (data(1, i3) - sen)
-                data(2, i4) = mou_y + (data(2, i3) - new_line)
+                data(2, i4) = mou_y + (data(2, i3) - sen_y)
                 data(3, i4) = mou_x + (data(3, i3) - sen)
-                data(4, i4) = mou_y + (data(4, i3) - new_line)
+                data(4, i4) = mou_y + (data(4, i3) - sen_y)
             End If
 
             If data(5, i4) = 2 Then
@@ -889,7 +889,7 @@ Partial Public Class Form1
                 End If
 
                 data(3, i4) = mou_x + (data(3, i3) - sen)
-                data(4, i4) = mou_y + (data(4, i3) - new_line)
+                data(4, i4) = mou_y + (data(4, i3) - sen_y)
             End If
 
             If data(5, i3) = 60 Then
@@ -963,10 +963,10 @@ Partial Public Class Form1
 
             If data(1, 開始) = 0 And data(2, 開始) = 0 Then
                 sen = data(1, 開始 + 1)
-                new_line = data(2, 開始 + 1)
+                sen_y = data(2, 開始 + 1)
             Else
                 sen = data(1, 開始)
-                new_line = data(2, 開始)
+                sen_y = data(2, 開始)
             End If
 
 
@@ -985,19 +985,19 @@ Partial Public Class Form1
                     Else
 
                         data(1, i) = mou_x + (data(1, i) - sen)
-                        data(2, i) = mou_y + (data(2, i) - new_line)
+                        data(2, i) = mou_y + (data(2, i) - sen_y)
 
                         data(3, i) = mou_x + (data(3, i) - sen)
-                        data(4, i) = mou_y + (data(4, i) - new_line)
+                        data(4, i) = mou_y + (data(4, i) - sen_y)
                     End If
                 End If
 
                 If data(5, i) > 3 Then
                     data(1, i) = mou_x + (data(1, i) - sen)
-                    data(2, i) = mou_y + (data(2, i) - new_line)
+                    data(2, i) = mou_y + (data(2, i) - sen_y)
 
                     data(3, i) = mou_x + (data(3, i) - sen)
-                    data(4, i) = mou_y + (data(4, i) - new_line)
+                    data(4, i) = mou_y + (data(4, i) - sen_y)
                 End If
 
                 If data(5, i) = 2 Then
@@ -1007,7 +1007,7 @@ Partial Public Class Form1
                         data(2, i) = 0
                     End If
                     data(3, i) = mou_x + (data(3, i) - sen)
-                    data(4, i) = mou_y + (data(4, i) - new_line)
+                    data(4, i) = mou_y + (data(4, i) - sen_y)
                 End If
 
                 If data(5, i) = 60 Then
