@@ -36,7 +36,7 @@ Partial Public Class Form1
         c = c + 1
       End If
       If data(5, i - 1) = 60 And i = 追加開始 + 1 Then
-        MsgBox("ペイントの前にLineを入れて下さい。", 48, "Error")
+        MsgBox("ペイントの前にLineを入れて下さい。", MsgBoxStyle.Exclamation, "Error")
       Else
         data(1, i) = mou_x
         If data(5, i - 1) < 16 And data(5, i - 1) > 9 Then
@@ -580,7 +580,7 @@ Partial Public Class Form1
       g.DrawImage(img, destRect, srcRect, GraphicsUnit.Pixel)
       g.Dispose()
       PictureBox1.Image = bmp
-      MsgBox("Ctrl + Shift + 矢印キー　で移動", 48, "Error")
+      MsgBox("Ctrl + Shift + 矢印キー　で移動", MsgBoxStyle.Exclamation, "Error")
       ren = 1
       PictureBox1.Cursor = Cursors.Cross
       ' The pair used as the crop box is removed: its first row is marked empty and suu drops by
@@ -646,7 +646,7 @@ Partial Public Class Form1
     描画タイプ = 0
     描画()
     線情報()
-    MsgBox("スタート＝[F6]　《指定回数（太さ）繰り返します。K数値（PgUp/PgDn）で速度が変化します。》", 48, "ガイド")
+    MsgBox("スタート＝[F6]　《指定回数（太さ）繰り返します。K数値（PgUp/PgDn）で速度が変化します。》", MsgBoxStyle.Exclamation, "ガイド")
 
   End Sub
   '
@@ -676,7 +676,7 @@ Partial Public Class Form1
     描画タイプ = 0
     描画()
     線情報()
-    MsgBox("スタート＝[F6]　《指定回数（太さ）繰り返します。K数値（PgUp/PgDn）で速度が変化します。》", 48, "ガイド")
+    MsgBox("スタート＝[F6]　《指定回数（太さ）繰り返します。K数値（PgUp/PgDn）で速度が変化します。》", MsgBoxStyle.Exclamation, "ガイド")
 
   End Sub
   '
@@ -706,7 +706,7 @@ Partial Public Class Form1
     描画タイプ = 0
     描画()
     線情報()
-    MsgBox("スタート＝[F6]　《指定回数（太さ）繰り返します。K数値（PgUp/PgDn）で速度が変化します。》", 48, "ガイド")
+    MsgBox("スタート＝[F6]　《指定回数（太さ）繰り返します。K数値（PgUp/PgDn）で速度が変化します。》", MsgBoxStyle.Exclamation, "ガイド")
 
   End Sub
   '
@@ -736,7 +736,7 @@ Partial Public Class Form1
     描画タイプ = 0
     描画()
     線情報()
-    MsgBox("スタート＝[F6]　《指定回数（太さ）繰り返します。K数値（PgUp/PgDn）で速度が変化します。》", 48, "ガイド")
+    MsgBox("スタート＝[F6]　《指定回数（太さ）繰り返します。K数値（PgUp/PgDn）で速度が変化します。》", MsgBoxStyle.Exclamation, "ガイド")
 
   End Sub
   '
