@@ -200,8 +200,8 @@ Partial Public Class Form1
   Public Sub カレンダー行追加()
     Dim i As Integer
 
-    ' 開始 ends at suu - 2, the first row of the new pair; with suu of 1 or less nothing is added
-    ' but 開始 still changes.
+    ' 開始 ends at suu - 2, the row just before the new pair; with suu of 1 or less nothing is
+    ' added but 開始 still changes.
     If suu > 1 Then
 
       ' Text pairs copy only columns 1 to 6 and take the current colour in both rows.
