@@ -317,10 +317,10 @@ Partial Public Class Form1
                             ' right after a type 50 record takes it as a font name. Otherwise it is a
                             ' number, scaled by XZ比率 when that is set.
                             If 碁盤 = 1 Or data(5, i) = 50 Then
-                                文字(i) = CStr(parts(10))
+                                文字(i) = parts(10)
                             Else
                                 If data(5, i - 1) = 50 Then
-                                    フォント(i) = CStr(parts(10))
+                                    フォント(i) = parts(10)
                                 ElseIf XZ比率 <> 0 Then
                                     data(10, i) = CSng(Val(parts(10)) * XZ比率)
                                 Else
@@ -432,10 +432,10 @@ Partial Public Class Form1
                             End If
 
                             If 碁盤 = 1 Or data(5, i) = 50 Then
-                                文字(i) = CStr(parts(10))
+                                文字(i) = parts(10)
                             Else
                                 If data(5, i - 1) = 50 Then
-                                    フォント(i) = CStr(parts(10))
+                                    フォント(i) = parts(10)
                                 ElseIf XZ比率 <> 0 Then
                                     data(10, i) = CSng(Val(parts(10)) * XZ比率)
                                 Else

@@ -266,8 +266,8 @@ jump1:
             ファイル名 = stCurrentDir & 作業フォルダ & "\" & data2(i, 3) & ".txt"
 
             FileOpen(1, ファイル名, OpenMode.Output)
-            PrintLine(1, CStr("0"))
-            PrintLine(1, CStr("1,0,0,0,0,99,0,0,0,0,&H" & data2(i, 2) & "C0"))
+            PrintLine(1, "0")
+            PrintLine(1, "1,0,0,0,0,99,0,0,0,0,&H" & data2(i, 2) & "C0")
             FileClose(1)
             i = i + 1
         Loop
