@@ -286,8 +286,7 @@ Partial Public Class Form1
             tyuu = 1
         End If
         If Not 画像ファイル名 = "" Then
-            Dim img As Image = Image.FromFile(画像ファイル名.Replace("\", "/"))
-            PictureBox1.Image = img
+            PictureBox1.Image = Image.FromFile(画像ファイル名.Replace("\", "/"))
             x_max = PictureBox1.Width - Me.Width
             y_max = PictureBox1.Height - Me.Height
         End If

@@ -513,10 +513,9 @@ Partial Public Class Form1
         End If
 
         作業フォルダ = "\MIDI関係"
-        Dim FILE_NAME As String = ファイル名
 
         ' The map files are read as Shift-JIS.
-        Dim sr As New System.IO.StreamReader(FILE_NAME, System.Text.Encoding.GetEncoding("shift-jis"))
+        Dim sr As New System.IO.StreamReader(ファイル名, System.Text.Encoding.GetEncoding("shift-jis"))
         Dim x As Integer
         Dim i As Integer
         Dim stBuffer As String = sr.ReadLine()
