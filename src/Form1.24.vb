@@ -40,7 +40,8 @@ Partial Public Class Form1
             End If
         End If
 
-        ' These four codes return before any state changes, even while a chord is pending.
+        ' These four codes return before any further state change. A pending chord has already
+        ' moved to state 2 above.
         If keycode = 65 Or keycode = 70 Or keycode = 75 Or keycode = 186 Then
             Exit Sub
         End If
@@ -489,7 +490,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Loads the ocarina or keyboard note map into columns 20000 onward. Neither map is chosen when
-    ''' 拡張設定 is 4, so the previous file name is used.
+    ''' MIDI拡張設定 is 4 and オカリナ is not 1, so the previous file name is used.
     ''' </summary>
     Public Sub 鍵盤()
         If オカリナ = 1 Then
@@ -690,7 +691,8 @@ Partial Public Class Form1
 
                 If data(5, x) = 0 Then Exit For
 
-                ' Only tags of 90 and above play, unless 拡張設定 modes 0 to 3 allow every step.
+                ' Only tags of 90 and above play, unless MIDI拡張設定 is 3 or less, which plays every
+                ' step.
                 If MIDI拡張設定 <= 3 OrElse data(5, x) >= 90 Then
                     If MIDI拡張設定 <> 4 Then Refresh()
                     ' A tag-90 step with text loads that picture from the slideshow folder before its
