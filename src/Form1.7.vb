@@ -59,8 +59,8 @@ Partial Public Class Form1
                         suu = suu - 4
                     End If
                 End If
-                赤保存 = data(7, suu - 1) 'x座標保存
-                緑保存 = data(8, suu - 1) 'y座標保存
+                赤保存 = data(7, suu - 1)
+                緑保存 = data(8, suu - 1)
                 ika = data(9, suu - 1)
                 For i = suu To 9999
                     data(1, i) = 0
