@@ -44,7 +44,7 @@ Public Class Helpe
             End If
             PictureBox1.Location = New Point(x, y)
         End If
-        ' StretchImage makes the image follow the new box size. Size rounds the Single results:
+        ' StretchImage makes the image follow the new box size. Size rounds the Double results:
         ' 1317 * 1.1 = 1448.7 becomes 1449. The limits are then rebuilt from the new size minus
         ' the form size.
         If e.KeyCode = Keys.PageUp Then
