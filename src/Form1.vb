@@ -5,25 +5,11 @@ Imports Microsoft.Win32 '2013/07/03 レジストリーを使用するため
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Because these fields are WithEvents, any method of this class with a Handles clause naming
-    ''' one of them is attached to whatever item the field currently holds. Assigning a new item
-    ''' moves those handlers to it, and setting a field to Nothing detaches them, so replace items
-    ''' through the field.
-    ''' </summary>
     Friend WithEvents 時計方向９０度ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    ''' <summary>
-    ''' Handles clauses bind by field name, so renaming one of these numbered fields means updating
-    ''' every Handles clause that names it. Otherwise the build fails.
-    ''' </summary>
     Friend WithEvents 度ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 度ToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents テクスチャーToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents テクスチャーToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    ''' <summary>
-    ''' This is the only non-menu WithEvents field here. Its events follow the same rule:
-    ''' reassigning it rebinds its handlers.
-    ''' </summary>
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
     Friend WithEvents グラデーションToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents グラデーションToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
@@ -63,9 +49,5 @@ Partial Public Class Form1
     Friend WithEvents 手書き風呼び出しToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents スティックピクチャー呼出ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents スティックピクチャーToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
-    ''' <summary>
-    ''' Friend lets any code in the assembly reassign these fields. Doing so rewires the class's
-    ''' handlers too.
-    ''' </summary>
     Friend WithEvents Ｚ座標結合ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class
